@@ -11,27 +11,14 @@ Imports System.Windows.Forms
 Partial Public Class UISupportForm
     Inherits SystemShare.ImeForm
 
-    ''' <summary>
-    ''' Shared, so every form derived from this class uses the same ClientData instance.
-    ''' </summary>
-    <CLSCompliant(False)> Public Shared objClientData As ClientData
 
-    Public objClientLogic As ClientLogic
-    Protected objMsg As MsgShow
-    <CLSCompliant(False)> Protected ClientPara As ClientDataManage.ClientPara
     Public Enum ToolBarButtonStatus
         Enable
         Visible
     End Enum
 
-    Public listDataset As DataSet '辅助资料
 
-    Protected iTmpClientID As Integer
-    Public iOperationID As Integer
-    Public iFunctionID As Integer
-    Public sAmtFormating As String
 
-    Protected Friend WithEvents imgSupport As ImageList
 
     ''' <summary>
     ''' 调整单表头出库数量修改，由出库数量计算的金额要相应进行改变
@@ -254,7 +241,6 @@ Partial Public Class UISupportForm
         Return 1
 
     End Function
-    Protected btnAdd As Button
     ''' <summary>
     ''' 添加按钮
     ''' </summary>
