@@ -12,7 +12,8 @@ CREATE USER IF NOT EXISTS 'clientshare'@'localhost' IDENTIFIED BY 'clientshare';
 GRANT ALL ON \`$DB\`.* TO 'clientshare'@'127.0.0.1';
 GRANT ALL ON \`$DB\`.* TO 'clientshare'@'localhost';
 SQL
-for f in schema.sql data.sql; do
-    [ -f "$f" ] && mysql -uroot "$DB" < "$f"
+# schema.sql and data.sql first, then each job area's own file (db/<area>.sql) in name order.
+for f in schema.sql data.sql $(ls *.sql | grep -v "^schema.sql$\|^data.sql$"); do
+    mysql -uroot "$DB" < "$f"
 done
 exit 0
