@@ -17,7 +17,7 @@ Public Class Argoxprint
     Public sPrintName As String
     Dim iNum As Integer
 
-    Private Declare Function A_Prn_Text_TrueType Lib "WINPPLA.DLL" (ByVal x As Integer, ByVal y As Integer, ByVal FSize As Integer, ByVal FType As String, ByVal Fspin As Integer, ByVal FWeight As Integer, ByVal FItalic As Integer, ByVal FUnline As Integer, ByVal FStrikeOut As Integer, ByVal id_name As String, ByVal data As String, ByVal mem_mode As Integer) As Integer
+    Private Declare Function A_Prn_Text_TrueType Lib "WINPPLA.DLL" (ByVal x As Integer, ByVal y As Integer, ByVal FSize As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal FType As String, ByVal Fspin As Integer, ByVal FWeight As Integer, ByVal FItalic As Integer, ByVal FUnline As Integer, ByVal FStrikeOut As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal id_name As String, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal data As String, ByVal mem_mode As Integer) As Integer
     Private Declare Function A_Set_Cutting Lib "WINPPLA.DLL" (ByVal cutting As Integer) As Integer
     Private Declare Function A_CreatePrn Lib "WINPPLA.DLL" (ByVal selection As Integer, ByVal filename As String) As Integer
     Private Declare Sub A_ClosePrn Lib "WINPPLA.DLL" ()
