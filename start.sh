@@ -4,6 +4,7 @@
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 bash db/server.sh || exit 1
+bash printer.sh || exit 1
 mysql -uroot -e "use clientshare" 2>/dev/null || bash db/load.sh clientshare || exit 1
 bash stubs/native/build.sh || exit 1
 dotnet build ClientStart/ClientStart.vbproj -nologo -v q 2>&1 | grep -E " error |rror\(s\)"

@@ -16,3 +16,8 @@ Public Class KT
     ''' <summary>Send (Ctrl+S).</summary>
     Public Const S As Integer = 1
 End Class
+
+''' <summary>The registration of this installation: the user's registration code, 0 while unregistered.</summary>
+Public Class AboutSoftWare
+    Public Shared iUserRegCode As Integer
+End Class

@@ -1,0 +1,23 @@
+-- The ClientShare dialogs' own tables (ChooseForm, QueryMsg, TSParameterSetupForm ...).
+-- Loaded after schema.sql and data.sql; a table schema.sql already made is left as it is.
+
+-- Print layout of a bill or report (JFunctionID), edited by TSParameterSetupForm, read by the print previews.
+CREATE TABLE IF NOT EXISTS TBodyLocation (
+  JID INT AUTO_INCREMENT PRIMARY KEY, JFunctionID INT NOT NULL DEFAULT 0,
+  JxBodyLocation DECIMAL(10,2) NOT NULL DEFAULT 0, JyBodyLocation DECIMAL(10,2) NOT NULL DEFAULT 0,
+  JRowHeight DECIMAL(10,2) NOT NULL DEFAULT 0, JRows INT NOT NULL DEFAULT 0,
+  JPrintEmptyRow BIT NOT NULL DEFAULT 0, JPrintRectangle BIT NOT NULL DEFAULT 0, JFormatID INT NOT NULL DEFAULT 0);
+CREATE TABLE IF NOT EXISTS TBodyCol (
+  JID INT AUTO_INCREMENT PRIMARY KEY, JFunctionID INT NOT NULL DEFAULT 0, JFieldName VARCHAR(50) NOT NULL DEFAULT '',
+  JSystemName VARCHAR(50) NOT NULL DEFAULT '', JCustomName VARCHAR(50) NOT NULL DEFAULT '', JColumnWidth INT NOT NULL DEFAULT 0,
+  JTextAlignID INT NOT NULL DEFAULT 0, JIsPrint BIT NOT NULL DEFAULT 1, JNameNumber INT NOT NULL DEFAULT 0);
+CREATE TABLE IF NOT EXISTS TopBottom (
+  JID INT AUTO_INCREMENT PRIMARY KEY, JFunctionID INT NOT NULL DEFAULT 0, JFieldName VARCHAR(50) NOT NULL DEFAULT '',
+  JSystemName VARCHAR(50) NOT NULL DEFAULT '', JCustomName VARCHAR(50) NOT NULL DEFAULT '',
+  JxLocation DECIMAL(10,2) NOT NULL DEFAULT 0, JyLocation DECIMAL(10,2) NOT NULL DEFAULT 0,
+  JIsMove BIT NOT NULL DEFAULT 0, JIsPrint BIT NOT NULL DEFAULT 1, JNameNumber INT NOT NULL DEFAULT 0);
+
+-- Messages between users (MsgExchangeForm writes them, QueryMsg lists them).
+CREATE TABLE IF NOT EXISTS TInformText (
+  JID INT AUTO_INCREMENT PRIMARY KEY, JUserID INT NOT NULL DEFAULT 0, JSenderID INT NOT NULL DEFAULT 0,
+  JText TEXT, JSenderDate DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP, KEY (JUserID), KEY (JSenderID));
