@@ -21,3 +21,10 @@ End Class
 Public Class AboutSoftWare
     Public Shared iUserRegCode As Integer
 End Class
+
+''' <summary>The reseller (OEM) edition's settings: the maker's own news panel shows only outside a local trial.</summary>
+Public Class GetOEMInfo
+    Public Shared Function PIsVisible() As Boolean
+        Return Not SystemPara.bLocalTry
+    End Function
+End Class

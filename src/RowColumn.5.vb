@@ -39,22 +39,22 @@ Partial Public Class RowColumn
             End Select
             dt1.Columns.Add(oColumn.ColumnName, oColumn.DataType)
         Next
-        For Each oRow As DataRow In oBillDataTable.Rows
-            If oRow.RowState <> DataRowState.Deleted Then
+        For Each oBillRow As DataRow In oBillDataTable.Rows
+            If oBillRow.RowState <> DataRowState.Deleted Then
                 ' A row with no JID has not been saved yet, so its attachments are matched on
                 ' JGridOrderID; saved rows are matched on JOrderID.
-                If oRow("JID") Is DBNull.Value Then
-                    aAttRows = oAttDataTable.Select("JGridOrderID= " & oRow("JGridOrderID") & _
-                    " and JGoodsID=" & CStr(oRow("JGoodsID")), "JClassCode1,JAttOrderID,JClassCode2")
+                If oBillRow("JID") Is DBNull.Value Then
+                    aAttRows = oAttDataTable.Select("JGridOrderID= " & oBillRow("JGridOrderID") & _
+                    " and JGoodsID=" & CStr(oBillRow("JGoodsID")), "JClassCode1,JAttOrderID,JClassCode2")
                 Else
-                    aAttRows = oAttDataTable.Select("JGridOrderID= " & oRow("JOrderID") & _
-                    " and JGoodsID=" & CStr(oRow("JGoodsID")), "JClassCode1,JAttOrderID,JClassCode2")
+                    aAttRows = oAttDataTable.Select("JGridOrderID= " & oBillRow("JOrderID") & _
+                    " and JGoodsID=" & CStr(oBillRow("JGoodsID")), "JClassCode1,JAttOrderID,JClassCode2")
                 End If
                 If aAttRows.Length > 0 Then
-                    decAmt = oRow("JGridAmt")
+                    decAmt = oBillRow("JGridAmt")
                     For ii As Integer = 0 To aAttRows.Length - 1
                         orow = dt1.NewRow
-                        PRowToRow(oRow, orow, 0)
+                        PRowToRow(oBillRow, orow, 0)
                         orow("JAuxAttID1") = aAttRows(ii)("JAuxAttID1")
                         orow("JClassCode1") = aAttRows(ii)("JClassCode1")
                         orow("JClassName1") = aAttRows(ii)("JClassName1")
@@ -66,15 +66,15 @@ Partial Public Class RowColumn
                         If orow.Table.Columns.Contains("JChkrQty") Then
                             orow("JChkrQty") = orow("JGridQty")
                         End If
-                        orow("JGridPrice") = oRow("JGridPrice")
+                        orow("JGridPrice") = oBillRow("JGridPrice")
                         If dt1.Columns.Contains("JDiscRate") Then
-                            orow("JDiscRate") = oRow("JDiscRate")
-                            orow("JGridAmt") = Math.Round(oRow("JGridPrice") * orow("JGridQty") * oRow("JDiscRate"), 2)
+                            orow("JDiscRate") = oBillRow("JDiscRate")
+                            orow("JGridAmt") = Math.Round(oBillRow("JGridPrice") * orow("JGridQty") * oBillRow("JDiscRate"), 2)
                         Else
-                            orow("JGridAmt") = Math.Round(oRow("JGridPrice") * orow("JGridQty"), 2)
+                            orow("JGridAmt") = Math.Round(oBillRow("JGridPrice") * orow("JGridQty"), 2)
                         End If
                         If dt1.Columns.Contains("JPreDiscAmt") Then
-                            orow("JPreDiscAmt") = Math.Round(oRow("JGridPrice") * orow("JGridQty"), 2) '	特价合计
+                            orow("JPreDiscAmt") = Math.Round(oBillRow("JGridPrice") * orow("JGridQty"), 2) '	特价合计
                         End If
                         If dt1.Columns.Contains("JPointSaleAmt") Then
                             orow("JPointSaleAmt") = Math.Round(orow("JPointSalePrice") * orow("JGridQty"), 2) '	点价销售金额
@@ -108,9 +108,9 @@ Partial Public Class RowColumn
                     ' With no attachment rows, the bill line passes through as a single row that
                     ' keeps its own quantity.
                     orow = dt1.NewRow
-                    PRowToRow(oRow, orow, 0)
+                    PRowToRow(oBillRow, orow, 0)
                     orow("JClassName1") = ""
-                    orow("JGridQty") = oRow("JGridQty")
+                    orow("JGridQty") = oBillRow("JGridQty")
                     If orow.Table.Columns.Contains("JChkrQty") Then
                         orow("JChkrQty") = orow("JGridQty")
                     End If
@@ -154,23 +154,23 @@ Partial Public Class RowColumn
         Next
 
 
-        For Each oRow As DataRow In oBillDataTable.Rows
-            If oRow.RowState <> DataRowState.Deleted Then
-                If oRow("JID") Is DBNull.Value Then
-                    aAttRows = oAttDataTable.Select("JGridOrderID=" & oRow("JGridOrderID") & _
-                    " and JGoodsID=" & CStr(oRow("JGoodsID")), "JClassCode1")
+        For Each oBillRow As DataRow In oBillDataTable.Rows
+            If oBillRow.RowState <> DataRowState.Deleted Then
+                If oBillRow("JID") Is DBNull.Value Then
+                    aAttRows = oAttDataTable.Select("JGridOrderID=" & oBillRow("JGridOrderID") & _
+                    " and JGoodsID=" & CStr(oBillRow("JGoodsID")), "JClassCode1")
                 Else
-                    aAttRows = oAttDataTable.Select("JGridOrderID=" & oRow("JOrderID") & _
-                    " and JGoodsID=" & CStr(oRow("JGoodsID")), "JClassCode1")
+                    aAttRows = oAttDataTable.Select("JGridOrderID=" & oBillRow("JOrderID") & _
+                    " and JGoodsID=" & CStr(oBillRow("JGoodsID")), "JClassCode1")
                 End If
                 ' Keeps one attachment row per size; the colour rows for that size are fetched
                 ' again further down.
                 aAttRows = PGetUniqueValueBySingleCol(aAttRows, "JAuxAttID1")
                 If aAttRows.Length > 0 Then
-                    decAmt = oRow("JGridAmt")
+                    decAmt = oBillRow("JGridAmt")
                     For Each oDataRow As DataRow In aAttRows
                         orow = dt1.NewRow
-                        PRowToRow(oRow, orow, 0)
+                        PRowToRow(oBillRow, orow, 0)
                         orow("JAuxAttID1") = oDataRow("JAuxAttID1")
                         orow("JClassCode1") = oDataRow("JClassCode1")
                         orow("JClassName1") = oDataRow("JClassName1")
@@ -178,7 +178,7 @@ Partial Public Class RowColumn
                         aAttRowsAll = oAttDataTable.Select("JGridOrderID =" & oDataRow("JGridOrderID") & " and JGoodsID=" & CStr(oDataRow("JGoodsID")) & " and " & "JAuxAttID1" & "=" & oDataRow("JAuxAttID1") & " and " & "JAuxAttID2" & ">0")
                         If aAttRowsAll.Length > 0 Then
                             For Each aAttRowAll As DataRow In aAttRowsAll
-                                Dim oGoodsRow() As DataRow = oGoodsDT.Select("JID=" & CStr(oRow("JGoodsID")))
+                                Dim oGoodsRow() As DataRow = oGoodsDT.Select("JID=" & CStr(oBillRow("JGoodsID")))
                                 If oGoodsRow.Length > 0 Then
                                     Dim oClassRow() As DataRow = oAuxRelationDT.Select("JClassID=" & oGoodsRow(0)("JAuxClassID2") & " and JAuxAttID=" & CStr(aAttRowAll("JAuxAttID2")))
                                     If oClassRow.Length > 0 Then
@@ -198,15 +198,15 @@ Partial Public Class RowColumn
                             ' attachment row.
                             orow("JGridQty") = oDataRow("JAuxQty")
                         End If
-                        orow("JGridPrice") = oRow("JGridPrice")
+                        orow("JGridPrice") = oBillRow("JGridPrice")
                         If dt1.Columns.Contains("JDiscRate") Then
-                            orow("JDiscRate") = oRow("JDiscRate")
-                            orow("JGridAmt") = Math.Round(oRow("JGridPrice") * orow("JGridQty") * oRow("JDiscRate"), 2)
+                            orow("JDiscRate") = oBillRow("JDiscRate")
+                            orow("JGridAmt") = Math.Round(oBillRow("JGridPrice") * orow("JGridQty") * oBillRow("JDiscRate"), 2)
                         Else
-                            orow("JGridAmt") = Math.Round(oRow("JGridPrice") * orow("JGridQty"), 2)
+                            orow("JGridAmt") = Math.Round(oBillRow("JGridPrice") * orow("JGridQty"), 2)
                         End If
                         If dt1.Columns.Contains("JPreDiscAmt") Then
-                            orow("JPreDiscAmt") = Math.Round(oRow("JGridPrice") * orow("JGridQty"), 2) '	特价合计
+                            orow("JPreDiscAmt") = Math.Round(oBillRow("JGridPrice") * orow("JGridQty"), 2) '	特价合计
                         End If
                         decAmt = decAmt - orow("JGridAmt")
                         PMultiUnit(orow)

@@ -21,7 +21,7 @@ Partial Public Class TSBillQueryConditionForm
             Dim sChildClassIDString As String = PGetChildClassSqlText(odsChild.Tables(0), oIDName.iID)
             ' Right(..., Len - 1) drops the first character of the child-ID text. An empty string
             ' would give a negative length, and Right throws.
-            sSelectCondition(iJIDNumber) = " and " & sConFieldName & " in(" & Right(sChildClassIDString, Len(sChildClassIDString) - 1) & ")"
+            sSelectCondition(iJIDNumber) = " and " & sConFieldName & " in(" & Strings.Right(sChildClassIDString, Len(sChildClassIDString) - 1) & ")"
         End If
     End Sub
 

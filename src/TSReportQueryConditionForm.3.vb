@@ -128,7 +128,7 @@ Partial Public Class TSReportQueryConditionForm
         Me.dtpJBillDateTime2.Value = Now.Date.AddHours(23).AddMinutes(59)
         ' The flag makes PCustomField run once per form instance.
         If Me.bCustomFile = False Then
-            Call PCustomField(Me, ClientPara.sColor, ClientPara.sSize)
+            Call ClientLogic.PCustomField(Me, ClientPara.sColor, ClientPara.sSize)
             Me.bCustomFile = True
         End If
 

@@ -71,4 +71,9 @@ Partial Public Class UISupportForm
         Return 1
     End Function
 
+    ''' <summary>数据集有第一张表且表中有行。</summary>
+    Protected Function PDSHasRows(ByVal oDataSet As DataSet) As Boolean
+        Return Not oDataSet Is Nothing AndAlso oDataSet.Tables.Count > 0 AndAlso oDataSet.Tables(0).Rows.Count > 0
+    End Function
+
 End Class

@@ -34,7 +34,7 @@ Partial Public Class UISupportForm
             Select Case sBillName
                 Case "TMemberCardReplace", "T100Add1Bill", "TSecondPromoleBill", "TFixedPriceBill", "TPromoSaleBill", "TRepairBill" '20101985 参数设置，要求一个功能ID生成几个单据时，取到单据表
                 Case Else
-                    sBillName = Left(sBillName, Len(sBillName) - 4)
+                    sBillName = Strings.Left(sBillName, Len(sBillName) - 4)
             End Select
 
             ' A JID of -1 leaves the result False without any message.
@@ -360,7 +360,7 @@ Chk_End:
         ' Right drops the leading " or", so departments 5 and 7 give " and ( X = 5 or X = 7) " for
         ' column X. With no department rows the length passed to Right is negative and an
         ' exception is raised, so the user must have at least one row.
-        sRe = " and (" & Right(sRe, Len(sRe) - 3) & ") "
+        sRe = " and (" & Strings.Right(sRe, Len(sRe) - 3) & ") "
         Return sRe
     End Function
     '------2010-04-26 
@@ -374,7 +374,7 @@ Chk_End:
         Next
         ' Same string shape, and the same need for at least one row, as the overload above, but
         ' the rows come from VUserDeptFuncByAll.
-        sRe = " and (" & Right(sRe, Len(sRe) - 3) & ") "
+        sRe = " and (" & Strings.Right(sRe, Len(sRe) - 3) & ") "
         Return sRe
     End Function
 
@@ -440,13 +440,13 @@ Chk_End:
             If sRe.Length = 0 Then
                 sRe = " and " & sJDeptIDColName & " =  " & ClientDataManage.ClientPara.iDeptID
             Else
-                sRe = " and " & sJDeptIDColName & " in ( " & Right(sRe, Len(sRe) - 1) & ") "
+                sRe = " and " & sJDeptIDColName & " in ( " & Strings.Right(sRe, Len(sRe) - 1) & ") "
             End If
         Else
             If sRe.Length = 0 Then
                 sRe = " and " & sJDeptIDColName & " = -1 "
             Else
-                sRe = " and " & sJDeptIDColName & " in ( " & Right(sRe, Len(sRe) - 1) & ") "
+                sRe = " and " & sJDeptIDColName & " in ( " & Strings.Right(sRe, Len(sRe) - 1) & ") "
             End If
         End If
 
