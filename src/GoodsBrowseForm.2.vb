@@ -26,7 +26,7 @@ Partial Public Class GoodsBrowseForm
     ''' oBillEditForm, chosen by that form's name. Branches that use Exit Sub skip the toolbar
     ''' reset and the close at the end, so the browse form stays open for more picks.
     ''' </summary>
-    Private Sub flgGoodsBrowse_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub flgGoodsBrowse_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles flgGoodsBrowse.DoubleClick
 
 
         Dim iRtnValue As Integer

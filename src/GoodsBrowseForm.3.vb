@@ -34,7 +34,7 @@ Partial Public Class GoodsBrowseForm
         End If
         Return bFun
     End Function
-    Private Sub flgGoodsBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub flgGoodsBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles flgGoodsBrowse.Click
         ' The toolbar buttons are enabled only when the list has rows.
         If oGoodsBrowDataView Is Nothing OrElse oGoodsBrowDataView.Count = 0 Then Exit Sub
         sTlbArray = {"PAdding", "PModify", "PCopy", "PDelete", "PSet", _
@@ -200,7 +200,7 @@ Partial Public Class GoodsBrowseForm
                 Return True '避免出铃  
         End Select
     End Function
-    Private Sub btnSeek_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSeek_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSeek.Click
         ' The seek fields must be filled before PSeekCondition runs, because it reads them rather
         ' than the text boxes.
         sSeekCode = txtJGoodsCode.Text.Trim
@@ -300,7 +300,7 @@ Partial Public Class GoodsBrowseForm
         Return sVSelectCondition
     End Function
 
-    Private Sub btnJClassID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnJClassID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJClassID.Click
         iOperationID = 30600
         oBasicDataListForm = New BasicDataListForm
         oBasicDataListForm.iAllowChinldClass = 1
@@ -316,15 +316,15 @@ Partial Public Class GoodsBrowseForm
         End If
     End Sub
 
-    Private Sub cmbJMainProductsMark_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbJMainProductsMark_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbJMainProductsMark.SelectedIndexChanged
         iMainProductsMark = cmbJMainProductsMark.SelectedIndex
     End Sub
 
-    Private Sub idxJClassID_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub idxJClassID_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles idxJClassID.GotFocus
         sIdxTxChange = Trim(idxJClassID.Text)
     End Sub
 
-    Private Sub idxJClassID_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub idxJClassID_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles idxJClassID.Leave
         If PChkIdxText(idxJClassID.Text) Then
             sVSelectCondition = " Where JClassCode = '" & Replace(Trim(idxJClassID.Text), "'", "''") & "' and JFunctionID = " & iOperationID
             oIDName = PCodetoIDName(sVSelectCondition, "TBasicsort", "JClassName", "JID")
@@ -376,7 +376,7 @@ Partial Public Class GoodsBrowseForm
     End Sub
 
 
-    Private Sub mnuImportDressCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuImportDressCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImportDressCode.Click
         Try
             Dim sID As String = ""
             Dim form As New ImportExcel
