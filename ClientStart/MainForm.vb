@@ -1,22 +1,31 @@
+Imports ClientShare
+
 ''' <summary>The main window: one line for each job; a double-click or Enter opens it.</summary>
 Public Class MainForm
     Inherits Form
 
     Private WithEvents lstJobs As New ListBox()
-    Private oJobs As New List(Of KeyValuePair(Of String, Action))
+    Private oJobs As New List(Of KeyValuePair(Of String, Func(Of Form)))
 
     Public Sub New()
-        Text = "ClientShare"
+        Text = "ClientShare - " & ClientDataManage.ClientPara.sUserName
         Size = New Size(480, 600)
         lstJobs.Dock = DockStyle.Fill
         Controls.Add(lstJobs)
+        PAddJob("B1 货品分类选择 (30600)", Function() New BasicDataListForm With {.iFunctionID = 30600})
+        PAddJob("B4 报表类型与名称", Function() New InputInfo())
+        PAddJob("B5 价格区间", Function() New PriceRange())
         For Each oJob In oJobs
             lstJobs.Items.Add(oJob.Key)
         Next
     End Sub
 
+    Private Sub PAddJob(ByVal sName As String, ByVal oCreate As Func(Of Form))
+        oJobs.Add(New KeyValuePair(Of String, Func(Of Form))(sName, oCreate))
+    End Sub
+
     Private Sub PRunJob() Handles lstJobs.DoubleClick
-        If lstJobs.SelectedIndex >= 0 Then oJobs(lstJobs.SelectedIndex).Value.Invoke()
+        If lstJobs.SelectedIndex >= 0 Then oJobs(lstJobs.SelectedIndex).Value.Invoke().Show()
     End Sub
 
     Private Sub lstJobs_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles lstJobs.KeyDown

@@ -1,12 +1,21 @@
+Imports ClientDataManage
+Imports ClientShare
+
 ''' <summary>
 ''' The start: does the host program's part. Reads SAdminCon.xml beside the program, connects,
-''' logs in the configured user and shows a main window listing every job; choosing one creates
-''' the real form, sets the fields its callers set and shows it.
+''' logs in the configured user (JUserCode) and shows a main window listing every job; choosing one
+''' creates the real form, sets the fields its callers set and shows it.
 ''' </summary>
 Public Module StartMain
 
     Public Sub Main()
         Application.EnableVisualStyles()
+        UISupportForm.objClientData = New ClientData()
+        Dim sUserCode As String = UISupportForm.objClientData.PSelectFromSrvXml("SAdminCon.xml", "").Tables(0).Rows(0)("JUserCode")
+        If Not ClientPara.PLoad(UISupportForm.objClientData, sUserCode) Then
+            MessageBox.Show("用户 " & sUserCode & " 不能登录：检查 SAdminCon.xml 与数据库。", "ClientShare")
+            Exit Sub
+        End If
         Application.Run(New MainForm())
     End Sub
 
