@@ -533,8 +533,8 @@ Namespace C1.Win.C1FlexGrid
         Public Sub SetDataBinding(ByVal oSource As Object, ByVal sMember As String)
             MyBase.DataSource = Nothing
             Columns.Clear()
-            DataMember = sMember
             MyBase.DataSource = oSource
+            DataMember = sMember
         End Sub
 
         Protected Overrides Sub OnDataBindingComplete(ByVal e As DataGridViewBindingCompleteEventArgs)

@@ -159,8 +159,8 @@ Namespace C1.Win.C1TrueDBGrid
         End Property
 
         Public Sub SetDataBinding(ByVal oSource As Object, ByVal sMember As String)
-            DataMember = sMember
             DataSource = oSource
+            DataMember = sMember
         End Sub
 
         ''' <summary>The current data row, counted from 0; -1 when there is none.</summary>

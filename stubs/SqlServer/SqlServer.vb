@@ -106,7 +106,7 @@ Public Class SqlServerConnection
                         oRet.Add(Tuple.Create(PRewrite(p), False))
                     Case Else
                         Dim iv = PNext(p, 1)
-                        Dim bAssign = p(iv).StartsWith("@") AndAlso p(PNext(p, iv + 1)) = "="
+                        Dim bAssign = p(iv).StartsWith("@") AndAlso PWordAt(p, PNext(p, iv + 1)) = "="
                         oRet.Add(Tuple.Create(PRewrite(p), Not bAssign))
                 End Select
             Next

@@ -185,30 +185,49 @@ Public Class ClientDataTests
     End Sub
 
     <Test>
-    Public Sub ProceduresAsTheFormsCallThem()
+    Public Sub ProceduresThroughTheFormsThatCallThem()
+        ClientShare.UISupportForm.objClientData = cd
         X("delete from TStockIOBill where JID in (961,962,963)", "delete from TStockIOGrid where JBillID in (961,962,963)",
-          "insert into TStockIOBill (JID,JBillType,JStockID,JBillDate,JChkrID) values (961,1101,1,'2026-01-02',1),(962,1201,1,'2026-01-05',1),(963,1201,1,'2026-02-01',1)",
+          "insert into TStockIOBill (JID,JBillType,JStockID,JBillDate,JChkrID) values (961,1101,1,'2026-01-02',1),(962,1201,1,'2026-01-05',1),(963,1201,1,'2026-02-01',0)",
           "insert into TStockIOGrid (JBillID,JGoodsID,JGridQty) values (961,961,10),(962,961,3),(963,961,4)")
-        ' GoodsBrowseForm (bill 1403), GoodsInfo
-        Dim ds = cd.PRunSelectCmd("Exec CGoodsStock2  @sEndDate='2026-01-31',@sFields=' JStockQty ',@sCon=' where JGoodsID = 961',@iStockID=1", True)
-        Assert.AreEqual(7, ds.Tables(0).Rows(0)("JStockQty"))
-        ds = cd.PRunSelectCmd("CCoreGoodsStockCost  @sStockID=1,@sGoodsID=961, @NeedCost =0 ", True)
-        Assert.AreEqual(3, ds.Tables(0).Rows(0)("JStockQty"))
-        ' UISupportForm.PGetUnitCurrentBalance
-        X("delete from TPayCollectBill where JSupClientID=962", "delete from TSupClient where JID=962",
+        ' GoodsBrowseForm's line for a bill 1403; GoodsInfo's stock box
+        Dim ds = cd.PRunSelectCmd("Exec CGoodsStock2  @sEndDate='2026-01-04',@sFields=' JStockQty ',@sCon=' where JGoodsID = 961',@iStockID=1", True)
+        Assert.AreEqual(10, ds.Tables(0).Rows(0)("JStockQty"))
+        Using f As New ClientShare.GoodsInfo
+            f.GetType.GetMethod("PShowStokQty", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {1, 961})
+            Assert.AreEqual(7, CDec(f.Controls.Find("txtJStockQty", True)(0).Text))
+        End Using
+        ' a partner's balance on a sale bill: approved rows only
+        X("delete from TPayCollectBill where JSupClientID=962", "delete from TSupClient where JID in (962,963)", "delete from TBasicSort where JID=965",
           "insert into TSupClient (JID,JFunctionID) values (962,30700)",
           "insert into TPayCollectBill (JDeptID,JSupClientID,JBillDate,JAmt,JChkrID) values (1,962,'2026-01-01',100,1),(1,962,'2026-01-02',-30,1),(1,962,'2026-01-02',-50,0)")
-        ds = cd.PRunSelectCmd(" exec CPayCollectAccGather @sMachineCode=1,@sDeptID ='1',@sSupClientID= '962',@sReportID='61517',@sBeginDate='2026-1-2',@sEndDate='2026-1-2',@sFields='JEndAmt',@sSelectCon=' Where JDeptID =1 and JSupClientID =962 and JFunctionID=30700'")
-        Assert.AreEqual(70, ds.Tables(0).Rows(0)("JEndAmt"))
-        ' BatchSetSupplyDept: all partners, then those of one category
-        X("delete from TSupplyDept where JSupplyID in (962,963)", "delete from TSupClient where JID=963", "insert into TSupClient (JID,JClassID,JFunctionID) values (963,5,30800)")
-        X("CBatchSetSupplyDept @DeptID = '1',@FunctionID = '30700'", "CBatchSetSupplyDept @SupClassID = '5', @DeptID = '1', @FunctionID = '30800'",
-          "CBatchSetSupplyDept @DeptID = '1',@FunctionID = '30700'")
-        Assert.AreEqual(2, V("select count(*) from TSupplyDept where JSupplyID in (962,963) and JDeptID=1"))
-        ' UISupportForm.PChkBill on an approved TPosAdjBill
+        Dim bill As New DataTable, sTxt As String = Nothing
+        For Each c In {"JBillType", "JSupClientID", "JDeptID"} : bill.Columns.Add(c, GetType(Integer)) : Next
+        Using f As New ClientShare.UISupportForm
+            f.PGetUnitCurrentBalance(sTxt, bill.Rows.Add(1201, 962, 1))
+        End Using
+        Assert.AreEqual(70, CDec(sTxt))
+        ' BatchSetSupplyDept: the ticked departments get the suppliers of the ticked category
+        X("delete from TSupplyDept where JSupplyID in (962,963)", "insert into TBasicSort (JID,JClassName,JFunctionID) values (965,'批发',30500)",
+          "insert into TSupClient (JID,JClassID,JFunctionID) values (963,965,30800)", "update TDepartment set JDeptType=1 where JID=1")
+        Using f As New ClientShare.BatchSetSupplyDept With {.iFunctionID = 30800, .iFuncClass = 30500}
+            f.Show()
+            f.objDataSet.Tables("VUserDeptFunc").Rows(0)("JSeleDept") = True
+            For Each n As TreeNode In CType(f.Controls.Find("trvSupplyClass", True)(0), TreeView).Nodes(0).Nodes
+                n.Checked = (n.Tag = 965)
+            Next
+            Dim o As New ModalAnswer
+            f.GetType.GetMethod("tlbUISupport_ButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f,
+                New Object() {f, New ToolBarButtonClickEventArgs(New ToolBarButton With {.Tag = "PSave"})})
+            StringAssert.Contains("操作成功", o.sText)
+        End Using
+        Assert.AreEqual(1, V("select count(*) from TSupplyDept where JSupplyID=963 and JDeptID=1"))
+        Assert.AreEqual(0, V("select count(*) from TSupplyDept where JSupplyID=962"))
+        ' an approved POS price adjustment: department 1's price, then the goods' own
         X("delete from TGoods where JID=964", "delete from TPosAdjGrid where JBillID=964", "delete from TGoodsPrice where JGoodsID=964",
           "insert into TGoods (JID,JSalePrice) values (964,8)", "insert into TPosAdjGrid (JBillID,JGoodsID,JNewPrice) values (964,964,6.5)")
         cd.PChangePosPriceByProc("CPosPriceAdjust", 1, 964, 1)
+        Assert.AreEqual(8, V("select JSalePrice from TGoods where JID=964"))
         cd.PChangePosPriceByProc("CPosPriceAdjust", 0, 964, 0)
         Assert.AreEqual("6.5000 6.5000", V("select concat(g.JSalePrice,' ',p.JSalePrice) from TGoods g join TGoodsPrice p on p.JGoodsID=g.JID and p.JDeptID=1 where g.JID=964"))
     End Sub
