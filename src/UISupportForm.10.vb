@@ -37,13 +37,13 @@ Partial Public Class UISupportForm
         Dim oCol As DataColumn
         Dim sBalance As String = "0"
 
-        oSetDS = objClientData.PRunSelectCmd("SELECT tsb.*,tsg.Jlevel,tsg.JUserID,tsg.JCheckAmt,tsg.JCheckType FROM TSetLevelCheckBill tsb left outer join TSetLevelCheckgrid tsg on tsb.jid=tsg.jbillid WHERE tsb.JBillType=" & oBillRow("JBillType") & " AND tsg.JUserID=" & ClientPara.iUserID, True)
+        oSetDS = objClientData.PRunSelectCmd("SELECT tsb.*,tsg.Jlevel,tsg.JUserID,tsg.JCheckAmt,tsg.JCheckType FROM TSetLevelCheckBill tsb left outer join TSetLevelCheckgrid tsg on tsb.jid=tsg.jbillid WHERE tsb.JBillType=" & oBillRow("JBillType"), True)
         If iLevel > CType(oSetDS.Tables(0).Compute("max(JCheckLevel)", ""), Integer) Then
             sFileName = "JChkrID"
         Else
             sFileName = "JchkrID" & iLevel
         End If
-        Dim oSetRows() As DataRow = oSetDS.Tables(0).Select(IIf(sFileName = "JChkrID", "", "Jlevel=" & iLevel))
+        Dim oSetRows() As DataRow = oSetDS.Tables(0).Select("JUserID=" & ClientPara.iUserID & IIf(sFileName = "JChkrID", "", " and Jlevel=" & iLevel))
         If oSetRows.Length = 0 Then
             If sFileName = "JChkrID" Then Return 0
             objMsg.PMsgIDFromXml(610019)
