@@ -15,6 +15,18 @@ Public Class MainForm
         PAddJob("B1 货品分类选择 (30600)", Function() New BasicDataListForm With {.iFunctionID = 30600})
         PAddJob("B4 报表类型与名称", Function() New InputInfo())
         PAddJob("B5 价格区间", Function() New PriceRange())
+        ' 7 基础窗体
+        ' 8 浏览窗体
+        ' 8 科目、提醒、日志
+        ' 9 货品
+        ' 10 选择框
+        ' 11 查询条件
+        ' 12 批量操作
+        ' 13 标签打印
+        ' 14 打印
+        ' 15 POS
+        ' 16 消息与邮件
+        ' 17 辅助类
         For Each oJob In oJobs
             lstJobs.Items.Add(oJob.Key)
         Next
