@@ -1,0 +1,191 @@
+Imports NUnit.Framework
+Imports ClientDataManage
+Imports ClientShare
+Imports System.Reflection
+
+''' <summary>The base form's services (UISupportForm, jobs H1 to H9) on MariaDB rows of the tests' own.</summary>
+<TestFixture>
+Public Class BaseFormTests
+    Private cd As ClientData
+    Private f As UISupportForm
+    Private g As New DataGrid
+
+    <OneTimeSetUp>
+    Public Sub Connect()
+        cd = New ClientData
+        UISupportForm.objClientData = cd
+        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+        X("delete from TDepartment where JID=7101", "insert into TDepartment (JID,JClassCode,JClassName) values (7101,'7101','七店')")
+        f = New UISupportForm
+        f.Controls.Add(g) : f.Show()
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub Done()
+        f.Dispose()
+    End Sub
+
+    Private Sub X(ByVal ParamArray sSql() As String)
+        For Each s In sSql
+            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
+        Next
+    End Sub
+
+    Private Function V(ByVal sSql As String) As Object
+        Return cd.PRunSelectCmd(sSql, True).Tables(0).Rows(0)(0)
+    End Function
+
+    ''' <summary>Calls a (protected) service of the base form f.</summary>
+    Private Function C(ByVal sName As String, ByVal ParamArray a() As Object) As Object
+        Return GetType(UISupportForm).InvokeMember(sName, BindingFlags.InvokeMethod Or BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, f, a)
+    End Function
+
+    ''' <summary>A browse form's view of the stock bill iID (VStockIOBillList), shown in the grid g on its row.</summary>
+    Private Function Bills(ByVal iID As Integer) As DataView
+        Dim t = cd.PSelect("TStockIOBill", " Where JID = " & iID, True).Tables(0)
+        t.TableName = "VStockIOBillList"
+        Dim ts As New DataGridTableStyle With {.MappingName = t.TableName}
+        ts.GridColumnStyles.Add(New DataGridTextBoxColumn With {.MappingName = "JID"})
+        g.TableStyles.Clear() : g.TableStyles.Add(ts)
+        g.DataSource = t : g.CurrentRowIndex = 0
+        Return t.DefaultView
+    End Function
+
+    <Test>
+    Public Sub OpensEditFormsAndPicksARowInTheChooser()
+        Dim e As New UISupportForm, o As New ModalAnswer
+        C("PUseModifyForm", e, 30710, 7, 1)
+        Assert.AreEqual({7, 30710, 1, 35020}, {e.iJVID, e.iFunctionID, e.iUseTypeID, e.iOperationID})
+        ' the user seeks the department by its code in the chooser and takes it
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim m = Application.OpenForms.OfType(Of ChooseForm).FirstOrDefault
+                               If m Is Nothing OrElse Not m.Visible Then Return
+                               t.Stop()
+                               m.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of TextBox)).First.Text = "7101"
+                               Application.DoEvents()
+                               m.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of Button)).First.PerformClick()
+                               If m.Visible Then m.DialogResult = DialogResult.Cancel
+                           End Sub
+        t.Start()
+        C("PShowChooseForm", 30100)
+        Dim r As DataRow = GetType(UISupportForm).GetField("oRecRow", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+        Assert.AreEqual("七店", r("JClassName"))
+    End Sub
+
+    <Test>
+    Public Sub CodeToIDAndNameWithinTheUsersPartners()
+        X("delete from TSupClient where JID=7102", "delete from TUserSupClient where JSupClientID=7102",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName) values (7102,'S7102','七商')")
+        Dim r = C("PCodetoIDName", " Where JClassCode = '7101'", "TDepartment", "JClassName", "JID")
+        Assert.AreEqual("七店", r.sName)
+        Assert.AreEqual(7101, r.iID)
+        Dim o As New ModalAnswer
+        Assert.AreEqual(0, C("PCodetoIDName", " Where JClassCode = 'none'", "TDepartment", "JClassName", "JID").iID)
+        StringAssert.Contains("查询不到", o.sText)
+        ClientPara.bLimitSupClient = True
+        Try
+            o = New ModalAnswer
+            Assert.AreEqual(0, C("PCodetoIDName", " Where JSupClientCode = 'S7102'", "TSupClient", "JSupClientName", "JID").iID)
+            X("insert into TUserSupClient (JUserID,JSupClientID) values (1,7102)")
+            Assert.AreEqual("七商", C("PCodetoIDName", " Where JSupClientCode = 'S7102'", "TSupClient", "JSupClientName", "JID").sName)
+        Finally
+            ClientPara.bLimitSupClient = False
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub ApprovesABillButNotOnesOwnWhereTheDepartmentForbidsIt()
+        X("delete from TStockIOBill where JID=7111", "delete from TDeptPara where JDeptID=7101",
+          "insert into TStockIOBill (JID,JBillType,JDeptID,JBillDate,JInputrID) values (7111,1101,7101,now(),1)",
+          "insert into TDeptPara (JDeptID,JParaID,JPara) values (7101,7006,0)")
+        Dim o As New ModalAnswer
+        Assert.IsFalse(C("PCheckBrowseBill", Bills(7111), g))
+        StringAssert.Contains("不允许审核自己", o.sText)
+        X("update TDeptPara set JPara=1 where JDeptID=7101")
+        o = New ModalAnswer
+        Assert.IsTrue(C("PCheckBrowseBill", Bills(7111), g))
+        StringAssert.Contains("审核成功", o.sText)
+        Assert.AreEqual(1, V("select JChkrID from TStockIOBill where JID=7111"))
+        o = New ModalAnswer
+        Assert.IsFalse(C("PCheckBrowseBillByID", Bills(7111), 7111))
+        StringAssert.Contains("已经审核", o.sText)
+    End Sub
+
+    <Test>
+    Public Sub VoidsOrCompletesABillUnlessApprovedOrReferredTo()
+        X("delete from TStockIOBill where JID in (7112,7113,7114)", "delete from TPayCollectGrid where JUseID=7112",
+          "insert into TStockIOBill (JID,JBillType,JDeptID,JBillDate,JChkrID) values (7112,1101,1,now(),0),(7113,1101,1,now(),0),(7114,1101,1,now(),1)",
+          "insert into TPayCollectGrid (JUseID) values (7112)")
+        Dim o As New ModalAnswer
+        Assert.IsFalse(C("PCancelBrowseBill", Bills(7112), g))
+        StringAssert.Contains("已被其他单据引用", o.sText)
+        o = New ModalAnswer
+        Assert.IsFalse(C("PCancelBrowseBill", Bills(7114), g))
+        StringAssert.Contains("已审核，不能取消", o.sText)
+        X("delete from TPayCollectGrid where JUseID=7112")
+        Assert.IsTrue(C("PCancelBrowseBill", Bills(7112), g))
+        Assert.IsTrue(C("PCompleteOrderBill", Bills(7113), g))
+        Assert.AreEqual("-1 -2", V("select group_concat(JUseID order by JID separator ' ') from TStockIOBill where JID in (7112,7113)"))
+        o = New ModalAnswer
+        Assert.IsFalse(C("PCompleteOrderBill", Bills(7113), g))
+        StringAssert.Contains("冲红", o.sText)
+    End Sub
+
+    <Test>
+    Public Sub PricesForABillLine()
+        X("delete from TGoods where JID=7121", "delete from TGoodsPrice where JGoodsID=7121", "delete from TStockIOBill where JSupClientID=7102",
+          "insert into TGoods (JID,JBuyPrice,JSalePrice) values (7121,6,9)", "insert into TGoodsPrice (JDeptID,JGoodsID,JSalePrice) values (7101,7121,8)")
+        Assert.AreEqual(8, C("PGetPriceFromTGoods", 7121, 7101, 1)("JSalePrice"))
+        Assert.AreEqual(9, C("PGetPriceFromTGoods", 7121, 1, 1)("JSalePrice"))
+        Assert.IsNull(C("PGetPriceFromTGoods", -5, 1, 1))
+        Dim ds As New DataSet, l As New DataTable
+        ds.Tables.Add("TStockIOBill").Columns.AddRange({New DataColumn("JSupClientID"), New DataColumn("JBillType"), New DataColumn("JDeptID")})
+        l.Columns.Add("JGoodsID") : l.Columns.Add("JGridPrice", GetType(Decimal))
+        Dim a() As Object = {ds.Tables(0).Rows.Add(7102, 1101, 1), l.Rows.Add(7121), 7121}
+        C("PGetInOutPriceByBill", a)
+        Assert.AreEqual(6, l.Rows(0)("JGridPrice"))
+    End Sub
+
+    <Test>
+    Public Sub ScopeOfTheUsersDepartments()
+        X("delete from TUserDeptReport where JUserID=1")
+        Assert.AreEqual(" and ( b.JDeptID = 1) ", C("PGetMaxDeptLimCondition", "b.JDeptID"))
+        Assert.AreEqual(" and ( JDeptID = 1) ", C("PGetMaxDeptLimCondition", "JDeptID", True))
+        Assert.AreEqual(" and JDeptID = -1 ", C("PGetMaxDeptLimCondition", "JDeptID", -2, 0))
+        X("insert into TUserDeptReport (JUserID,JDeptID) values (1,1),(1,7101)")
+        Assert.AreEqual(" and JDeptID in ( 1,7101) ", C("PGetMaxDeptLimCondition", "JDeptID", -2, 0))
+    End Sub
+
+    <Test>
+    Public Sub BalanceWithAnotherDepartmentIsShownFromOurSide()
+        X("delete from TPayCollectBill where JSecondDeptID=7101",
+          "insert into TPayCollectBill (JDeptID,JSecondDeptID,JBillDate,JAmt,JChkrID) values (1,7101,'2026-01-01',40,1)")
+        Dim t As New DataTable
+        For Each s In {"JBillType", "JSupClientID", "JDeptID", "JSecondDeptID"} : t.Columns.Add(s, GetType(Integer)) : Next
+        Dim a() As Object = {Nothing, t.Rows.Add(1106, 0, 1, 7101), ""}
+        C("PGetUnitCurrentBalance", a)
+        Assert.AreEqual(-40, CDec(a(0)))
+    End Sub
+
+    <Test>
+    Public Sub ToolbarButtonsByTheirTags()
+        Dim tb = f.Controls.OfType(Of ToolBar).First
+        C("PCtlToolBarOper", tb, New String() {"PSave", "PExit"}, 1, UISupportForm.ToolBarButtonStatus.Enable)
+        Assert.AreEqual({"PSave", "PExit"}, tb.Buttons.Cast(Of ToolBarButton).Where(Function(b) b.Enabled).Select(Function(b) CStr(b.Tag)))
+    End Sub
+
+    <Test>
+    Public Sub OneWindowOfAKindAndTwoOfTheLinkedBill()
+        Assert.IsTrue(UISupportForm.GetInstance(1314))
+        Assert.IsFalse(UISupportForm.GetInstance(1314))
+        Assert.IsTrue(UISupportForm.GetInstance(1303))
+        Assert.IsTrue(UISupportForm.DelInstance(1303))
+        Assert.IsTrue(UISupportForm.GetInstance(1314))
+        Assert.AreEqual({True, True, False}, {UISupportForm.GetInstance2(61764), UISupportForm.GetInstance2(61764), UISupportForm.GetInstance2(61764)})
+        For Each i In {1314, 61764, 61764}
+            UISupportForm.DelInstance(i)
+        Next
+    End Sub
+
+End Class
