@@ -16,6 +16,7 @@ Public Class MainForm
         PAddJob("B4 报表类型与名称", Function() New InputInfo())
         PAddJob("B5 价格区间", Function() New PriceRange())
         ' 7 基础窗体
+        PAddJob("H1 选择框：部门 (30100)", Function() New ChooseForm With {.iChooseID = 30100})
         ' 8 浏览窗体
         ' 8 科目、提醒、日志
         ' 9 货品

@@ -38,3 +38,6 @@ CREATE TABLE IF NOT EXISTS TUserSupClient (JID int AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE TUserSupClient ADD COLUMN IF NOT EXISTS JUserID int NOT NULL DEFAULT 0, ADD COLUMN IF NOT EXISTS JSupClientID int NOT NULL DEFAULT 0;
 -- department 1 lets an inputter approve his own bills (with no 7006 row nobody may approve there)
 INSERT INTO TDeptPara (JDeptID, JParaID, JPara) SELECT 1, 7006, 1 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM TDeptPara WHERE JDeptID = 1 AND JParaID = 7006);
+-- bill types: name and the table their bills are kept in
+CREATE TABLE IF NOT EXISTS TBillInfo (JID int PRIMARY KEY);
+ALTER TABLE TBillInfo ADD COLUMN IF NOT EXISTS JName varchar(50) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JBillTable varchar(50) NULL;
