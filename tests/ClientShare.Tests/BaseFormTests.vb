@@ -113,6 +113,24 @@ Public Class BaseFormTests
     End Sub
 
     <Test>
+    Public Sub MultiLevelApprovalGoesLevelByLevel()
+        X("delete from TStockIOBill where JID=7115", "delete from TDeptPara where JDeptID=7101", "delete from TSetLevelCheckgrid where JBillID=7101",
+          "delete from TSetLevelCheckBill where JID=7101", "insert into TDeptPara (JDeptID,JParaID,JPara) values (7101,7006,1)",
+          "insert into TStockIOBill (JID,JBillType,JDeptID,JBillDate) values (7115,1198,7101,now())",
+          "insert into TSetLevelCheckBill (JID,JBillType,JCheckLevel,JUseDept,JEachGradeCheck) values (7101,1198,2,'3,7101',1)",
+          "insert into TSetLevelCheckgrid (JBillID,Jlevel,JUserID) values (7101,2,2)")
+        Dim o As New ModalAnswer
+        Assert.IsFalse(C("PCheckBrowseBill", Bills(7115), g))
+        StringAssert.Contains("不是该级审核人", o.sText)
+        X("update TSetLevelCheckgrid set JUserID=1 where JBillID=7101")
+        For Each s In {"1 0", "1 1"}
+            o = New ModalAnswer
+            Assert.IsTrue(C("PCheckBrowseBill", Bills(7115), g))
+            Assert.AreEqual(s, V("select concat(JchkrID2,' ',JChkrID) from TStockIOBill where JID=7115"))
+        Next
+    End Sub
+
+    <Test>
     Public Sub VoidsOrCompletesABillUnlessApprovedOrReferredTo()
         X("delete from TStockIOBill where JID in (7112,7113,7114)", "delete from TPayCollectGrid where JUseID=7112",
           "insert into TStockIOBill (JID,JBillType,JDeptID,JBillDate,JChkrID) values (7112,1101,1,now(),0),(7113,1101,1,now(),0),(7114,1101,1,now(),1)",
