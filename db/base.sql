@@ -45,3 +45,7 @@ INSERT INTO TDeptPara (JDeptID, JParaID, JPara) SELECT 1, 7006, 1 FROM DUAL WHER
 -- bill types: name and the table their bills are kept in
 CREATE TABLE IF NOT EXISTS TBillInfo (JID int PRIMARY KEY);
 ALTER TABLE TBillInfo ADD COLUMN IF NOT EXISTS JName varchar(50) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JBillTable varchar(50) NULL;
+-- a department's inner partners: JPSDeptID supplies it (JPSType 1), buys from it (2) or both (3)
+CREATE TABLE IF NOT EXISTS TInnerDeptPSObject (JID int AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE TInnerDeptPSObject ADD COLUMN IF NOT EXISTS JDeptID int NOT NULL DEFAULT 0, ADD COLUMN IF NOT EXISTS JPSDeptID int NOT NULL DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS JPSType int NOT NULL DEFAULT 0;

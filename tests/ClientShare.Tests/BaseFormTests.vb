@@ -57,20 +57,29 @@ Public Class BaseFormTests
         C("PUseModifyForm", e, 30710, 7, 1)
         Assert.AreEqual({7, 30710, 1, 35020}, {e.iJVID, e.iFunctionID, e.iUseTypeID, e.iOperationID})
         ' the user seeks the department by its code in the chooser and takes it
+        Pick("7101")
+        C("PShowChooseForm", 30100)
+        Dim r As DataRow = GetType(UISupportForm).GetField("oRecRow", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+        Assert.AreEqual("七店", r("JClassName"))
+        ' the inner supplying departments of department 7101
+        X("delete from TInnerDeptPSObject where JDeptID=7101", "insert into TInnerDeptPSObject (JDeptID,JPSDeptID,JPSType) values (7101,1,1)")
+        Pick("")
+        Assert.AreEqual("总部", C("POpenQueryFrom", 30145, 1, 7101)("JClassName"))
+    End Sub
+
+    ''' <summary>When the chooser opens, types sSeek in its seek box and presses OK.</summary>
+    Private Sub Pick(ByVal sSeek As String)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim m = Application.OpenForms.OfType(Of ChooseForm).FirstOrDefault
                                If m Is Nothing OrElse Not m.Visible Then Return
                                t.Stop()
-                               m.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of TextBox)).First.Text = "7101"
+                               m.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of TextBox)).First.Text = sSeek
                                Application.DoEvents()
                                m.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of Button)).First.PerformClick()
                                If m.Visible Then m.DialogResult = DialogResult.Cancel
                            End Sub
         t.Start()
-        C("PShowChooseForm", 30100)
-        Dim r As DataRow = GetType(UISupportForm).GetField("oRecRow", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
-        Assert.AreEqual("七店", r("JClassName"))
     End Sub
 
     <Test>
