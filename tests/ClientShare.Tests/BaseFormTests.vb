@@ -182,6 +182,15 @@ Public Class BaseFormTests
         Assert.AreEqual(" and JDeptID = -1 ", C("PGetMaxDeptLimCondition", "JDeptID", -2, 0))
         X("insert into TUserDeptReport (JUserID,JDeptID) values (1,1),(1,7101)")
         Assert.AreEqual(" and JDeptID in ( 1,7101) ", C("PGetMaxDeptLimCondition", "JDeptID", -2, 0))
+        ' where the department says so (7033), only the inputter may modify a bill
+        X("delete from TDeptPara where JDeptID=7103", "insert into TDeptPara (JDeptID,JParaID,JPara) values (7103,7033,1)")
+        Dim t As New DataTable
+        For Each s In {"JID", "JDeptID", "JInputrID"} : t.Columns.Add(s, GetType(Integer)) : Next
+        t.Rows.Add(1, 7103, 1) : t.Rows.Add(2, 7103, 2)
+        Assert.IsTrue(C("PChkModifyBillByDeptSameOperator", t.DefaultView, 1))
+        Dim o As New ModalAnswer
+        Assert.IsFalse(C("PChkModifyBillByDeptSameOperator", t.DefaultView, 2))
+        StringAssert.Contains("只有制单人", o.sText)
     End Sub
 
     <Test>
