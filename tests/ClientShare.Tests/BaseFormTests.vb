@@ -69,17 +69,42 @@ Public Class BaseFormTests
 
     ''' <summary>When the chooser opens, types sSeek in its seek box and presses OK.</summary>
     Private Sub Pick(ByVal sSeek As String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim m = Application.OpenForms.OfType(Of ChooseForm).FirstOrDefault
-                               If m Is Nothing OrElse Not m.Visible Then Return
-                               t.Stop()
-                               m.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of TextBox)).First.Text = sSeek
-                               Application.DoEvents()
-                               m.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of Button)).First.PerformClick()
-                               If m.Visible Then m.DialogResult = DialogResult.Cancel
-                           End Sub
-        t.Start()
+        OnShown(Of ChooseForm)(Sub(m)
+                                   m.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of TextBox)).First.Text = sSeek
+                                   Application.DoEvents()
+                                   m.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of Button)).First.PerformClick()
+                               End Sub)
+    End Sub
+
+    ''' <summary>Does a on the dialog T once it shows (a message box it opens is answered OK), then cancels it if still open.</summary>
+    Private Sub OnShown(Of T As Form)(ByVal a As Action(Of T))
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim m = Application.OpenForms.OfType(Of T).FirstOrDefault
+                                If m Is Nothing OrElse Not m.Visible Then Return
+                                tm.Stop()
+                                Dim mb As New Timer With {.Interval = 50}
+                                AddHandler mb.Tick, Sub()
+                                                        Dim l = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x IsNot m)
+                                                        If l IsNot Nothing Then mb.Stop() : l.DialogResult = DialogResult.OK
+                                                    End Sub
+                                mb.Start() : a(m) : mb.Stop()
+                                If m.Visible Then m.DialogResult = DialogResult.Cancel
+                            End Sub
+        tm.Start()
+    End Sub
+
+    <Test>
+    Public Sub PrintSettingsNeedTheRightAndAreSaved()
+        X("delete from TBodyLocation where JFunctionID=7199")
+        f.iFunctionID = 0
+        Dim o As New ModalAnswer
+        C("PSetPrintPara", 7199)
+        StringAssert.Contains("没有此项操作的权限", o.sText)
+        f.iFunctionID = 30710
+        OnShown(Of TSParameterSetupForm)(Sub(m) m.Controls.OfType(Of FlowLayoutPanel).First.Controls.OfType(Of Button).First(Function(b) b.Text.StartsWith("保存")).PerformClick())
+        C("PSetPrintPara", 7199)
+        Assert.AreEqual(1, V("select count(*) from TBodyLocation where JFunctionID=7199"))
     End Sub
 
     <Test>
