@@ -51,7 +51,7 @@ Public Class ImportExcel
         If iDressCode = 1 Then
             Return {{"JGoodsCode", "货品编码"}, {"JAuxAttCode1", "辅助属性1编码"}, {"JAuxAttCode2", "辅助属性2编码"}, {"JAuxCode", "服装条码"}}
         End If
-        Return {{"JGoodsCode", "货品编码"}, {"JBarCode", "条码"}, {"JGoodsName", "货品名称"}, {"JQty", "数量"}, {"JPrice", "单价"}, _
+        Return {{"JGoodsCode", "货品编码"}, {"JBarCode", "条码"}, {"JGoodsName", "货品名称"}, {"JGridQty", "数量"}, {"JGridPrice", "单价"}, _
                 {"JAuxAttCode1", "辅助属性1编码"}, {"JAuxAttCode2", "辅助属性2编码"}, {"JProductCode", "序列号"}, {"JMemo", "备注"}}
     End Function
 

@@ -108,6 +108,31 @@ Public Class BaseFormTests
     End Sub
 
     <Test>
+    Public Sub ImportsBillLinesFromAnExcelSheet()
+        X("delete from TGoods where JID=7131", "insert into TGoods (JID,JGoodsCode,JBuyPrice) values (7131,'G7131',2)")
+        Dim sFile = IO.Path.Combine(IO.Path.GetTempPath, "base_import.xlsx"), wb As New NPOI.XSSF.UserModel.XSSFWorkbook, sh = wb.CreateSheet("S")
+        For Each sRow In {({"货品编码", "数量", "单价"}), ({"G7131", "3", "2.5"}), ({"G7199", "1", "1"})}
+            Dim r = sh.CreateRow(sh.PhysicalNumberOfRows)
+            For i = 0 To 2 : r.CreateCell(i).SetCellValue(sRow(i)) : Next
+        Next
+        Using s = IO.File.Create(sFile) : wb.Write(s) : End Using
+        Dim ds As New DataSet, t = ds.Tables.Add("TStockIOGrid"), b As New DataTable
+        For Each sCol In {"JGoodsID", "JGridOrderID", "JBillType"} : t.Columns.Add(sCol, GetType(Integer)) : Next
+        t.Columns.Add("JGridQty", GetType(Decimal)) : t.Columns.Add("JGridPrice", GetType(Decimal)) : b.Columns.Add("JBillType", GetType(Integer))
+        ' the user picks the file and its sheet, reads it (the columns match by their headings) and imports
+        OnShown(Of ImportExcel)(Sub(m)
+                                    Dim F = Function(n As String) GetType(ImportExcel).GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(m)
+                                    F("txtFile").Text = sFile : F("cmbSheet").Items.Add("S") : F("cmbSheet").SelectedIndex = 0
+                                    F("_btnRead").PerformClick() : F("_btnPOK").PerformClick()
+                                    Dim o As New ModalAnswer
+                                End Sub)
+        Dim a() As Object = {b.Rows.Add(1101), Nothing, ds, Nothing, 1101, False, False}
+        Assert.IsTrue(C("PImportGoodsByExcel", a))
+        Assert.AreEqual({7131, 1, 3, 2.5}, {t.Rows(0)("JGoodsID"), t.Rows(0)("JGridOrderID"), t.Rows(0)("JGridQty"), t.Rows(0)("JGridPrice")})
+        Assert.AreEqual({2, 1101}, {t.Rows(1)("JGridOrderID"), t.Rows(1)("JBillType")})
+    End Sub
+
+    <Test>
     Public Sub CodeToIDAndNameWithinTheUsersPartners()
         X("delete from TSupClient where JID=7102", "delete from TUserSupClient where JSupClientID=7102",
           "insert into TSupClient (JID,JSupClientCode,JSupClientName) values (7102,'S7102','七商')")
