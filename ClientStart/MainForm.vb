@@ -25,6 +25,7 @@ Public Class MainForm
         ' 13 标签打印
         ' 14 打印
         ' 15 POS
+        PAddJob("F1-F3 POS 小票、钱箱、客显、报表 (最近一张销售单)", Function() New PosHostForm())
         ' 16 消息与邮件
         ' 17 辅助类
         For Each oJob In oJobs

@@ -4,7 +4,7 @@
    call is recorded, with its arguments and the bytes written, as one line in the file named by
    the environment variable CS_DEVICE_LOG (see devlog.h), e.g.
      OpenPrinterW("PDF") -> 1
-     WritePrinter(1, 5, "\x1bp\x002\x96") -> 1
+     WritePrinter(1, 5, "\x1bp\x002?") -> 1
    Built by .ci/run: gcc -shared -fPIC -O2 -o libwinspool.so winspool.c
    and mapped by the dllmap in ClientShare.dll.config (dll="winspool.drv"). */
 #include "devlog.h"
