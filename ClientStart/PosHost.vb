@@ -23,7 +23,7 @@ Public Class PosHostForm
         If dtBill.Rows.Count = 0 Then txtOut.Text = "没有 POS 销售单" : Return
         Dim rBill = dtBill.Rows(0), iBillID As Integer = rBill("JID"), dBillAmt As Decimal = rBill("JBillAmt")
         Dim dtGrid = cd.PRunSelectCmd("select g.*, t.JGoodsCode, t.JGoodsName, t.JBarCode, t.JUnit, t.JModel from TPosGrid g join TGoods t on t.JID = g.JGoodsID where g.JBillID = " & iBillID & " order by g.JID").Tables(0)
-        Dim dtCollect = cd.PRunSelectCmd("select JSettlementID, JSaveCardID, JAmt as JGridAmt, JCreditCardNo from tposcollectgrid where JBillID = " & iBillID & " order by JID").Tables(0)
+        Dim dtCollect = cd.PRunSelectCmd("select JSettlementID, JSaveCardID, JAmt as JGridAmt, JCreditCardNo from (select * from tposcollectgrid union all select * from tposcollectgridhist) c where JBillID = " & iBillID & " order by JID").Tables(0)
         Dim dCollect As Decimal = dtCollect.Compute("sum(JGridAmt)", ""), dChange As Decimal = Math.Round(dCollect - dBillAmt, 2)
 
         Dim oPos As New POSOperate
@@ -56,7 +56,7 @@ Public Class PosHostForm
 
         '当日报表: 零售统计, 交班清款, 营业员日报, 收款统计
         Dim sDay As String = CDate(rBill("JBillDate")).ToString("yyyy-MM-dd"), sNext As String = CDate(rBill("JBillDate")).AddDays(1).ToString("yyyy-MM-dd")
-        Dim sOfDay As String = " from TPosBill b join tposcollectgrid c on c.JBillID = b.JID join TPosSettlement s on s.JID = c.JSettlementID where b.JBillDate >= '" & sDay & "' and b.JBillDate < '" & sNext & "'"
+        Dim sOfDay As String = " from TPosBill b join (select * from tposcollectgrid union all select * from tposcollectgridhist) c on c.JBillID = b.JID join TPosSettlement s on s.JID = c.JSettlementID where b.JBillDate >= '" & sDay & "' and b.JBillDate < '" & sNext & "'"
         oPos.PPrintSaleReport(cd.PRunSelectCmd("select t.JGoodsCode, t.JGoodsName, t.JUnit, t.JModel, t.JBarCode, count(*) as JLines, sum(g.JGridQty) as JGridQty, avg(g.JGridPrice) as JGridPrice," &
             " sum(g.JPointSalePrice * g.JGridQty) as JPreAmt, sum(g.JPointSalePrice * g.JGridQty - g.JGridAmt) as JDiscAmt, sum(g.JGridAmt) as JGridAmt from TPosGrid g join TGoods t on t.JID = g.JGoodsID" &
             " join TPosBill b on b.JID = g.JBillID where b.JBillDate >= '" & sDay & "' and b.JBillDate < '" & sNext & "' group by t.JGoodsCode, t.JGoodsName, t.JUnit, t.JModel, t.JBarCode").Tables(0), "日期:" & sDay)
