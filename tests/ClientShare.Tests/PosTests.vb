@@ -62,6 +62,16 @@ Public Class PosTests
         '逐行打印: 表头 + 每行 + 表尾 = 整单
         Dim sRows = String.Join("", dtGrid.Rows.Cast(Of DataRow).Select(Function(r) o.PSetPrintTextByBody(r, dtBill)))
         Assert.AreEqual(s, o.PSetPrintTextByHeader(dtBill, "150100001", "") & sRows & o.PSetPrintTextByFooter(dtGrid, dtBill, dtCollect, 20D))
+        '本地基础数据文件 (ClientPara.bUseAccessFile) 给出同样的名称
+        Dim sFile = New AccessOperate().sFileName
+        ClientPara.oPosDataDS.WriteXml(sFile, XmlWriteMode.WriteSchema)
+        Dim oDS = ClientPara.oPosDataDS
+        ClientPara.bUseAccessFile = True : ClientPara.oPosDataDS = Nothing
+        Try
+            Assert.AreEqual(s, o.PSetPrintTextByCustom(dtGrid, dtBill, dtCollect, "150100001", 20D, "", 2.6D))
+        Finally
+            ClientPara.bUseAccessFile = False : ClientPara.oPosDataDS = oDS : IO.File.Delete(sFile)
+        End Try
         '小票宽度截断表体行
         ClientPara.iCustomPrnTxtLen1 = 32
         StringAssert.Contains(vbCrLf & "矿泉水          2       2.00    4.0" & vbCrLf & "可乐            3       2.80    8." & vbCrLf, o.PSetPrintTextByCustom(dtGrid, dtBill, dtCollect, "150100001", 20D, "", 2.6D))
