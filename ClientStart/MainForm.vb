@@ -26,6 +26,11 @@ Public Class MainForm
         ' 14 打印
         ' 15 POS
         ' 16 消息与邮件
+        PAddJob("G1 消息", Function()
+                               MsgExchangeForm.getMyInstance().PLoad()
+                               Return MsgExchangeForm.getMyInstance()
+                           End Function)
+        PAddJob("G2 群发邮件", Function() New GroupMailForm())
         ' 17 辅助类
         For Each oJob In oJobs
             lstJobs.Items.Add(oJob.Key)

@@ -50,6 +50,11 @@ Public Class MsgExchangeForm
         End Select
     End Function
 
+    'Esc：关闭窗口。窗体只有一个（getMyInstance），关闭时隐藏，下次显示时消息仍在
+    Public Sub btnPClose_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.Hide()
+    End Sub
+
     Public Sub PMyInvokeMethod(ByVal iKeyType As Integer)
         Select Case iKeyType
             Case KT.S
@@ -121,8 +126,8 @@ Public Class MsgExchangeForm
         ' JID 0 is the all-users entry: one row is queued per row of the user list.
         If iUserID = 0 Then
             For Each Row As DataRow In oUserDS.Tables(0).Rows
-                '排除自己
-                If Not (Row("JID") = 0) Then
+                '排除“全部”与“群发”
+                If Row("JID") > 0 Then
 
                     objRow = objSystemLogic.PInsertRows(objDataSet)
                     objSystemLogic.PClearRows(objRow, iFunctionID)
