@@ -18,8 +18,8 @@ Public Class GroupMail
         End If
     End Sub
     ''' <summary>
-    ''' Returns 1 when no send failed (including an empty client list), -1 when every client failed,
-    ''' and 2 when only some failed.
+    ''' Returns 1 when no send failed (including an empty client list), -1 when every client failed
+    ''' or the sender row can't be used, and 2 when only some failed.
     ''' </summary>
     Public Function PSendEmail(ByVal sSubjectText As String, ByVal sBodyText As String, ByVal sAttachText As String, _
                               ByVal oSenderDataRow As DataRow, ByVal oClientDataset As DataSet) As Integer
@@ -33,6 +33,7 @@ Public Class GroupMail
         oDSClientInfo = oClientDataset
         If PSetSenderInfo(oDRSenderInfo) = False Then
             objmsg.PMsgIDFromXml(60223)
+            iReturn = -1
         Else
             PSetEmailInfo()
             PSetAttachmentInfo(sAttachment)
