@@ -28,6 +28,11 @@ Public Class MainForm
         ' 15 POS
         PAddJob("F1-F3 POS 小票、钱箱、客显、报表 (最近一张销售单)", Function() New PosHostForm())
         ' 16 消息与邮件
+        PAddJob("G1 消息", Function()
+                               MsgExchangeForm.getMyInstance().PLoad()
+                               Return MsgExchangeForm.getMyInstance()
+                           End Function)
+        PAddJob("G2 群发邮件", Function() New GroupMailForm())
         ' 17 辅助类
         For Each oJob In oJobs
             lstJobs.Items.Add(oJob.Key)
