@@ -19,6 +19,8 @@ Public Class MainForm
         ' 8 浏览窗体
         ' 8 科目、提醒、日志
         ' 9 货品
+        PAddJob("A8 货品浏览与选择 (30600)", Function() New GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1})
+        PAddJob("A9 货品查询：价格、图片、库存 (30601)", Function() New GoodsInfo())
         ' 10 选择框
         ' 11 查询条件
         ' 12 批量操作

@@ -40,3 +40,6 @@ CREATE OR REPLACE VIEW VGoodsStockQty AS SELECT g.*, s.JID AS JStockID,
 -- a goods item's units: its own (rate 1) and its further units
 CREATE OR REPLACE VIEW VGoodsMultiUnit AS SELECT JID AS JGoodsID, JUnit, 1 AS JTransRate FROM TGoods
   UNION ALL SELECT JGoodsID, JUnit, JTransRate FROM TMultiUnit;
+-- the captions the customer gave fields (GoodsBrowseForm reads the table whole and wants a row)
+INSERT INTO TCustomFieldsName (JFieldName, JCustomName) SELECT 'JPointSalePrice', '零售价' FROM DUAL
+  WHERE NOT EXISTS (SELECT 1 FROM TCustomFieldsName WHERE JFieldName = 'JPointSalePrice');

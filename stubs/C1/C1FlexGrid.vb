@@ -669,6 +669,14 @@ Namespace C1.Win.C1FlexGrid
             End Get
         End Property
 
+        ''' <summary>A double-click may close the grid's form (a pick); Mono's grid then looks the point up on the disposed grid.</summary>
+        Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
+            Try
+                MyBase.OnDoubleClick(e)
+            Catch ex As ObjectDisposedException When IsDisposed
+            End Try
+        End Sub
+
         Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
             oMouse = e.Location
             MyBase.OnMouseMove(e)

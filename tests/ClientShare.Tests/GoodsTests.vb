@@ -1,0 +1,101 @@
+Imports NUnit.Framework
+Imports System.Reflection
+Imports ClientDataManage
+
+''' <summary>The goods forms: GoodsBrowseForm (list, filter, pick) and GoodsInfo (look-up, stock).</summary>
+<TestFixture>
+Public Class GoodsTests
+    Private cd As ClientData
+
+    <OneTimeSetUp>
+    Public Sub Connect()
+        cd = New ClientData
+        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+        ClientShare.UISupportForm.objClientData = cd
+        For Each s In {"delete from TGoods where JGoodsCode like 'GT%'", "delete from TBasicSort where JID in (971,972,973)",
+            "insert into TBasicSort (JID,JClassCode,JClassName,JParentID,JFunctionID) values (971,'T1','食品',0,30600),(972,'T11','饼干',971,30600),(973,'T2','饮料',0,30600)",
+            "insert into TGoods (JID,JGoodsCode,JGoodsName,JModel,JBarCode,JClassID,JSalePrice) values (971,'GT01','苏打饼干','200g','6901',972,5),(972,'GT02','可乐','330ml','6902',973,3),(973,'GT03','梳打饼','100g','6903',972,4)",
+            "insert into TGoods (JID,JGoodsCode,JGoodsName,JMainProductsMark) values (974,'GT04','上门安装',10)",
+            "delete from TStockIOGrid where JBillID=971", "delete from TStockIOBill where JID=971",
+            "insert into TStockIOBill (JID,JBillType,JStockID,JBillDate,JChkrID) values (971,1101,1,'2026-01-02',1)",
+            "insert into TStockIOGrid (JBillID,JGoodsID,JGridQty) values (971,973,12)"}
+            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
+        Next
+    End Sub
+
+    Private Shared Sub Run(ByVal o As Object, ByVal sName As String, ParamArray a() As Object)
+        o.GetType.GetMethod(sName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(o, If(a.Length = 0, {Nothing, EventArgs.Empty}, a))
+    End Sub
+
+    Private Shared Function C(ByVal f As Form, ByVal sName As String) As Object
+        Return f.Controls.Find(sName, True)(0)
+    End Function
+
+    ''' <summary>Runs a on the next modal window while it is shown.</summary>
+    Private Shared Sub OnModal(ByVal a As Action(Of Form))
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal)
+                               If d IsNot Nothing Then t.Stop() : a(d)
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function Codes(ByVal f As ClientShare.GoodsBrowseForm) As String
+        Return String.Join(",", f.listDataset.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("JGoodsCode")).Where(Function(s) s.StartsWith("GT")))
+    End Function
+
+    <Test>
+    Public Sub BrowseFiltersAndPicks()
+        Using f As New ClientShare.GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1}
+            f.Show()
+            Assert.AreEqual("GT01,GT02,GT03,GT04", Codes(f))
+            CType(C(f, "cmbJMainProductsMark"), ComboBox).SelectedIndex = 2
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual("GT04", Codes(f))
+            CType(C(f, "cmbJMainProductsMark"), ComboBox).SelectedIndex = 0
+            C(f, "txtJGoodsName").Text = "饼"
+            C(f, "txtJModel").Text = "100"
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual("GT03", Codes(f))
+            C(f, "txtJBarCode").Text = "6902"
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual("GT02", Codes(f))
+            OnModal(Sub(d)
+                        Dim t As TreeView = C(d, "trvbasicsort")
+                        t.SelectedNode = t.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(x) x.Text.StartsWith("[T1]"))
+                        Run(d, "trvbasicsort_DoubleClick")
+                    End Sub)
+            Run(f, "btnJClassID_Click")
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual("GT01,GT03", Codes(f))
+            Dim g As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoodsBrowse")
+            g.Row = g.Rows.Fixed
+            Run(f, "flgGoodsBrowse_DoubleClick")
+            Assert.AreEqual("苏打饼干", f.oReturnRow("JGoodsName"))
+            Assert.IsFalse(f.Visible)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub InfoFindsGoodsAndShowsTheirStock()
+        Using f As New ClientShare.GoodsInfo
+            f.Show()
+            Dim t As TextBox = C(f, "txtGoodsCode"), g As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoodsSelected")
+            Run(f, "btnSeek_Click")
+            t.Text = "GT-none"
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual(0, f.listDataset.Tables(0).Rows.Count)
+            t.Text = "饼"
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual(2, f.listDataset.Tables(0).Rows.Count)
+            Assert.AreEqual(1, g.Rows.Count)
+            t.Text = "梳打"
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual(2, g.Rows.Count)
+            g.Row = 1
+            Assert.AreEqual(12, CDec(C(f, "txtJStockQty").Text))
+        End Using
+    End Sub
+
+End Class
