@@ -538,6 +538,13 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Protected Overrides Sub OnDataBindingComplete(ByVal e As DataGridViewBindingCompleteEventArgs)
+            ' Mono makes no column for an array field (a photo's bytes); the grid has one, hidden.
+            Dim oTable As DataTable = If(TypeOf DataSource Is DataSet AndAlso CType(DataSource, DataSet).Tables.Contains(DataMember), CType(DataSource, DataSet).Tables(DataMember), TryCast(DataSource, DataTable))
+            If oTable IsNot Nothing Then
+                For Each c As DataColumn In oTable.Columns
+                    If Not Columns.Contains(c.ColumnName) Then Columns.Add(New DataGridViewTextBoxColumn With {.Name = c.ColumnName, .DataPropertyName = c.ColumnName, .Visible = False})
+                Next
+            End If
             PApplyColumns()
             MyBase.OnDataBindingComplete(e)
         End Sub

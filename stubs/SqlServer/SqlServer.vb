@@ -1,6 +1,6 @@
 ' Stands in for SQL Server, which can't be had here: MariaDB (through MySqlConnector) runs each
 ' statement after the T-SQL forms the project's SQL sends are rewritten: exec/bare procedure calls
-' with @name= arguments, isnull, getdate, select top n, alias = expr and @v = expr in a select list,
+' with @name= arguments, isnull, getdate, len, select top n, alias = expr and @v = expr in a select list,
 ' convert(char/varchar(n), x[, 102]), + joining strings, [names], "> =", the declare/set/select
 ' batch and if exists(...) ... else ....  Nothing more is translated.
 Imports MySqlConnector
@@ -199,6 +199,7 @@ Public Class SqlServerConnection
             If t(k).StartsWith("[") Then t(k) = "`" & t(k).Trim("["c, "]"c) & "`"
             If w = "isnull" AndAlso PWordAt(t, PNext(t, k + 1)) = "(" Then t(k) = "ifnull"
             If w = "getdate" Then t(k) = "now"
+            If w = "len" AndAlso PWordAt(t, PNext(t, k + 1)) = "(" Then t(k) = "char_length"
             If (w = ">" OrElse w = "<" OrElse w = "!") AndAlso k + 2 < t.Count AndAlso t(k + 1).Trim = "" AndAlso (t(k + 2) = "=" OrElse (w = "<" AndAlso t(k + 2) = ">")) Then
                 t(k) &= t(k + 2) : t(k + 1) = "" : t(k + 2) = ""
             End If

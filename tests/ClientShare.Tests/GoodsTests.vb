@@ -23,16 +23,16 @@ Public Class GoodsTests
         Next
     End Sub
 
-    Private Shared Sub Run(ByVal o As Object, ByVal sName As String, ParamArray a() As Object)
+    Friend Shared Sub Run(ByVal o As Object, ByVal sName As String, ParamArray a() As Object)
         o.GetType.GetMethod(sName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(o, If(a.Length = 0, {Nothing, EventArgs.Empty}, a))
     End Sub
 
-    Private Shared Function C(ByVal f As Form, ByVal sName As String) As Object
+    Friend Shared Function C(ByVal f As Form, ByVal sName As String) As Object
         Return f.Controls.Find(sName, True)(0)
     End Function
 
     ''' <summary>Runs a on the next modal window while it is shown.</summary>
-    Private Shared Sub OnModal(ByVal a As Action(Of Form))
+    Friend Shared Sub OnModal(ByVal a As Action(Of Form))
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal)

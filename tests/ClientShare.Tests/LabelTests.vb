@@ -1,0 +1,63 @@
+Imports NUnit.Framework
+Imports System.Drawing.Printing
+Imports ClientDataManage
+Imports ClientShare.Tests.GoodsTests
+
+''' <summary>Label printing: TagPrint through the FastReport stand-in, and the label printers' settings and output.</summary>
+<TestFixture>
+Public Class LabelTests
+    Private cd As ClientData
+
+    <OneTimeSetUp>
+    Public Sub Connect()
+        cd = New ClientData
+        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+        ClientShare.UISupportForm.objClientData = cd
+        For Each s In {"delete from TGoods where JGoodsCode like 'GL%'", "delete from TGoodsPrice where JGoodsID in (981,982)", "delete from TMultiUnit where JGoodsID=981",
+            "insert into TGoods (JID,JGoodsCode,JGoodsName,JBarCode,JPointSalePrice) values (981,'GL01','标签饼干','6911',5),(982,'GL02','标签可乐','',3)",
+            "insert into TGoodsPrice (JDeptID,JGoodsID,JPointSalePrice) values (1,981,4.5)", "insert into TMultiUnit (JGoodsID,JUnit,JBarCode,JPointSalePrice) values (981,'箱','16911',50)"}
+            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
+        Next
+    End Sub
+
+    <Test>
+    Public Sub TagPrintShowsALabelPerQuantityAndCopyAtTheChosenPrice()
+        Using f As New ClientShare.TagPrint
+            f.Show()
+            Assert.AreEqual(CStr(UInt32.MaxValue - Math.Abs("6911".GetHashCode())), cd.PRunSelectCmd("select JHashCode from TGoods where JID=981", True).Tables(0).Rows(0)(0))
+            Assert.AreEqual(CStr(UInt32.MaxValue - Math.Abs("16911".GetHashCode())), cd.PRunSelectCmd("select JHashCode from TMultiUnit where JGoodsID=981", True).Tables(0).Rows(0)(0))
+            Dim o As New ModalAnswer
+            C(f, "txtLoadPath").Text = "/nonexistent/LabelStyle2.frx"
+            Run(f, "btnPrint_Click")
+            StringAssert.Contains("模板文件不存在", o.sText)
+            CType(C(f, "cmbPriceType"), ComboBox).SelectedValue = 1
+            C(f, "txtJGoodsName").Text = "标签"
+            Run(f, "btnSeek_Click")
+            Dim g1 As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoods1"), g2 As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoods2")
+            Assert.AreEqual(3, f.listDataset.Tables(0).Rows.Count)
+            g1.Row = 3
+            Run(f, "btnAddRow_Click")
+            Assert.AreEqual(1, g2.Rows.Count - 1)
+            Assert.AreEqual("标签可乐", g2(1, "JGoodsName"))
+            Run(f, "btnAddAll_Click")
+            CType(C(f, "nudGoodsCount"), NumericUpDown).Value = 2
+            g2(1, "JPrintQty") = "1"
+            CType(C(f, "nudCount"), NumericUpDown).Value = 2
+            C(f, "txtLoadPath").Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LabelStyle2.frx")
+            Dim sLabels As String = ""
+            OnModal(Sub(d)
+                        Dim doc As PrintDocument = d.Controls.OfType(Of PrintPreviewControl).First.Document
+                        doc.PrintController = New PreviewPrintController
+                        doc.Print()
+                        For Each kv In doc.GetType.GetField("oLabels", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(doc)
+                            sLabels &= kv.Value("JGoodsCode") & "=" & CDbl(kv.Value("JPointSalePrice")) & " "
+                        Next
+                        d.Close()
+                    End Sub)
+            Run(f, "btnPrint_Click")
+            Assert.AreEqual("GL02=3 GL01=4.5 GL01=4.5 GL01=50 GL01=50 GL02=3 GL01=4.5 GL01=4.5 GL01=50 GL01=50 ", sLabels)
+            Assert.AreEqual(3, g2.Rows.Count - 1)
+        End Using
+    End Sub
+
+End Class
