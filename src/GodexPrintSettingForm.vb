@@ -140,6 +140,8 @@ Public Class GodexPrintSettingForm
         ' Nothing is saved until a row has been loaded. Only the current model's row is changed,
         ' but the whole data set with all its rows is written back.
         If Me.oDataRow Is Nothing Then Return
+        ' Mono's NumericUpDown keeps its old Value when PReadXml sets its Text: take the text shown.
+        For Each nud As NumericUpDown In {nudX, nudY, nudHeight, nudWidth, nudLevelCount, nudLabelSpace, nudLevelSpace, nudCopy, nudFontHeight, nudFontBetween, nudBarcodeHeight} : nud.Value = Val(nud.Text) : Next
         oDataRow("JX") = nudX.Value
         oDataRow("JY") = nudY.Value
 

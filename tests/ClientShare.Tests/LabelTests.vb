@@ -60,4 +60,44 @@ Public Class LabelTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub PrinterSettingsRoundTripAndArgoxRecordsEachLabel()
+        Dim sXml As String = IO.Path.Combine(Application.StartupPath, "GodexPrintSetting.xml"), sLog As String = IO.Path.GetTempFileName
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GodexPrintSetting.xml"), sXml, True)
+        Environment.SetEnvironmentVariable("CS_DEVICE_LOG", sLog)
+        Dim ds As New DataSet, dt As DataTable = ds.Tables.Add("TGoods")
+        For Each s In {"JGoodsName", "JPointSalePrice", "JBarCode", "JAuxQty"} : dt.Columns.Add(s) : Next
+        Try
+            Using f As New ClientShare.GodexPrintSettingForm With {.oGoodsDS = ds}
+                f.Show()
+                Dim o As New ModalAnswer
+                Run(f, "btnPrint_Click")
+                StringAssert.Contains("没有要打印的数据", o.sText)
+                CType(C(f, "cmbchooseprint"), ComboBox).SelectedIndex = 2
+                CType(C(f, "nudX"), NumericUpDown).Value = 5
+                CType(C(f, "nudCopy"), NumericUpDown).Value = 1
+                o = New ModalAnswer
+                Run(f, "btnSave_Click")
+                StringAssert.Contains("保存成功", o.sText)
+            End Using
+            dt.Rows.Add("标签饼干", "4.5", "6901234567892", 3)
+            Using f As New ClientShare.GodexPrintSettingForm With {.oGoodsDS = ds}
+                f.Show()
+                CType(C(f, "cmbchooseprint"), ComboBox).SelectedIndex = 2
+                Assert.AreEqual("5", C(f, "nudX").Text)
+                Run(f, "btnPrint_Click")
+            End Using
+            Dim sRec As String = IO.File.ReadAllText(sLog)
+            ' 3 labels, each printed twice (one extra copy), two to a row: 3 rows, each label with name, price and bar code
+            StringAssert.Contains("A_Set_LabelVer(400)", sRec)
+            StringAssert.Contains("A_Print_Out(1, 1, 3, 1)", sRec)
+            Assert.AreEqual(2, Text.RegularExpressions.Regex.Matches(sRec, "A_Prn_Barcode\(\d+, \d+, 1, 'E', .*""6901234567892""").Count)
+            Assert.AreEqual(2, Text.RegularExpressions.Regex.Matches(sRec, "标签饼干").Count)
+            Assert.AreEqual(2, Text.RegularExpressions.Regex.Matches(sRec, "单价:￥4.5").Count)
+        Finally
+            Environment.SetEnvironmentVariable("CS_DEVICE_LOG", Nothing)
+            IO.File.Delete(sLog)
+        End Try
+    End Sub
+
 End Class
