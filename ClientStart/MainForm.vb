@@ -25,6 +25,12 @@ Public Class MainForm
         ' 11 查询条件
         ' 12 批量操作
         ' 13 标签打印
+        PAddJob("E1 标签打印（货品）", Function() New TagPrint())
+        PAddJob("E1 标签打印（单据：最近一张出入库单）", Function() New TagPrint With {.iFunctionID = 1101, .objDataSet2 = UISupportForm.objClientData.PRunSelectCmd(
+            "select g.JID,g.JGoodsCode,g.JGoodsName,g.JBarCode,g.JModel,g.JUnit,g.JPointSalePrice,d.JGridQty from TStockIOGrid d join TGoods g on g.JID=d.JGoodsID " &
+            "where d.JBillID=(select max(JID) from TStockIOBill)", True)})
+        PAddJob("E2 条码打印机设置与打印（货品）", Function() New GodexPrintSettingForm With {.iMyVerID = SystemShare.SystemPara.iVerID,
+            .oGoodsDS = UISupportForm.objClientData.PRunSelectCmd("select JGoodsName,JPointSalePrice,JBarCode,1 as JAuxQty from TGoods where JBarCode<>''", True)})
         ' 14 打印
         ' 15 POS
         ' 16 消息与邮件
