@@ -82,11 +82,12 @@ Public Class GoodsTests
         Using f As New ClientShare.GoodsInfo
             f.Show()
             Dim t As TextBox = C(f, "txtGoodsCode"), g As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoodsSelected")
-            Run(f, "btnSeek_Click")
-            t.Text = "GT-none"
-            Run(f, "btnSeek_Click")
-            Assert.AreEqual(0, f.listDataset.Tables(0).Rows.Count)
-            t.Text = "饼"
+            For Each sFind In {"", "GT-none"}
+                t.Text = sFind
+                Run(f, "btnSeek_Click")
+                Assert.AreEqual(0, f.listDataset.Tables(0).Rows.Count)
+            Next
+            t.Text = "打饼"
             Run(f, "btnSeek_Click")
             Assert.AreEqual(2, f.listDataset.Tables(0).Rows.Count)
             Assert.AreEqual(1, g.Rows.Count)
