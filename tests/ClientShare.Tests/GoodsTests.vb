@@ -35,7 +35,7 @@ Public Class GoodsTests
     Friend Shared Sub OnModal(ByVal a As Action(Of Form))
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal)
+                               Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
                                If d IsNot Nothing Then t.Stop() : a(d)
                            End Sub
         t.Start()
@@ -75,6 +75,45 @@ Public Class GoodsTests
             Assert.AreEqual("苏打饼干", f.oReturnRow("JGoodsName"))
             Assert.IsFalse(f.Visible)
         End Using
+    End Sub
+
+    <Test>
+    Public Sub GarmentBarCodesImportFromExcel()
+        For Each s In {"delete from TGoodsAuxAtt where JID in (971,972)", "delete from TAuxRelationManual where JGoodsID=971",
+            "insert into TGoodsAuxAtt (JID,JFunctionID,JClassCode,JClassName) values (971,30020,'P1','单片'),(972,30040,'H1','花A')"}
+            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
+        Next
+        Dim sFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "goods_dress.xlsx"), sNs As String = "xmlns=""http://schemas.openxmlformats.org/"
+        Dim sRows As String = String.Concat({"JGoodsCode,JAuxAttCode1,JAuxAttCode2,JAuxCode", "GT01,P1,H1,GT01P1H1", "GTXX,P1,H1,X1"}.Select(Function(r) "<row>" & String.Concat(r.Split(","c).Select(Function(v) "<c t=""inlineStr""><is><t>" & v & "</t></is></c>")) & "</row>"))
+        Using oZip As New IO.Compression.ZipArchive(IO.File.Create(sFile), IO.Compression.ZipArchiveMode.Create)
+            For Each a In {({"xl/workbook.xml", "<workbook " & sNs & "spreadsheetml/2006/main"" xmlns:r=""http://schemas.openxmlformats.org/officeDocument/2006/relationships""><sheets><sheet name=""S"" sheetId=""1"" r:id=""rId1""/></sheets></workbook>"}),
+                           ({"xl/_rels/workbook.xml.rels", "<Relationships " & sNs & "package/2006/relationships""><Relationship Id=""rId1"" Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/worksheet"" Target=""worksheets/sheet1.xml""/></Relationships>"}),
+                           ({"xl/worksheets/sheet1.xml", "<worksheet " & sNs & "spreadsheetml/2006/main""><sheetData>" & sRows & "</sheetData></worksheet>"})}
+                Using w As New IO.StreamWriter(oZip.CreateEntry(a(0)).Open)
+                    w.Write(a(1))
+                End Using
+            Next
+        End Using
+        Dim sMsg As String = ""
+        Using f As New ClientShare.GoodsBrowseForm With {.iFunctionID = 30600}
+            f.Show()
+            OnModal(Sub(d)
+                        Dim P = Function(n As String) d.GetType.GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(d)
+                        P("txtFile").Text = sFile
+                        P("cmbSheet").Items.Add("S")
+                        P("cmbSheet").SelectedIndex = 0
+                        Run(d, "btnRead_Click")
+                        OnModal(Sub(m)
+                                    sMsg = String.Join("|", m.Controls.Cast(Of Control).Select(Function(x) x.Text))
+                                    m.DialogResult = DialogResult.OK
+                                End Sub)
+                        Run(d, "btnPOK_Click")
+                    End Sub)
+            Run(f, "mnuImportDressCode_Click")
+        End Using
+        IO.File.Delete(sFile)
+        StringAssert.Contains("GTXX", sMsg)
+        Assert.AreEqual("GT01P1H1 971 972 3", cd.PRunSelectCmd("select concat(a.JAuxCode,' ',a.JAuxAttID1,' ',a.JAuxAttID2,' ',g.JUseAuxID) from TAuxRelationManual a join TGoods g on g.JID=a.JGoodsID where a.JGoodsID=971", True).Tables(0).Rows(0)(0))
     End Sub
 
     <Test>
