@@ -43,3 +43,12 @@ CREATE OR REPLACE VIEW VGoodsMultiUnit AS SELECT JID AS JGoodsID, JUnit, 1 AS JT
 -- the captions the customer gave fields (GoodsBrowseForm reads the table whole and wants a row)
 INSERT INTO TCustomFieldsName (JFieldName, JCustomName) SELECT 'JPointSalePrice', '零售价' FROM DUAL
   WHERE NOT EXISTS (SELECT 1 FROM TCustomFieldsName WHERE JFieldName = 'JPointSalePrice');
+-- the goods list's columns (GoodsBrowseForm, function 30600): field, caption, width
+CREATE TABLE IF NOT EXISTS TBodyCol (JID int AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE TBodyCol ADD COLUMN IF NOT EXISTS JFunctionID int NOT NULL DEFAULT 0, ADD COLUMN IF NOT EXISTS JFieldName varchar(50) NOT NULL DEFAULT '',
+  ADD COLUMN IF NOT EXISTS JSystemName varchar(50) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JColumnWidth int NOT NULL DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS JIsPrint bit NOT NULL DEFAULT 1;
+INSERT INTO TBodyCol (JFunctionID, JFieldName, JSystemName, JColumnWidth) SELECT 30600, f, n, w FROM (SELECT 'JGoodsCode' f, '编码' n, 80 w
+  UNION ALL SELECT 'JGoodsName', '名称', 120 UNION ALL SELECT 'JModel', '规格', 80 UNION ALL SELECT 'JBarCode', '条形码', 110
+  UNION ALL SELECT 'JUnit', '单位', 50 UNION ALL SELECT 'JClassName', '分类', 80 UNION ALL SELECT 'JSalePrice', '售价', 70) c
+  WHERE NOT EXISTS (SELECT 1 FROM TBodyCol WHERE JFunctionID = 30600);
