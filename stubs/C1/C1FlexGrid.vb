@@ -441,7 +441,7 @@ Namespace C1.Win.C1FlexGrid
             AllowUserToDeleteRows = False
             AllowUserToResizeRows = False
             RowHeadersWidth = 23
-            RowTemplate.Height = 18
+            RowTemplate.Height = 22     ' Mono draws no text that a lower row cannot hold in full (Chinese glyphs are taller)
             BackgroundColor = SystemColors.Window
         End Sub
 
