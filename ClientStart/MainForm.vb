@@ -20,10 +20,18 @@ Public Class MainForm
         ' 8 浏览窗体
         ' 8 科目、提醒、日志
         ' 9 货品
+        PAddJob("A8 货品浏览与选择 (30600)", Function() New GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1})
+        PAddJob("A9 货品查询：价格、图片、库存 (30601)", Function() New GoodsInfo())
         ' 10 选择框
         ' 11 查询条件
         ' 12 批量操作
         ' 13 标签打印
+        PAddJob("E1 标签打印（货品）", Function() New TagPrint())
+        PAddJob("E1 标签打印（单据：最近一张出入库单）", Function() New TagPrint With {.iFunctionID = 1101, .objDataSet2 = UISupportForm.objClientData.PRunSelectCmd(
+            "select g.JID,g.JGoodsCode,g.JGoodsName,g.JBarCode,g.JModel,g.JUnit,g.JPointSalePrice,d.JGridQty from TStockIOGrid d join TGoods g on g.JID=d.JGoodsID " &
+            "where d.JBillID=(select max(JID) from TStockIOBill)", True)})
+        PAddJob("E2 条码打印机设置与打印（货品）", Function() New GodexPrintSettingForm With {.iMyVerID = SystemShare.SystemPara.iVerID,
+            .oGoodsDS = UISupportForm.objClientData.PRunSelectCmd("select JGoodsName,JPointSalePrice,JBarCode,1 as JAuxQty from TGoods where JBarCode<>''", True)})
         ' 14 打印
         ' 15 POS
         PAddJob("F1-F3 POS 小票、钱箱、客显、报表 (最近一张销售单)", Function() New PosHostForm())

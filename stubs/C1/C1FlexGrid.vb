@@ -441,7 +441,7 @@ Namespace C1.Win.C1FlexGrid
             AllowUserToDeleteRows = False
             AllowUserToResizeRows = False
             RowHeadersWidth = 23
-            RowTemplate.Height = 18
+            RowTemplate.Height = 22     ' Mono draws no text that a lower row cannot hold in full (Chinese glyphs are taller)
             BackgroundColor = SystemColors.Window
         End Sub
 
@@ -538,6 +538,13 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Protected Overrides Sub OnDataBindingComplete(ByVal e As DataGridViewBindingCompleteEventArgs)
+            ' Mono makes no column for an array field (a photo's bytes); the grid has one, hidden.
+            Dim oTable As DataTable = If(TypeOf DataSource Is DataSet AndAlso CType(DataSource, DataSet).Tables.Contains(DataMember), CType(DataSource, DataSet).Tables(DataMember), TryCast(DataSource, DataTable))
+            If oTable IsNot Nothing Then
+                For Each c As DataColumn In oTable.Columns
+                    If Not Columns.Contains(c.ColumnName) Then Columns.Add(New DataGridViewTextBoxColumn With {.Name = c.ColumnName, .DataPropertyName = c.ColumnName, .Visible = False})
+                Next
+            End If
             PApplyColumns()
             MyBase.OnDataBindingComplete(e)
         End Sub
@@ -668,6 +675,14 @@ Namespace C1.Win.C1FlexGrid
                 Return If(h.Type = DataGridViewHitTestType.None, -1, FlexCol(h.ColumnIndex))
             End Get
         End Property
+
+        ''' <summary>A double-click may close the grid's form (a pick); Mono's grid then looks the point up on the disposed grid.</summary>
+        Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
+            Try
+                MyBase.OnDoubleClick(e)
+            Catch ex As ObjectDisposedException When IsDisposed
+            End Try
+        End Sub
 
         Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
             oMouse = e.Location

@@ -1,0 +1,141 @@
+Imports NUnit.Framework
+Imports System.Reflection
+Imports ClientDataManage
+
+''' <summary>The goods forms: GoodsBrowseForm (list, filter, pick) and GoodsInfo (look-up, stock).</summary>
+<TestFixture>
+Public Class GoodsTests
+    Private cd As ClientData
+
+    <OneTimeSetUp>
+    Public Sub Connect()
+        cd = New ClientData
+        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+        ClientShare.UISupportForm.objClientData = cd
+        For Each s In {"delete from TGoods where JGoodsCode like 'GT%'", "delete from TBasicSort where JID in (971,972,973)",
+            "insert into TBasicSort (JID,JClassCode,JClassName,JParentID,JFunctionID) values (971,'T1','食品',0,30600),(972,'T11','饼干',971,30600),(973,'T2','饮料',0,30600)",
+            "insert into TGoods (JID,JGoodsCode,JGoodsName,JModel,JBarCode,JClassID,JSalePrice) values (971,'GT01','苏打饼干','200g','6901',972,5),(972,'GT02','可乐','330ml','6902',973,3),(973,'GT03','梳打饼','100g','6903',972,4)",
+            "insert into TGoods (JID,JGoodsCode,JGoodsName,JMainProductsMark) values (974,'GT04','上门安装',10)",
+            "delete from TStockIOGrid where JBillID=971", "delete from TStockIOBill where JID=971",
+            "insert into TStockIOBill (JID,JBillType,JStockID,JBillDate,JChkrID) values (971,1101,1,'2026-01-02',1)",
+            "insert into TStockIOGrid (JBillID,JGoodsID,JGridQty) values (971,973,12)"}
+            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
+        Next
+    End Sub
+
+    Friend Shared Sub Run(ByVal o As Object, ByVal sName As String, ParamArray a() As Object)
+        o.GetType.GetMethod(sName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(o, If(a.Length = 0, {Nothing, EventArgs.Empty}, a))
+    End Sub
+
+    Friend Shared Function C(ByVal f As Form, ByVal sName As String) As Object
+        Return f.Controls.Find(sName, True)(0)
+    End Function
+
+    ''' <summary>Runs a on the next modal window while it is shown.</summary>
+    Friend Shared Sub OnModal(ByVal a As Action(Of Form))
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                               If d IsNot Nothing Then t.Stop() : a(d)
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function Codes(ByVal f As ClientShare.GoodsBrowseForm) As String
+        Return String.Join(",", f.listDataset.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("JGoodsCode")).Where(Function(s) s.StartsWith("GT")))
+    End Function
+
+    <Test>
+    Public Sub BrowseFiltersAndPicks()
+        Using f As New ClientShare.GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1}
+            f.Show()
+            Assert.AreEqual("GT01,GT02,GT03,GT04", Codes(f))
+            CType(C(f, "cmbJMainProductsMark"), ComboBox).SelectedIndex = 2
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual("GT04", Codes(f))
+            CType(C(f, "cmbJMainProductsMark"), ComboBox).SelectedIndex = 0
+            C(f, "txtJGoodsName").Text = "饼"
+            C(f, "txtJModel").Text = "100"
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual("GT03", Codes(f))
+            C(f, "txtJBarCode").Text = "6902"
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual("GT02", Codes(f))
+            OnModal(Sub(d)
+                        Dim t As TreeView = C(d, "trvbasicsort")
+                        t.SelectedNode = t.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(x) x.Text.StartsWith("[T1]"))
+                        Run(d, "trvbasicsort_DoubleClick")
+                    End Sub)
+            Run(f, "btnJClassID_Click")
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual("GT01,GT03", Codes(f))
+            Dim g As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoodsBrowse")
+            g.Row = g.Rows.Fixed
+            Run(f, "flgGoodsBrowse_DoubleClick")
+            Assert.AreEqual("苏打饼干", f.oReturnRow("JGoodsName"))
+            Assert.IsFalse(f.Visible)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub GarmentBarCodesImportFromExcel()
+        For Each s In {"delete from TGoodsAuxAtt where JID in (971,972)", "delete from TAuxRelationManual where JGoodsID=971",
+            "insert into TGoodsAuxAtt (JID,JFunctionID,JClassCode,JClassName) values (971,30020,'P1','单片'),(972,30040,'H1','花A')"}
+            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
+        Next
+        Dim sFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "goods_dress.xlsx"), sNs As String = "xmlns=""http://schemas.openxmlformats.org/"
+        Dim sRows As String = String.Concat({"JGoodsCode,JAuxAttCode1,JAuxAttCode2,JAuxCode", "GT01,P1,H1,GT01P1H1", "GTXX,P1,H1,X1"}.Select(Function(r) "<row>" & String.Concat(r.Split(","c).Select(Function(v) "<c t=""inlineStr""><is><t>" & v & "</t></is></c>")) & "</row>"))
+        Using oZip As New IO.Compression.ZipArchive(IO.File.Create(sFile), IO.Compression.ZipArchiveMode.Create)
+            For Each a In {({"xl/workbook.xml", "<workbook " & sNs & "spreadsheetml/2006/main"" xmlns:r=""http://schemas.openxmlformats.org/officeDocument/2006/relationships""><sheets><sheet name=""S"" sheetId=""1"" r:id=""rId1""/></sheets></workbook>"}),
+                           ({"xl/_rels/workbook.xml.rels", "<Relationships " & sNs & "package/2006/relationships""><Relationship Id=""rId1"" Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/worksheet"" Target=""worksheets/sheet1.xml""/></Relationships>"}),
+                           ({"xl/worksheets/sheet1.xml", "<worksheet " & sNs & "spreadsheetml/2006/main""><sheetData>" & sRows & "</sheetData></worksheet>"})}
+                Using w As New IO.StreamWriter(oZip.CreateEntry(a(0)).Open)
+                    w.Write(a(1))
+                End Using
+            Next
+        End Using
+        Dim sMsg As String = ""
+        Using f As New ClientShare.GoodsBrowseForm With {.iFunctionID = 30600}
+            f.Show()
+            OnModal(Sub(d)
+                        Dim P = Function(n As String) d.GetType.GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(d)
+                        P("txtFile").Text = sFile
+                        P("cmbSheet").Items.Add("S")
+                        P("cmbSheet").SelectedIndex = 0
+                        Run(d, "btnRead_Click")
+                        OnModal(Sub(m)
+                                    sMsg = String.Join("|", m.Controls.Cast(Of Control).Select(Function(x) x.Text))
+                                    m.DialogResult = DialogResult.OK
+                                End Sub)
+                        Run(d, "btnPOK_Click")
+                    End Sub)
+            Run(f, "mnuImportDressCode_Click")
+        End Using
+        IO.File.Delete(sFile)
+        StringAssert.Contains("GTXX", sMsg)
+        Assert.AreEqual("GT01P1H1 971 972 3", cd.PRunSelectCmd("select concat(a.JAuxCode,' ',a.JAuxAttID1,' ',a.JAuxAttID2,' ',g.JUseAuxID) from TAuxRelationManual a join TGoods g on g.JID=a.JGoodsID where a.JGoodsID=971", True).Tables(0).Rows(0)(0))
+    End Sub
+
+    <Test>
+    Public Sub InfoFindsGoodsAndShowsTheirStock()
+        Using f As New ClientShare.GoodsInfo
+            f.Show()
+            Dim t As TextBox = C(f, "txtGoodsCode"), g As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoodsSelected")
+            For Each sFind In {"", "GT-none"}
+                t.Text = sFind
+                Run(f, "btnSeek_Click")
+                Assert.AreEqual(0, f.listDataset.Tables(0).Rows.Count)
+            Next
+            t.Text = "打饼"
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual(2, f.listDataset.Tables(0).Rows.Count)
+            Assert.AreEqual(1, g.Rows.Count)
+            t.Text = "梳打"
+            Run(f, "btnSeek_Click")
+            Assert.AreEqual(2, g.Rows.Count)
+            g.Row = 1
+            Assert.AreEqual(12, CDec(C(f, "txtJStockQty").Text))
+        End Using
+    End Sub
+
+End Class
