@@ -299,4 +299,111 @@ Partial Public Class PrintPreview
 
 
     End Sub
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' 单据打印: one page of the bill iBillJID, drawn from the fields the caller set in the layout of
+    ''' TopBottom / TBodyLocation / TBodyCol (millimetres times iChangeSize, as the other previews): the
+    ''' header fields (caption plus the field named after JFieldName, JBillCode from sBillCode; rows with
+    ''' JIsMove follow the body), JRows rows of VBillDataView a page, the page subtotal and, on the last
+    ''' page, the total in figures and words. With iPageBoundMethod 1 only the pages of the range print.
+    ''' </summary>
+    Private Sub oPrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles oPrintDocument.PrintPage
+        Dim fFont As New Font("宋体", 10, GraphicsUnit.Point)
+        Dim iCol, iWidth, iSumColumns, iSumWidth As Integer
+        If iCurrentPage = 0 Then
+            PGetBillPrintPara()
+            If iPageBoundMethod = 1 AndAlso iBeginPageNum > 1 Then iCurrentPage = Math.Min(iBeginPageNum, iTotalPages) - 1
+            iRowNumber = iCurrentPage * iJBodyRows
+        End If
+        iCurrentPage += 1
+        dPageQty = 0 : dPageAmt = 0 : dPageClrAmt = 0 : dPageDiscAmt = 0 : dPointSaleStockAmt = 0
+        Dim iRowHeight As Integer = dJBodyRowHeight * iChangeSize
+        Dim ixLocation As Integer = iJxBodyLocation, iyLocation As Integer = iJyBodyLocation
+        '表体列头
+        For Each oColRow As DataRow In oBodyDataSet.Tables(0).Rows
+            iWidth = oColRow("JColumnWidth") * iChangeSize
+            oPrint.PDrawStringCenter(e, oColRow("JCustomName"), fFont, iWidth, iRowHeight, ixLocation, iyLocation, True)
+            ixLocation += iWidth
+        Next
+        Dim iTotalWidth As Integer = ixLocation - iJxBodyLocation
+        '表体行
+        For iRow As Integer = 1 To iJBodyRows
+            If iRowNumber >= VBillDataView.Count AndAlso Not bBodyPrintEmptyRow Then Exit For
+            iyLocation += iRowHeight
+            ixLocation = iJxBodyLocation
+            For iCol = 0 To oBodyDataSet.Tables(0).Rows.Count - 1
+                iWidth = oBodyDataSet.Tables(0).Rows(iCol)("JColumnWidth") * iChangeSize
+                If iRowNumber < VBillDataView.Count Then
+                    PDrawRDecimalLOther(e, iRowNumber, iCol, fFont, iWidth, iRowHeight, ixLocation, iyLocation)
+                Else
+                    oPrint.PDrawStringLeft(e, "", fFont, iWidth, iRowHeight, ixLocation, iyLocation, bIsDrawRectangle)
+                End If
+                ixLocation += iWidth
+            Next
+            iRowNumber += 1
+        Next
+        '本页小计，末页合计
+        iyLocation += iRowHeight
+        iAmtSumRetangleWidth = 0 : iAmtSumColumns = 0
+        PGetSumColumnsAndWidth(iSumColumns, iSumWidth, 0, oBodyDataSet.Tables(0).Rows.Count, iTotalWidth)
+        If iSumWidth = 0 Then iSumWidth = iTotalWidth / 2
+        PPrintAmtRow(e, "本页小计", Format(dPageAmt, sAmtFormat), fFont, iTotalWidth, iSumWidth, iRowHeight, iJxBodyLocation, iyLocation)
+        If iCurrentPage >= iTotalPages Then
+            PPrintAmtRow(e, "合    计", iAmtSumText, fFont, iTotalWidth, iSumWidth, iRowHeight, iJxBodyLocation, iyLocation)
+            oPrint.PDrawStringLeft(e, sUpTotalAmt, fFont, iTotalWidth, iRowHeight, iJxBodyLocation, iyLocation, bIsDrawRectangle)
+            iyLocation += iRowHeight
+        End If
+        '表头表尾
+        PDrawLogo(e, oTopBottomDataSet.Tables(0))
+        For Each oRow As DataRow In oTopBottomDataSet.Tables(0).Rows
+            Dim sFieldName As String = oRow("JFieldName").ToString
+            Dim oField As Reflection.FieldInfo = Me.GetType.GetField("s" & Mid(sFieldName, 2), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
+            Dim sText As String = oRow("JCustomName") & If(oField Is Nothing, "", oField.GetValue(Me))
+            Dim iyTop As Integer = oRow("JyLocation") * iChangeSize
+            If CBool(oRow("JIsMove")) Then iyTop += iyLocation + 4
+            Select Case sFieldName
+                Case "JPreCollectAmt", "JBalanceAmt"
+                    Continue For
+                Case "JPageNum"
+                    sText = oRow("JCustomName") & iCurrentPage & "/" & iTotalPages
+            End Select
+            If oRow("JSystemName") = "商标" OrElse oRow("JSystemName") = "图标" Then Continue For
+            oPrint.PDrawStringLeft(e, sText, If(oRow("JNameNumber") = 0, New Font("宋体", 15, GraphicsUnit.Point), fFont), 0, 0, oRow("JxLocation") * iChangeSize, iyTop)
+        Next
+        PDrawingPreCollectAmt(e)
+
+        Dim iLastPage As Integer = iTotalPages
+        If iPageBoundMethod = 1 Then iLastPage = Math.Min(iEndPageNum, iTotalPages)
+        e.HasMorePages = iCurrentPage < iLastPage
+        '下一次打印从头开始
+        If Not e.HasMorePages Then iCurrentPage = 0
+    End Sub
+
+    ''' <summary>
+    ''' The layout of iBillJID, the custom header names (CCustomSet.xml), the bill's own column changes,
+    ''' the totals and the page count.
+    ''' </summary>
+    Private Sub PGetBillPrintPara()
+        oBodyLocationDataSet = objClientData.PSelect("TBodyLocation", " Where JFunctionID = " & iBillJID, True)
+        oBodyDataSet = objClientData.PSelect("TBodyCol", " where JFunctionID = " & iBillJID & " and JIsPrint=1 order by JNameNumber", True)
+        oTopBottomDataSet = objClientData.PSelect("TopBottom", " Where JFunctionID = " & iBillJID & " and JIsPrint = 1 order by JNameNumber", True)
+        With oBodyLocationDataSet.Tables(0).Rows(0)
+            iJxBodyLocation = .Item("JxBodyLocation") * iChangeSize
+            iJyBodyLocation = .Item("JyBodyLocation") * iChangeSize
+            iJBodyRows = .Item("JRows")
+            dJBodyRowHeight = .Item("JRowHeight")
+            bBodyPrintEmptyRow = .Item("JPrintEmptyRow")
+            bIsDrawRectangle = .Item("JPrintRectangle")
+            If iFormatID = -1 Then iFormatID = .Item("JFormatID")
+        End With
+        PGetCustomSet()
+        PChangeElse()
+        dSubTotalAmt = 0
+        PGetAmt()
+        iTotalPages = Math.Max(1, Math.Ceiling(VBillDataView.Count / iJBodyRows))
+    End Sub
 End Class

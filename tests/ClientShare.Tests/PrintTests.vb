@@ -1,0 +1,227 @@
+Imports NUnit.Framework
+Imports ClientDataManage
+Imports ClientShare
+
+''' <summary>Printing (E3-E8): print and page setup, custom headers, the previews printed to the PDF printer.</summary>
+<TestFixture>
+Public Class PrintTests
+    Private cd As ClientData
+
+    <OneTimeSetUp>
+    Public Sub Connect()
+        cd = New ClientData
+        UISupportForm.objClientData = cd
+        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+    End Sub
+
+    Private Shared Function C(ByVal f As Form, ByVal sName As String) As Control
+        Return f.Controls.Find(sName, True)(0)
+    End Function
+
+    Private Shared Sub Click(ByVal f As Form, ByVal sName As String)
+        CType(C(f, sName), Button).PerformClick()
+    End Sub
+
+    ' prints the document to the PDF printer (CUPS-PDF, files under ~/PDF); the text of each page
+    Private Shared Function Pdf(ByVal d As Printing.PrintDocument) As String()
+        Dim sDir As String = Environment.GetEnvironmentVariable("HOME") & "/PDF"
+        Dim sOld As String() = If(IO.Directory.Exists(sDir), IO.Directory.GetFiles(sDir), {})
+        d.Print()
+        For i As Integer = 1 To 150
+            Threading.Thread.Sleep(200)
+            If Not IO.Directory.Exists(sDir) Then Continue For
+            For Each sFile In IO.Directory.GetFiles(sDir, "*.pdf").Except(sOld)
+                Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & sFile & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim sText As String = p.StandardOutput.ReadToEnd
+                p.WaitForExit()
+                If p.ExitCode = 0 Then
+                    IO.File.Delete(sFile)
+                    Return sText.Split(ChrW(12)).Reverse.Skip(1).Reverse.ToArray
+                End If
+            Next
+        Next
+        Assert.Fail("no PDF")
+        Return Nothing
+    End Function
+
+    <Test>
+    Public Sub PrintSetupPageRange()
+        Dim f As New frmPrintSetup With {.iFuncID = 30770}
+        f.Show()
+        Assert.AreEqual(New Printing.PrinterSettings().PrinterName, f.sPrinterName)
+        C(f, "txtPageNumber").Text = "2-x"
+        Dim m As New ModalAnswer
+        Click(f, "btnPOk")
+        StringAssert.Contains("打印范围输入错误", m.sText)
+        Assert.IsFalse(f.bIsCarryOut)
+        C(f, "txtPageNumber").Text = "6-3"
+        Click(f, "btnPOk")
+        Assert.IsTrue(f.bIsCarryOut)
+        Assert.AreEqual({1, 3, 6}, {f.iPageBoundMethod, f.iBeginPageNum, f.iEndPageNum})
+    End Sub
+
+    <Test>
+    Public Sub PageSetupStoredAndReadBack()
+        cd.PRunSelectCmdNoReturn("update TPageSetup set JLandscape=0, JMarginLeft=150, JMarginRight=150, JMarginTop=200, JMarginBottom=200 where JReportID=61406")
+        Dim f As New PageSetupForm With {.iReportJID = 61406}
+        f.Show()
+        Assert.AreEqual({"A4", "15", "20"}, {C(f, "cboPaperSize").Text, C(f, "txtMarginLeft").Text, C(f, "txtMarginBottom").Text})
+        C(f, "txtMarginLeft").Text = "100" : C(f, "txtMarginRight").Text = "120"
+        Dim m As New ModalAnswer
+        Click(f, "btnPOk")
+        StringAssert.Contains("左右边距之和超过了纸张宽度", m.sText)
+        C(f, "txtMarginLeft").Text = "12.34" : C(f, "txtMarginRight").Text = "10" : C(f, "txtMarginTop").Text = "200"
+        m = New ModalAnswer
+        Click(f, "btnPOk")
+        StringAssert.Contains("上下边距之和超过了纸张高度", m.sText)
+        Assert.AreEqual(200, cd.PSelect("TPageSetup", " where JReportID=61406").Tables(0).Rows(0)("JMarginTop"))
+        C(f, "txtMarginTop").Text = "20"
+        CType(C(f, "rdbLandscape"), RadioButton).Checked = True
+        Click(f, "btnPOk")
+        Dim r As DataRow = cd.PSelect("TPageSetup", " where JReportID=61406").Tables(0).Rows(0)
+        Assert.AreEqual({123, 100, 200, True}, {r("JMarginLeft"), r("JMarginRight"), r("JMarginTop"), CBool(r("JLandscape"))})
+        f = New PageSetupForm With {.iReportJID = 61406}
+        f.Show()
+        Assert.AreEqual("12.3", C(f, "txtMarginLeft").Text)
+        Assert.IsTrue(CType(C(f, "rdbLandscape"), RadioButton).Checked)
+        ' a paper of no size (the PDF printer's "Custom")
+        Dim oSizes = f.oPrintDocument.PrinterSettings.PaperSizes.Cast(Of Printing.PaperSize).ToList
+        Dim i As Integer = oSizes.FindIndex(Function(p) p.Width = 0)
+        If i >= 0 Then
+            m = New ModalAnswer
+            CType(C(f, "cboPaperSize"), ComboBox).SelectedIndex = i
+            StringAssert.Contains("纸张的宽度和高度必须大于零", m.sText)
+        End If
+        f.Close()
+    End Sub
+
+    ' a sale bill (1201) of n goods rows, as a bill form hands it over
+    Private Shared Function Bill(ByVal n As Integer) As PrintPreview
+        Dim dt As New DataTable
+        dt.Columns.Add("JGoodsCode") : dt.Columns.Add("JGoodsName")
+        For Each s In {"JGridQty", "JGridPrice", "JGridAmt"}
+            dt.Columns.Add(s, GetType(Decimal))
+        Next
+        For i As Integer = 1 To n
+            dt.Rows.Add("G" & i, "货品" & i, 2D, 5D, 10D)
+        Next
+        Return New PrintPreview With {.iBillJID = 1201, .VBillDataView = dt.DefaultView, .sBillCode = "XS001", .sBillDate = "2024-05-01",
+            .sDeptID = "总部", .sSupClientID = "张三", .sInputrID = "管理员", .sQtyFormat = "0", .sPriceFormat = "0.00", .sAmtFormat = "0.00"}
+    End Function
+
+    <Test>
+    Public Sub CustomHeaderNamesReachTheBillPrint()
+        Dim sXml As String = Application.StartupPath & "/CCustomSet.xml"
+        IO.File.Delete(sXml)
+        Try
+            Dim f As New CustomSetForm With {.iFunctionID = 1201}
+            f.Show()
+            f.listDataset.Tables(0).Rows(0)("JCustomName") = "零售销售单"
+            f.listDataset.Tables(0).Rows(1)("JCustomName") = "南京店"
+            Click(f, "btnSure")
+            f = New CustomSetForm With {.iFunctionID = 1201}
+            f.Show()
+            Assert.AreEqual("南京店", f.listDataset.Tables(0).Rows(1)("JCustomName"))
+            f.Close()
+
+            Dim s As String() = Pdf(Bill(12).oPrintDocument)
+            Assert.AreEqual(3, s.Length)
+            For Each sText In {"零售销售单", "单号：XS001", "机构：南京店", "客户：张三", "页码：1/3", "货品1 ", "货品5 ", "本页小计"}
+                StringAssert.Contains(sText, s(0))
+            Next
+            StringAssert.DoesNotContain("货品6 ", s(0))
+            StringAssert.Contains("货品12", s(2))
+            StringAssert.Contains("120.00", s(2))
+            StringAssert.Contains("壹佰贰拾元整", s(2))
+            StringAssert.Contains("制单：管理员", s(2))
+            StringAssert.DoesNotContain("合    计", s(0))
+        Finally
+            IO.File.Delete(sXml)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub BillPageRange()
+        Dim p As PrintPreview = Bill(12)
+        p.iPageBoundMethod = 1 : p.iBeginPageNum = 2 : p.iEndPageNum = 2
+        Dim s As String() = Pdf(p.oPrintDocument)
+        Assert.AreEqual(1, s.Length)
+        StringAssert.Contains("货品6 ", s(0))
+        StringAssert.Contains("页码：2/3", s(0))
+    End Sub
+
+    <Test>
+    Public Sub WideReportPrintsInColumnRounds()
+        Dim p As New PrintPreview With {.sReportTitle = "销售汇总表", .sReportDaten = "2024年5月", .iReportID = 1}
+        Dim g = p.thisGrid
+        g.Cols.Count = 9
+        g.Rows.Fixed = 2
+        g.Rows.Count = 32
+        For c As Integer = 1 To 8
+            g.Cols(c).Width = 150
+            g.Cols(c).Name = "JCol" & c
+            g(0, c) = "列" & c : g(1, c) = "列" & c
+            For r As Integer = 2 To 31
+                g(r, c) = "R" & r & "C" & c
+            Next
+        Next
+        p.Document = p.oReportPrintDocument
+        Dim s As String() = Pdf(p.oReportPrintDocument)
+        Assert.AreEqual(2, s.Length)
+        StringAssert.Contains("销售汇总表", s(0))
+        StringAssert.Contains("R31C1", s(0))
+        StringAssert.DoesNotContain("R31C8", s(0))
+        StringAssert.Contains("R31C8", s(1))
+        StringAssert.Contains("2/2页", s(1))
+    End Sub
+
+    <Test>
+    Public Sub ChartOfAccountsPrint()
+        cd.PRunSelectCmdNoReturn("delete from Taccountauxiliaty where JAccountID=2")
+        cd.PRunSelectCmdNoReturn("insert into Taccountauxiliaty (JAccountID, JAuxiliatyID) values (2, 7)")
+        Dim dt As New DataTable
+        dt.Columns.Add("JID", GetType(Integer)) : dt.Columns.Add("JAccCode") : dt.Columns.Add("JAccName")
+        For i As Integer = 1 To 35
+            dt.Rows.Add(i, (1000 + i).ToString, "科目" & i)
+        Next
+        Dim ds As New DataSet
+        ds.Tables.Add(dt)
+        Dim p As New AccPreView With {.oPrintDS = ds, .sAccPara = "1-2级", .iFunctionID = 30770}
+        p.Document = p.oPrintDocument
+        Dim s As String() = Pdf(p.oPrintDocument)
+        Assert.AreEqual(2, s.Length)
+        For Each sText In {"会计科目表", "科目级次：1-2级", "科目数：35", "科目1 ", "科目30", "√"}
+            StringAssert.Contains(sText, s(0))
+        Next
+        StringAssert.Contains("科目35", s(1))
+        p = New AccPreView With {.oPrintDS = ds, .iFunctionID = 30770, .iPageBoundMethod = 1, .iBeginPageNum = 2, .iEndPageNum = 2}
+        s = Pdf(p.oPrintDocument)
+        Assert.AreEqual(1, s.Length)
+        StringAssert.Contains("科目31", s(0))
+    End Sub
+
+    <Test>
+    Public Sub ContractPrint()
+        Dim dt As New DataTable
+        dt.Columns.Add("JGoodsName")
+        For Each s In {"JGridQty", "JGridPrice", "JGridAmt"}
+            dt.Columns.Add(s, GetType(Decimal))
+        Next
+        dt.Rows.Add("钢材", 3D, 100D, 300D)
+        dt.Rows.Add("水泥", 10D, 20D, 200D)
+        Dim p As New FlowPrintPreview With {.iBillID = 1305, .sTitle = "采购合同", .oGoodsDT = dt, .sClientID = "甲方：", .sClient = "总部",
+            .sSupplierID = "乙方：", .sSupplier = "华东钢铁", .sPayPeriodID = "付款期限：", .sPayPeriod = "30天", .sValidyDateID = "有效期：",
+            .sValidyDate = "2024-12-31", .sContractCodeID = "合同编号：", .sContractCode = "HT001", .sContractTypeID = "类型：", .sContractType = "购销",
+            .sSignAddressID = "签订地点：", .sSignAddress = "南京", .sSignTimeID = "签订时间：", .sSignTime = "2024-05-01",
+            .sSupplierInfo = "乙方盖章", .sClientInfo = "甲方盖章", .sQtyFormat = "0", .sPriceFormat = "0.00", .sAmtFormat = "0.00",
+            .sPercentFormat = "0.00", .sDiscRate = "0", .sTaxRate = "0", .sFreightAmt = "0"}
+        p.sArticle(0) = "第一条 货物如下。"
+        p.sArticle(1) = "第二条 交货地点：南京。"
+        Dim s As String() = Pdf(p.oPrintDocument)
+        Assert.AreEqual(1, s.Length)
+        For Each sText In {"采购合同", "合同编号：HT001", "乙方：华东钢铁", "第一条", "钢材", "水泥", "500.00", "伍佰元整", "第二条", "甲方盖章"}
+            StringAssert.Contains(sText, s(0))
+        Next
+    End Sub
+
+End Class
