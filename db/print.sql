@@ -14,19 +14,19 @@ CREATE TABLE IF NOT EXISTS Taccountauxiliaty (
 
 -- Layouts (positions and widths in millimetres): 30770 chart of accounts, 1305 purchase contract, 1201 sale bill.
 INSERT INTO TBodyLocation (JFunctionID, JxBodyLocation, JyBodyLocation, JRowHeight, JRows, JPrintEmptyRow, JPrintRectangle, JFormatID)
-  VALUES (30770, 15, 40, 6, 30, 0, 1, 0), (1201, 15, 45, 7, 5, 0, 1, 0);
+  VALUES (30770, 15, 40, 6, 25, 0, 1, 0), (1201, 15, 45, 7, 5, 0, 1, 0);
 INSERT INTO TBodyCol (JFunctionID, JFieldName, JSystemName, JCustomName, JColumnWidth, JTextAlignID, JIsPrint, JNameNumber) VALUES
-  (30770, 'JAccCode', '科目编码', '科目编码', 35, 0, 1, 1), (30770, 'JAccName', '科目名称', '科目名称', 70, 0, 1, 2),
-  (30770, 'JAuxiliaty', '辅助核算', '辅助核算', 70, 0, 1, 3),
-  (1305, 'JGoodsName', '品名', '品名', 60, 1, 1, 1), (1305, 'JGridQty', '数量', '数量', 25, 0, 1, 2),
-  (1305, 'JGridPrice', '单价', '单价', 25, 0, 1, 3), (1305, 'JGridAmt', '金额', '金额', 30, 0, 1, 4),
-  (1201, 'JGoodsCode', '编码', '编码', 30, 0, 1, 1), (1201, 'JGoodsName', '品名', '品名', 55, 0, 1, 2),
-  (1201, 'JGridQty', '数量', '数量', 25, 0, 1, 3), (1201, 'JGridPrice', '单价', '单价', 25, 0, 1, 4),
-  (1201, 'JGridAmt', '金额', '金额', 30, 0, 1, 5);
+  (30770, 'JAccCode', '科目编码', '科目编码', 30, 0, 1, 1), (30770, 'JAccName', '科目名称', '科目名称', 50, 0, 1, 2),
+  (30770, 'JAuxiliaty', '辅助核算', '辅助核算', 56, 0, 1, 3),
+  (1305, 'JGoodsName', '品名', '品名', 50, 1, 1, 1), (1305, 'JGridQty', '数量', '数量', 20, 0, 1, 2),
+  (1305, 'JGridPrice', '单价', '单价', 20, 0, 1, 3), (1305, 'JGridAmt', '金额', '金额', 25, 0, 1, 4),
+  (1201, 'JGoodsCode', '编码', '编码', 20, 0, 1, 1), (1201, 'JGoodsName', '品名', '品名', 40, 0, 1, 2),
+  (1201, 'JGridQty', '数量', '数量', 20, 0, 1, 3), (1201, 'JGridPrice', '单价', '单价', 20, 0, 1, 4),
+  (1201, 'JGridAmt', '金额', '金额', 25, 0, 1, 5);
 INSERT INTO TopBottom (JFunctionID, JFieldName, JSystemName, JCustomName, JxLocation, JyLocation, JIsMove, JIsPrint, JNameNumber) VALUES
-  (30770, 'JAccName', '标题', '会计科目表', 100, 15, 0, 1, 0), (30770, 'JAccLevel', '科目级次', '科目级次：', 40, 30, 0, 1, 1),
-  (30770, 'JAccCount', '科目数', '科目数：', 110, 30, 0, 1, 2), (30770, 'JPageNum', '页码', '页码：', 170, 30, 0, 1, 3),
-  (1201, 'JTitle', '单据名称', '销售单', 80, 12, 0, 1, 0), (1201, 'JBillCode', '单据编号', '单号：', 15, 28, 0, 1, 1),
-  (1201, 'JBillDate', '日期', '日期：', 80, 28, 0, 1, 2), (1201, 'JDeptID', '机构', '机构：', 140, 28, 0, 1, 3),
-  (1201, 'JSupClientID', '客户', '客户：', 15, 36, 0, 1, 4), (1201, 'JPageNum', '页码', '页码：', 140, 36, 0, 1, 5),
+  (30770, 'JAccName', '标题', '会计科目表', 70, 15, 0, 1, 0), (30770, 'JAccLevel', '科目级次', '科目级次：', 15, 30, 0, 1, 1),
+  (30770, 'JAccCount', '科目数', '科目数：', 60, 30, 0, 1, 2), (30770, 'JPageNum', '页码', '页码：', 100, 30, 0, 1, 3),
+  (1201, 'JTitle', '单据名称', '销售单', 55, 12, 0, 1, 0), (1201, 'JBillCode', '单据编号', '单号：', 15, 28, 0, 1, 1),
+  (1201, 'JBillDate', '日期', '日期：', 55, 28, 0, 1, 2), (1201, 'JDeptID', '机构', '机构：', 100, 28, 0, 1, 3),
+  (1201, 'JSupClientID', '客户', '客户：', 15, 36, 0, 1, 4), (1201, 'JPageNum', '页码', '页码：', 100, 36, 0, 1, 5),
   (1201, 'JInputrID', '制单人', '制单：', 15, 0, 1, 1, 6);

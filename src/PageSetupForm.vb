@@ -44,8 +44,8 @@ SetPaperSource:
         For i = 0 To oPrintDocument.PrinterSettings.PaperSources.Count - 1
             cboPaperSource.Items.Add(oPrintDocument.PrinterSettings.PaperSources(i).SourceName)
         Next i
-        ' The first tray is always selected. The tray is not restored from the row.
-        cboPaperSource.Text = cboPaperSource.Items(0)
+        ' The first tray is always selected (a printer may list none). The tray is not restored from the row.
+        If cboPaperSource.Items.Count > 0 Then cboPaperSource.Text = cboPaperSource.Items(0)
 
         If oDSPageSetup.Tables(0).Rows(0)("JLandscape") = False Then
             rdbPortrait.Checked = True

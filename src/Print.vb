@@ -207,7 +207,8 @@ Public Class Print
             If oAlign = StringAlignment.Far Then ixLocation -= iWidth
         End If
         If iHeight <= 0 Then iHeight = Math.Ceiling(oSize.Height)
-        Using oFormat As New StringFormat(StringFormatFlags.NoWrap)
+        ' NoClip: Mono's printer graphics clips a layout rectangle in device units, which hides the text.
+        Using oFormat As New StringFormat(StringFormatFlags.NoWrap Or StringFormatFlags.NoClip)
             oFormat.Alignment = oAlign
             oFormat.LineAlignment = StringAlignment.Center
             e.Graphics.DrawString(sText, fFont, Brushes.Black, New RectangleF(ixLocation, iyLocation, iWidth, iHeight), oFormat)

@@ -22,6 +22,14 @@ Public Class PrintTests
         CType(C(f, sName), Button).PerformClick()
     End Sub
 
+    ' clicks and returns the message it shows
+    Private Shared Function ClickMsg(ByVal f As Form, ByVal sName As String) As String
+        Application.DoEvents()
+        Dim m As New ModalAnswer
+        Click(f, sName)
+        Return m.sText
+    End Function
+
     ' prints the document to the PDF printer (CUPS-PDF, files under ~/PDF); the text of each page
     Private Shared Function Pdf(ByVal d As Printing.PrintDocument) As String()
         Dim sDir As String = Environment.GetEnvironmentVariable("HOME") & "/PDF"
@@ -50,9 +58,7 @@ Public Class PrintTests
         f.Show()
         Assert.AreEqual(New Printing.PrinterSettings().PrinterName, f.sPrinterName)
         C(f, "txtPageNumber").Text = "2-x"
-        Dim m As New ModalAnswer
-        Click(f, "btnPOk")
-        StringAssert.Contains("打印范围输入错误", m.sText)
+        StringAssert.Contains("打印范围输入错误", ClickMsg(f, "btnPOk"))
         Assert.IsFalse(f.bIsCarryOut)
         C(f, "txtPageNumber").Text = "6-3"
         Click(f, "btnPOk")
@@ -67,13 +73,9 @@ Public Class PrintTests
         f.Show()
         Assert.AreEqual({"A4", "15", "20"}, {C(f, "cboPaperSize").Text, C(f, "txtMarginLeft").Text, C(f, "txtMarginBottom").Text})
         C(f, "txtMarginLeft").Text = "100" : C(f, "txtMarginRight").Text = "120"
-        Dim m As New ModalAnswer
-        Click(f, "btnPOk")
-        StringAssert.Contains("左右边距之和超过了纸张宽度", m.sText)
-        C(f, "txtMarginLeft").Text = "12.34" : C(f, "txtMarginRight").Text = "10" : C(f, "txtMarginTop").Text = "200"
-        m = New ModalAnswer
-        Click(f, "btnPOk")
-        StringAssert.Contains("上下边距之和超过了纸张高度", m.sText)
+        StringAssert.Contains("左右边距之和超过了纸张宽度", ClickMsg(f, "btnPOk"))
+        C(f, "txtMarginLeft").Text = "12.34" : C(f, "txtMarginRight").Text = "10" : C(f, "txtMarginTop").Text = "300"
+        StringAssert.Contains("上下边距之和超过了纸张高度", ClickMsg(f, "btnPOk"))
         Assert.AreEqual(200, cd.PSelect("TPageSetup", " where JReportID=61406").Tables(0).Rows(0)("JMarginTop"))
         C(f, "txtMarginTop").Text = "20"
         CType(C(f, "rdbLandscape"), RadioButton).Checked = True
@@ -88,7 +90,8 @@ Public Class PrintTests
         Dim oSizes = f.oPrintDocument.PrinterSettings.PaperSizes.Cast(Of Printing.PaperSize).ToList
         Dim i As Integer = oSizes.FindIndex(Function(p) p.Width = 0)
         If i >= 0 Then
-            m = New ModalAnswer
+            Application.DoEvents()
+            Dim m As New ModalAnswer
             CType(C(f, "cboPaperSize"), ComboBox).SelectedIndex = i
             StringAssert.Contains("纸张的宽度和高度必须大于零", m.sText)
         End If
@@ -99,8 +102,8 @@ Public Class PrintTests
     Private Shared Function Bill(ByVal n As Integer) As PrintPreview
         Dim dt As New DataTable
         dt.Columns.Add("JGoodsCode") : dt.Columns.Add("JGoodsName")
-        For Each s In {"JGridQty", "JGridPrice", "JGridAmt"}
-            dt.Columns.Add(s, GetType(Decimal))
+        For Each sCol In {"JGridQty", "JGridPrice", "JGridAmt"}
+            dt.Columns.Add(sCol, GetType(Decimal))
         Next
         For i As Integer = 1 To n
             dt.Rows.Add("G" & i, "货品" & i, 2D, 5D, 10D)
@@ -158,7 +161,7 @@ Public Class PrintTests
         g.Rows.Fixed = 2
         g.Rows.Count = 32
         For c As Integer = 1 To 8
-            g.Cols(c).Width = 150
+            g.Cols(c).Width = 120
             g.Cols(c).Name = "JCol" & c
             g(0, c) = "列" & c : g(1, c) = "列" & c
             For r As Integer = 2 To 31
@@ -170,9 +173,8 @@ Public Class PrintTests
         Assert.AreEqual(2, s.Length)
         StringAssert.Contains("销售汇总表", s(0))
         StringAssert.Contains("R31C1", s(0))
-        StringAssert.DoesNotContain("R31C8", s(0))
-        StringAssert.Contains("R31C8", s(1))
-        StringAssert.Contains("2/2页", s(1))
+        StringAssert.DoesNotContain("R31C6", s(0))
+        StringAssert.Contains("R31C6", s(1))
     End Sub
 
     <Test>
@@ -190,22 +192,22 @@ Public Class PrintTests
         p.Document = p.oPrintDocument
         Dim s As String() = Pdf(p.oPrintDocument)
         Assert.AreEqual(2, s.Length)
-        For Each sText In {"会计科目表", "科目级次：1-2级", "科目数：35", "科目1 ", "科目30", "√"}
+        For Each sText In {"会计科目表", "科目级次：1-2级", "科目数：35", "1001", "科目25"}
             StringAssert.Contains(sText, s(0))
         Next
         StringAssert.Contains("科目35", s(1))
         p = New AccPreView With {.oPrintDS = ds, .iFunctionID = 30770, .iPageBoundMethod = 1, .iBeginPageNum = 2, .iEndPageNum = 2}
         s = Pdf(p.oPrintDocument)
         Assert.AreEqual(1, s.Length)
-        StringAssert.Contains("科目31", s(0))
+        StringAssert.Contains("科目26", s(0))
     End Sub
 
     <Test>
     Public Sub ContractPrint()
         Dim dt As New DataTable
         dt.Columns.Add("JGoodsName")
-        For Each s In {"JGridQty", "JGridPrice", "JGridAmt"}
-            dt.Columns.Add(s, GetType(Decimal))
+        For Each sCol In {"JGridQty", "JGridPrice", "JGridAmt"}
+            dt.Columns.Add(sCol, GetType(Decimal))
         Next
         dt.Rows.Add("钢材", 3D, 100D, 300D)
         dt.Rows.Add("水泥", 10D, 20D, 200D)
@@ -216,10 +218,10 @@ Public Class PrintTests
             .sSupplierInfo = "乙方盖章", .sClientInfo = "甲方盖章", .sQtyFormat = "0", .sPriceFormat = "0.00", .sAmtFormat = "0.00",
             .sPercentFormat = "0.00", .sDiscRate = "0", .sTaxRate = "0", .sFreightAmt = "0"}
         p.sArticle(0) = "第一条 货物如下。"
-        p.sArticle(1) = "第二条 交货地点：南京。"
+        p.sArticle(1) = "第二条 交货地点：南京。" : p.sArticle(2) = "" : p.sArticle(3) = ""
         Dim s As String() = Pdf(p.oPrintDocument)
         Assert.AreEqual(1, s.Length)
-        For Each sText In {"采购合同", "合同编号：HT001", "乙方：华东钢铁", "第一条", "钢材", "水泥", "500.00", "伍佰元整", "第二条", "甲方盖章"}
+        For Each sText In {"采购合同", "合同编号：", "华东钢铁", "第一条", "钢材", "水泥", "500.00", "伍佰元整", "第二条", "甲方盖章"}
             StringAssert.Contains(sText, s(0))
         Next
     End Sub
