@@ -24,6 +24,59 @@ Public Class MainForm
         ' 12 批量操作
         ' 13 标签打印
         ' 14 打印
+        PAddJob("E4 报表页面设置 (61406)", Function() New PageSetupForm With {.iReportJID = 61406})
+        PAddJob("E5 单据自定义名称 (1201)", Function() New CustomSetForm With {.iFunctionID = 1201})
+        PAddJob("E6 会计科目表打印预览 (30770)", Function()
+                                              Dim o As New AccPreView With {.oPrintDS = UISupportForm.objClientData.PSelect("TAccount", " order by JAccCode"), .sAccPara = "全部", .iFunctionID = 30770}
+                                              o.Document = o.oPrintDocument
+                                              Return o
+                                          End Function)
+        PAddJob("E7 采购合同打印预览 (1305)", Function()
+                                            Dim o As New FlowPrintPreview With {.iBillID = 1305, .sTitle = "采购合同", .sClientID = "甲方：", .sClient = ClientDataManage.ClientPara.sUnitName,
+                                                .sSupplierID = "乙方：", .sSupplier = "", .sPayPeriodID = "付款期限：", .sPayPeriod = "30天", .sValidyDateID = "有效期：", .sValidyDate = Format(Today.AddYears(1), "yyyy-MM-dd"),
+                                                .sContractCodeID = "合同编号：", .sContractCode = "HT0001", .sContractTypeID = "类型：", .sContractType = "购销", .sSignAddressID = "地点：", .sSignAddress = "",
+                                                .sSignTimeID = "签订：", .sSignTime = Format(Today, "yyyy-MM-dd"), .sSupplierInfo = "乙方（盖章）", .sClientInfo = "甲方（盖章）",
+                                                .sQtyFormat = "0", .sPriceFormat = "0.00", .sAmtFormat = "0.00", .sPercentFormat = "0.00", .sDiscRate = "0", .sTaxRate = "0", .sFreightAmt = "0",
+                                                .oGoodsDT = UISupportForm.objClientData.PRunSelectCmd("select JGoodsName, 1.0 as JGridQty, JBuyPrice as JGridPrice, JBuyPrice as JGridAmt from TGoods order by JGoodsCode", True).Tables(0)}
+                                            o.sArticle = {"一、甲方向乙方购买下列货物：", "二、货到验收后付款。", "", ""}
+                                            o.Document = o.oPrintDocument
+                                            Return o
+                                        End Function)
+        Dim oBill As Func(Of PrintPreview) = Function()
+                                          Dim o As New PrintPreview With {.iBillJID = 1201, .sBillCode = "XS0001", .sBillDate = Format(Today, "yyyy-MM-dd"), .sDeptID = "总部",
+                                              .sSupClientID = "零售客户", .sInputrID = ClientDataManage.ClientPara.sUserName, .sQtyFormat = "0", .sPriceFormat = "0.00", .sAmtFormat = "0.00",
+                                              .VBillDataView = UISupportForm.objClientData.PRunSelectCmd("select JGoodsCode, JGoodsName, 1.0 as JGridQty, JSalePrice as JGridPrice, JSalePrice as JGridAmt from TGoods order by JGoodsCode", True).Tables(0).DefaultView}
+                                          o.Document = o.oPrintDocument
+                                          Return o
+                                      End Function
+        PAddJob("E8 销售单打印预览 (1201)", oBill)
+        PAddJob("E3 打印设置，打印销售单 (1201)", Function()
+                                               Dim oSet As New frmPrintSetup With {.iFuncID = 1201}
+                                               oSet.ShowDialog()
+                                               Dim o As PrintPreview = oBill()
+                                               If oSet.bIsCarryOut Then
+                                                   o.iPageBoundMethod = oSet.iPageBoundMethod : o.iBeginPageNum = oSet.iBeginPageNum : o.iEndPageNum = oSet.iEndPageNum
+                                                   o.oPrintDocument.PrinterSettings.PrinterName = oSet.sPrinterName
+                                                   o.oPrintDocument.Print()
+                                               End If
+                                               Return o
+                                           End Function)
+        PAddJob("E8 货品价格报表打印预览 (1704)", Function()
+                                              Dim o As New PrintPreview With {.sReportTitle = "货品价格表", .sReportDaten = Format(Today, "yyyy-MM-dd"), .iReportID = 1704}
+                                              Dim dt As DataTable = UISupportForm.objClientData.PRunSelectCmd("select JGoodsCode, JGoodsName, JBuyPrice, JSalePrice from TGoods order by JGoodsCode", True).Tables(0)
+                                              o.thisGrid.Cols.Count = dt.Columns.Count + 1
+                                              o.thisGrid.Rows.Count = dt.Rows.Count + 1
+                                              For c As Integer = 1 To dt.Columns.Count
+                                                  o.thisGrid.Cols(c).Name = dt.Columns(c - 1).ColumnName
+                                                  o.thisGrid.Cols(c).Width = 110
+                                                  o.thisGrid(0, c) = {"编码", "品名", "进价", "售价"}(c - 1)
+                                                  For r As Integer = 1 To dt.Rows.Count
+                                                      o.thisGrid(r, c) = dt.Rows(r - 1)(c - 1)
+                                                  Next
+                                              Next
+                                              o.Document = o.oReportPrintDocument
+                                              Return o
+                                          End Function)
         ' 15 POS
         ' 16 消息与邮件
         ' 17 辅助类
