@@ -64,6 +64,23 @@ Public Class PrintTests
         Click(f, "btnPOk")
         Assert.IsTrue(f.bIsCarryOut)
         Assert.AreEqual({1, 3, 6}, {f.iPageBoundMethod, f.iBeginPageNum, f.iEndPageNum})
+        ' the trade version (6x) offers the bill's format, read from its layout; not for 15xx bills
+        cd.PRunSelectCmdNoReturn("delete from TBodyLocation where JFunctionID=1101")
+        cd.PRunSelectCmdNoReturn("insert into TBodyLocation (JFunctionID, JFormatID) values (1101, 2)")
+        SystemShare.SystemPara.iVerID = 60
+        Try
+            f = New frmPrintSetup With {.iFuncID = 1101}
+            f.Show()
+            Assert.AreEqual(2, f.iFormatID)
+            Assert.IsTrue(C(f, "pnlJFormatID").Visible)
+            f.Close()
+            f = New frmPrintSetup With {.iFuncID = 1503}
+            f.Show()
+            Assert.IsFalse(C(f, "pnlJFormatID").Visible)
+            f.Close()
+        Finally
+            SystemShare.SystemPara.iVerID = 0
+        End Try
     End Sub
 
     <Test>
@@ -147,10 +164,15 @@ Public Class PrintTests
     Public Sub BillPageRange()
         Dim p As PrintPreview = Bill(12)
         p.iPageBoundMethod = 1 : p.iBeginPageNum = 2 : p.iEndPageNum = 2
-        Dim s As String() = Pdf(p.oPrintDocument)
-        Assert.AreEqual(1, s.Length)
-        StringAssert.Contains("货品6 ", s(0))
-        StringAssert.Contains("页码：2/3", s(0))
+        Dim n As Integer = ClientPara.iPrintNumber
+        For i As Integer = 0 To 1
+            Dim s As String() = Pdf(p.oPrintDocument)
+            Assert.AreEqual(1, s.Length)
+            StringAssert.Contains("货品6 ", s(0))
+            StringAssert.Contains("页码：2/3", s(0))
+        Next
+        ' the first run is the preview's, the second a print
+        Assert.AreEqual(n + 1, ClientPara.iPrintNumber)
     End Sub
 
     <Test>
