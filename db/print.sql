@@ -30,3 +30,13 @@ INSERT INTO TopBottom (JFunctionID, JFieldName, JSystemName, JCustomName, JxLoca
   (1201, 'JBillDate', '日期', '日期：', 55, 28, 0, 1, 2), (1201, 'JDeptID', '机构', '机构：', 100, 28, 0, 1, 3),
   (1201, 'JSupClientID', '客户', '客户：', 15, 36, 0, 1, 4), (1201, 'JPageNum', '页码', '页码：', 100, 36, 0, 1, 5),
   (1201, 'JInputrID', '制单人', '制单：', 15, 0, 1, 1, 6);
+-- 1701 accounting voucher (AccPreView, two vouchers a page)
+INSERT INTO TBodyLocation (JFunctionID, JxBodyLocation, JyBodyLocation, JRowHeight, JRows, JPrintEmptyRow, JPrintRectangle, JFormatID)
+  VALUES (1701, 10, 30, 8, 5, 1, 1, 0);
+INSERT INTO TBodyCol (JFunctionID, JFieldName, JSystemName, JCustomName, JColumnWidth, JTextAlignID, JIsPrint, JNameNumber) VALUES
+  (1701, 'JMemo', '摘要', '摘要', 30, 0, 1, 1), (1701, 'JAccName', '科目', '会计科目', 45, 0, 1, 2),
+  (1701, 'JDebitAmt', '借方', '借方金额', 22, 0, 1, 3), (1701, 'JCreditAmt', '贷方', '贷方金额', 22, 0, 1, 4);
+INSERT INTO TopBottom (JFunctionID, JFieldName, JSystemName, JCustomName, JxLocation, JyLocation, JIsMove, JIsPrint, JNameNumber) VALUES
+  (1701, 'JBillType', '标题', '', 70, 8, 0, 1, 0), (1701, 'JBillDate', '日期', '日期：', 10, 22, 0, 1, 1),
+  (1701, 'JBillCode', '凭证号', '凭证号：', 55, 22, 0, 1, 2), (1701, 'JClipPages', '附件', '附件张数：', 100, 22, 0, 1, 3),
+  (1701, 'JTotalAmt', '合计', '合计', 11, 0, 0, 1, 4), (1701, 'JMakerID', '制单', '制单：', 10, 0, 1, 1, 5);

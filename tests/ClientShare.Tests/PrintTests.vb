@@ -225,6 +225,30 @@ Public Class PrintTests
     End Sub
 
     <Test>
+    Public Sub VoucherPrint()
+        cd.PRunSelectCmdNoReturn("delete from TAccount where JID in (9701,9702)")
+        cd.PRunSelectCmdNoReturn("insert into TAccount (JID, JAccCode, JAccName, JParentID) values (9701,'9701','银行存款',0),(9702,'970201','工行',9701)")
+        Dim ds As New DataSet
+        Dim b As DataTable = ds.Tables.Add("VAccBill")
+        For Each sCol In {"JID", "JBillCode", "JBillClassName", "JClipPages", "JMakerName"}
+            b.Columns.Add(sCol)
+        Next
+        b.Columns.Add("JBillDate", GetType(Date))
+        b.Rows.Add(1, "12", "记账凭证", 2, "张三", #5/1/2024#)
+        Dim g As DataTable = ds.Tables.Add("VAccGrid")
+        g.Columns.Add("JBillID", GetType(Integer)) : g.Columns.Add("JAccID", GetType(Integer)) : g.Columns.Add("JMemo") : g.Columns.Add("JAccName") : g.Columns.Add("JSupClientName")
+        g.Columns.Add("JDebitAmt", GetType(Decimal)) : g.Columns.Add("JCreditAmt", GetType(Decimal))
+        g.Rows.Add(1, 9702, "收货款", "工行", "华东钢铁", 150D, 0D)
+        g.Rows.Add(1, 9701, "转出", "银行存款", "", 0D, 150D)
+        Dim p As New AccPreView With {.oPrintDS = ds, .iFunctionID = 1701, .iOperationID = 35010}
+        Dim s As String() = Pdf(p.oPrintDocument)
+        Assert.AreEqual(1, s.Length)
+        For Each sText In {"记账凭证", "日期：2024-05-01", "凭证号：0012-1/1", "附件张数：2", "银行存款-工行(华东钢铁)", "收货款", "150.00", "合计(大写) 壹佰伍拾元整", "制单：张三"}
+            StringAssert.Contains(sText, s(0))
+        Next
+    End Sub
+
+    <Test>
     Public Sub ContractPrint()
         Dim dt As New DataTable
         dt.Columns.Add("JGoodsName")
