@@ -77,7 +77,7 @@ Public Class Print
         Dim iUsed As Integer = sLines.Count * fFont.Height
         Dim iTop As Integer = iyLocation + Math.Max(0, (iHeight - iUsed) \ 2)
         For iLine As Integer = 0 To sLines.Count - 1
-            e.Graphics.DrawString(sLines(iLine), fFont, Brushes.Black, ixLocation, iTop + iLine * fFont.Height)
+            PDrawText(e.Graphics, sLines(iLine), fFont, ixLocation, iTop + iLine * fFont.Height)
         Next
         If bIsDrawRectangle Then e.Graphics.DrawRectangle(Pens.Black, ixLocation, iyLocation, iWidth, Math.Max(iHeight, iUsed))
         If sLines.Count > 1 Then Return iUsed
@@ -87,7 +87,7 @@ Public Class Print
     '多行左对齐: sText wrapped to iWidth, iLineHeight between lines (not clipped to it)
     Public Sub PDrawStringLeftMultiLine(ByVal e As PrintPageEventArgs, ByVal sText As String, ByVal fFont As Font, ByVal iWidth As Integer, ByVal iLineHeight As Integer, ByVal ixLocation As Integer, ByVal iyLocation As Integer)
         For Each sLine As String In PSplitLines(e.Graphics, sText, fFont, iWidth)
-            e.Graphics.DrawString(sLine, fFont, Brushes.Black, ixLocation, iyLocation)
+            PDrawText(e.Graphics, sLine, fFont, ixLocation, iyLocation)
             iyLocation += iLineHeight
         Next
     End Sub
@@ -207,13 +207,29 @@ Public Class Print
             If oAlign = StringAlignment.Far Then ixLocation -= iWidth
         End If
         If iHeight <= 0 Then iHeight = Math.Ceiling(oSize.Height)
-        ' NoClip: Mono's printer graphics clips a layout rectangle in device units, which hides the text.
         Using oFormat As New StringFormat(StringFormatFlags.NoWrap Or StringFormatFlags.NoClip)
             oFormat.Alignment = oAlign
             oFormat.LineAlignment = StringAlignment.Center
-            e.Graphics.DrawString(sText, fFont, Brushes.Black, New RectangleF(ixLocation, iyLocation, iWidth, iHeight), oFormat)
+            PDrawText(e.Graphics, sText, fFont, ixLocation, iyLocation, iWidth, iHeight, oFormat)
         End Using
         If bIsDrawRectangle Then e.Graphics.DrawRectangle(Pens.Black, ixLocation, iyLocation, iWidth, iHeight)
+    End Sub
+
+    ''' <summary>
+    ''' Text onto the page, at a point or in a box. Mono's printer graphics (libgdiplus on a PostScript
+    ''' surface) places text in points while it places lines in the page unit (1/100 inch), and clips a
+    ''' text box elsewhere (hence NoClip above): there the text goes at 72/100 of its place, where the
+    ''' lines are. A preview's graphics (a bitmap at 96 dpi) is taken as it is.
+    ''' </summary>
+    Private Shared Sub PDrawText(ByVal g As Graphics, ByVal sText As String, ByVal fFont As Font, ByVal x As Single, ByVal y As Single, Optional ByVal w As Single = 0, Optional ByVal h As Single = 0, Optional ByVal oFormat As StringFormat = Nothing)
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso g.PageUnit = GraphicsUnit.Display AndAlso g.DpiX <> 96 Then
+            x *= 0.72F : y *= 0.72F : w *= 0.72F : h *= 0.72F
+        End If
+        If w = 0 Then
+            g.DrawString(sText, fFont, Brushes.Black, x, y)
+        Else
+            g.DrawString(sText, fFont, Brushes.Black, New RectangleF(x, y, w, h), oFormat)
+        End If
     End Sub
 
     ' Length of the longest head of sText, up to its first line break, that fits iWidth (at least
