@@ -478,7 +478,7 @@ Namespace C1.Win.C1FlexGrid
             Set(ByVal value As Object)
                 Dim c As Column = Cols(oCol)
                 If iRow < Rows.Fixed Then
-                    Dim sLines As New List(Of String)(CStr(Item(0, oCol)).Split(ChrW(10)))
+                    Dim sLines As New List(Of String)(CStr(If(c.oCol Is Nothing, TopLeftHeaderCell.Value, c.oCol.HeaderText) & "").Split(ChrW(10)))
                     While sLines.Count < Rows.Fixed
                         sLines.Add("")
                     End While

@@ -2,7 +2,9 @@
 ' statement after the T-SQL forms the project's SQL sends are rewritten: exec/bare procedure calls
 ' with @name= arguments, isnull, getdate, select top n, alias = expr and @v = expr in a select list,
 ' convert(char/varchar(n), x[, 102]), + joining strings, [names], "> =", the declare/set/select
-' batch and if exists(...) ... else ....  Nothing more is translated.
+' batch and if exists(...) ... else ..., a batch of statements without semicolons (select ... into T made
+' create table T as select, drop index T.i, sysobjects/sysindexes read from information_schema).
+' Nothing more is translated.
 Imports MySqlConnector
 Imports System.Text.RegularExpressions
 
@@ -64,10 +66,19 @@ Public Class SqlServerConnection
     End Function
 
     ' The MariaDB statements for one T-SQL text, each with whether its rows are wanted.
-    Private Function PTranslate(ByVal c As MySqlConnection, ByVal sSql As String) As List(Of Tuple(Of String, Boolean))
-        Dim oRet As New List(Of Tuple(Of String, Boolean))
+    ' Given one at a time, so that a batch's if tests see what its earlier statements made.
+    Private Iterator Function PTranslate(ByVal c As MySqlConnection, ByVal sSql As String) As IEnumerable(Of Tuple(Of String, Boolean))
         Dim t = PTokens(sSql)
         Dim sFirst = PWordAt(t, PNext(t, 0))
+        Dim oPart = If(sFirst = "declare", New List(Of Integer), PStatements(t))
+        If oPart.Count > 1 Then
+            For n = 0 To oPart.Count - 1
+                For Each s In PTranslate(c, PJoin(t, oPart(n), If(n = oPart.Count - 1, t.Count, oPart(n + 1)) - 1))
+                    Yield s
+                Next
+            Next
+            Return
+        End If
         If sFirst = "if" Then
             ' if exists(q) A else B: the test is run here, then the branch chosen.
             Dim i = PNext(t, PNext(t, 0) + 1)
@@ -84,8 +95,12 @@ Public Class SqlServerConnection
                 bYes = CInt(cmd.ExecuteScalar()) <> 0
             End Using
             Dim sBranch = If(bYes, PJoin(t, iClose + 1, If(iElse < 0, t.Count - 1, iElse - 1)), If(iElse < 0, "", PJoin(t, iElse + 1, t.Count - 1)))
-            If sBranch.Trim <> "" Then oRet.AddRange(PTranslate(c, sBranch))
-            Return oRet
+            If sBranch.Trim <> "" Then
+                For Each s In PTranslate(c, sBranch)
+                    Yield s
+                Next
+            End If
+            Return
         End If
         If sFirst = "declare" Then
             ' A batch without semicolons: split where declare, set or a new select begins.
@@ -101,26 +116,66 @@ Public Class SqlServerConnection
                 Dim p = t.GetRange(oStart(n), iEnd - oStart(n) + 1)
                 Select Case p(0).ToLower
                     Case "declare"
-                        oRet.Add(Tuple.Create("set " & p(PNext(p, 1)) & " = null", False))
+                        Yield Tuple.Create("set " & p(PNext(p, 1)) & " = null", False)
                     Case "set"
-                        oRet.Add(Tuple.Create(PRewrite(p), False))
+                        Yield Tuple.Create(PRewrite(p), False)
                     Case Else
                         Dim iv = PNext(p, 1)
                         Dim bAssign = p(iv).StartsWith("@") AndAlso PWordAt(p, PNext(p, iv + 1)) = "="
-                        oRet.Add(Tuple.Create(PRewrite(p), Not bAssign))
+                        Yield Tuple.Create(PRewrite(p), Not bAssign)
                 End Select
             Next
-            Return oRet
+            Return
         End If
         Dim iName = PNext(t, 0)
         If sFirst = "exec" OrElse sFirst = "execute" Then iName = PNext(t, iName + 1)
         Dim iAfter = PNext(t, iName + 1)
         If sFirst = "exec" OrElse sFirst = "execute" OrElse (Not sKeyWords.Contains(sFirst) AndAlso (iAfter >= t.Count OrElse t(iAfter).StartsWith("@"))) Then
-            oRet.Add(Tuple.Create(PProcCall(c, t, iName), True))
-            Return oRet
+            Yield Tuple.Create(PProcCall(c, t, iName), True)
+            Return
         End If
-        oRet.Add(Tuple.Create(PRewrite(t), True))
-        Return oRet
+        If sFirst = "drop" AndAlso PWordAt(t, iAfter) = "index" Then
+            ' drop index T.i
+            Dim iT = PNext(t, iAfter + 1)
+            Yield Tuple.Create("drop index " & t(iT + 2) & " on " & t(iT), False)
+            Return
+        End If
+        Dim iDepth = 0
+        For k = 0 To t.Count - 1
+            If t(k) = "(" Then iDepth += 1
+            If t(k) = ")" Then iDepth -= 1
+            If iDepth <> 0 OrElse sFirst <> "select" Then Continue For
+            If PWordAt(t, k) = "from" Then Exit For
+            If PWordAt(t, k) = "into" Then
+                ' select ... into T from ...
+                Dim iT = PNext(t, k + 1), sT = t(iT)
+                t.RemoveRange(k, iT - k + 1)
+                Yield Tuple.Create("create table " & sT & " as " & PRewrite(t), False)
+                Return
+            End If
+        Next
+        Yield Tuple.Create(PRewrite(t), True)
+    End Function
+
+    ' Where each statement of a batch begins: at select (not after union/all/as or an insert's
+    ' target), insert, drop, create or if; an if keeps its test, one statement and else with one.
+    Private Shared Function PStatements(ByVal t As List(Of String)) As List(Of Integer)
+        Dim l As New List(Of Integer), d = 0, iCase = 0, bAbsorb = False, bInsert = False
+        For k = 0 To t.Count - 1
+            If t(k) = "(" Then d += 1
+            If t(k) = ")" Then d -= 1
+            Dim w = PWordAt(t, k)
+            If d <> 0 OrElse w = "" Then Continue For
+            If w = "case" Then iCase += 1
+            If w = "end" AndAlso iCase > 0 Then iCase -= 1
+            If w = "else" AndAlso iCase = 0 Then bAbsorb = True
+            If Not {"select", "insert", "drop", "create", "if"}.Contains(w) Then Continue For
+            If w = "select" AndAlso (bInsert OrElse {"union", "all", "as"}.Contains(PWordAt(t, PPrev(t, k - 1)))) Then bInsert = False : Continue For
+            If Not bAbsorb AndAlso (l.Count > 0 OrElse k = PNext(t, 0)) Then l.Add(k)
+            bAbsorb = (w = "if")
+            bInsert = (w = "insert")
+        Next
+        Return l
     End Function
 
     ' exec P @a=1,@b='x'  ->  call P(...) in the order of P's parameters, NULL for those not named.
@@ -199,6 +254,8 @@ Public Class SqlServerConnection
             If t(k).StartsWith("[") Then t(k) = "`" & t(k).Trim("["c, "]"c) & "`"
             If w = "isnull" AndAlso PWordAt(t, PNext(t, k + 1)) = "(" Then t(k) = "ifnull"
             If w = "getdate" Then t(k) = "now"
+            If w = "sysobjects" Then t(k) = "(select TABLE_NAME as name, TABLE_NAME as id from information_schema.TABLES where TABLE_SCHEMA = database()) as sysobjects"
+            If w = "sysindexes" Then t(k) = "(select INDEX_NAME as name, TABLE_NAME as id from information_schema.STATISTICS where TABLE_SCHEMA = database()) as sysindexes"
             If (w = ">" OrElse w = "<" OrElse w = "!") AndAlso k + 2 < t.Count AndAlso t(k + 1).Trim = "" AndAlso (t(k + 2) = "=" OrElse (w = "<" AndAlso t(k + 2) = ">")) Then
                 t(k) &= t(k + 2) : t(k + 1) = "" : t(k + 2) = ""
             End If

@@ -1,8 +1,182 @@
 Imports NUnit.Framework
+Imports ClientDataManage
 
-''' <summary>The small helpers: dates, amounts in words, year-months, trees, input checks.</summary>
+''' <summary>The helpers: dates, amounts in words, year-months, trees, input checks, bill numbers, sums and
+''' subtotals, print matrices, captions, the master/detail grid and the report SQL run on MariaDB.</summary>
 <TestFixture>
 Public Class HelperTests
+
+    Private cd As ClientData
+    Private iDept As Integer
+
+    ' A department of its own with goods sold in Dec 2030 and Jan 2031, its banks and their bills.
+    <OneTimeSetUp>
+    Public Sub Connect()
+        cd = New ClientData
+        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+        X("delete from TDepartment where JClassCode='HT9'", "insert into TDepartment (JClassCode,JClassName) values ('HT9','辅助部')")
+        iDept = cd.PRunSelectCmd("select max(JID) from TDepartment", True).Tables(0).Rows(0)(0)
+        X("delete from TGoods where JGoodsCode like 'HT%'", "insert into TGoods (JGoodsCode,JGoodsName) values ('HT1','衬衫'),('HT2','裤子')")
+        Dim g = cd.PRunSelectCmd("select min(JID) from TGoods where JGoodsCode like 'HT%'", True).Tables(0).Rows(0)(0)
+        For Each a In {({"2030-12-15", g, 2, 10}), ({"2031-01-05", g, 3, 10}), ({"2031-01-06", g + 1, 1, 7})}
+            X("insert into TStockIOBill (JBillType,JDeptID,JBillDate) values (1201," & iDept & ",'" & a(0) & "')",
+              "insert into TStockIOGrid (JBillID,JGoodsID,JGridQty,JGridPrice,JCostPrice) select max(JID)," & a(1) & "," & a(2) & "," & a(3) & ",6 from TStockIOBill")
+        Next
+        X("insert into TBank (JDeptID) values (" & iDept & ")")
+        Dim b = cd.PRunSelectCmd("select max(JID) from TBank", True).Tables(0).Rows(0)(0)
+        X("insert into TBankAcc (JBankID,JYear,JMonth,JOpenAmt) values (" & b & ",2031,1,1000)",
+          "insert into TBankIOBill (JBillDate,JDeptID,JBankID,JOperationType,JBillAmt) values ('2031-01-05'," & iDept & "," & b & ",1,100)",
+          "insert into TIncomeExpensesBill (JBillDate,JDeptID,JBillType,JBankID,JBillAmt) values ('2031-01-05'," & iDept & ",1503," & b & ",30)",
+          "insert into TStockAccHist (JYear,JMonth,JDeptID,JOpenAmt,JCurrentInAmt,JCurrentOutAmt,JStockAmt) values (2031,1," & iDept & ",50,500,300,250)")
+    End Sub
+
+    Private Sub X(ByVal ParamArray sSql() As String)
+        For Each s In sSql
+            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
+        Next
+    End Sub
+
+    Private Function T(ByVal sCols As String, ByVal ParamArray oRows()() As Object) As DataTable
+        Dim dt As New DataTable
+        For Each c In sCols.Split(","c)
+            Dim a = (c & ":").Split(":"c)
+            dt.Columns.Add(a(0), If(a(1) = "s", GetType(String), If(a(1) = "i", GetType(Integer), If(a(1) = "d", GetType(Date), GetType(Decimal)))))
+        Next
+        For Each r In oRows
+            dt.Rows.Add(r)
+        Next
+        Return dt
+    End Function
+
+    <Test>
+    Public Sub BillNumberFollowsTheCounter()
+        X("delete from TBillNumber where JDeptID=" & iDept, "insert into TBillNumber (JDeptID,JBillInfoID,JMonthNO,JBillLastNO) values (" & iDept & ",1201,3,41)")
+        Dim o As New ClientShare.ClientLogic
+        Assert.AreEqual("000042", o.PAddBillNum(iDept, 1201, "03"))
+        Assert.AreEqual("000001", o.PAddBillNum(iDept, 1201, "04"))
+        Assert.AreEqual("辅助部", o.PIDtoName(iDept, "TDepartment", "JClassName"))
+        Assert.AreEqual("", o.PIDtoName(-5, "TDepartment", "JClassName"))
+    End Sub
+
+    <Test>
+    Public Sub ColumnSumsAndSubtotals()
+        Dim dt = T("JName:s,JQty,JAmt", {"A", 1.234D, 10D}, {"A", DBNull.Value, 5D}, {"B", 2D, 1D}, {"B", 1D, 1D})
+        Dim o As New ClientShare.ClientLogic
+        Assert.AreEqual(4.234D, o.PSum(dt.DefaultView, "JQty"))
+        Dim rc As New ClientShare.RowColumn
+        Dim g = rc.PGroupByDataTable1(T("JTaxRate,JGridAmt", {0.13D, 113D}, {0.06D, 10D}, {0.13D, 100D}), "JTaxRate", "JGridAmt")
+        Assert.AreEqual(213D, g.Select("JTaxRate = 0.13")(0)("JGridAmt"))
+        Dim ds As New DataSet : ds.Tables.Add(dt.Copy)
+        rc.PColumnSum(ds, "JName", "0.00", "0.00")
+        Assert.AreEqual({"合计", 4.23D, 17D}, ds.Tables(0).Rows(4).ItemArray)
+        rc.PSubSumByColumn(dt, "JName")
+        Assert.AreEqual({"小计", 1.234D, 15D}, dt.Rows(2).ItemArray)
+        Dim dtEmpty = T("JName:s,JQty")
+        ds = New DataSet : ds.Tables.Add(dtEmpty)
+        rc.PColumnSum(ds, "JName", "0.00", "0.00")
+        Assert.AreEqual({"合计", 0D}, dtEmpty.Rows(0).ItemArray)
+    End Sub
+
+    <Test>
+    Public Sub GoodsLedgerMonthSubtotalsCrossTheYear()
+        Dim dt = T("JBillDate:d,JSummary:s,JCurrentInQty,JCurrentInAmt,JCurrentInPrice,JCurrentOutQty,JCurrentOutAmt,JCurrentOutPrice,JStockQty,JStockPrice,JStockAmt")
+        dt.Rows.Add(DBNull.Value, "期初", 0, 0, 0, 0, 0, 0, 10, 10, 100)
+        dt.Rows.Add(#12/5/2030#, "进", 30, 500)
+        dt.Rows.Add(#12/20/2030#, "出", DBNull.Value, DBNull.Value, DBNull.Value, 25)
+        dt.Rows.Add(#1/10/2031#, "进", 10, 200)
+        dt.Rows.Add(DBNull.Value, "合计")
+        Dim ds As New DataSet : ds.Tables.Add(dt)
+        Dim dsPrice As New DataSet : dsPrice.Tables.Add(T("JYearMonth,JStockPrice", {203012, 16}))
+        Dim rc As New ClientShare.RowColumn
+        rc.PAddGoodsListAllMonthsRowSubSum(ds, dsPrice, "JBillDate", 203012, 203101, "0.00", "0.00")
+        Assert.AreEqual(7, dt.Rows.Count)
+        Assert.AreEqual({"本月小计", 15D, 240D, 360D}, {dt.Rows(3)("JSummary"), dt.Rows(3)("JStockQty"), dt.Rows(3)("JStockAmt"), dt.Rows(3)("JCurrentOutAmt")})
+        Assert.AreEqual({25D, 17.6D, 440D, 0D}, {dt.Rows(5)("JStockQty"), dt.Rows(5)("JStockPrice"), dt.Rows(5)("JStockAmt"), dt.Rows(5)("JCurrentOutAmt")})
+    End Sub
+
+    <Test>
+    Public Sub MonthlyGroupBySqlGivesEachMonthsTotals()
+        Dim s = New ClientShare.CreateSqlCommand().PGetGroupByTableSqlText("VSaleAnalyse", "JGoodsID,JGoodsCode,JGoodsName", "JGoodsID,JSaleQty,JSaleAmt", " and JDeptID=" & iDept, 203012, 203101)
+        Dim dt = cd.PRunSelectCmd(s, True).Tables(0)
+        Assert.AreEqual(2, dt.Rows.Count)
+        Assert.AreEqual({"HT1", 2D, 20D, 3D, 30D}, {dt.Rows(0)("JGoodsCode"), dt.Rows(0)("JQty203012"), dt.Rows(0)("JAmt203012"), dt.Rows(0)("JQty203101"), dt.Rows(0)("JAmt203101")})
+        Assert.AreEqual({"HT2", 0D, 7D}, {dt.Rows(1)("JGoodsCode"), dt.Rows(1)("JAmt203012"), dt.Rows(1)("JAmt203101")})
+        s = New ClientShare.CreateSqlCommand().PGetGroupByTableByDateSqlText("VSaleAnalyse", "JGoodsID,JGoodsCode", "JGoodsID,JSaleQty", " and JDeptID=" & iDept, 20310105, 20310106)
+        dt = cd.PRunSelectCmd(s, True).Tables(0)
+        Assert.AreEqual({3D, 0D, 0D, 1D}, {dt.Rows(0)("JQty20310105"), dt.Rows(0)("JQty20310106"), dt.Rows(1)("JQty20310105"), dt.Rows(1)("JQty20310106")})
+    End Sub
+
+    <Test>
+    Public Sub FundDailyReportAndDeptAnalysisRunOnTheirWorkTables()
+        Dim o As New ClientShare.CreateSqlCommand
+        Dim dt = cd.PRunSelectCmd(o.PGetFundDailyReport_Current("TmpHelperFund", " where JBillDate between '2031-01-01' and '2031-01-31'", " where JID=" & iDept), True).Tables(0)
+        Assert.AreEqual({"2031-01-05", 100D, 30D}, {dt.Rows(0)("JBillDate"), dt.Rows(0)("JCurrentInAmt"), dt.Rows(0)("JCurrentOutAmt")})
+        dt = cd.PRunSelectCmd(o.PGetFundDailyReport_Open("TmpHelperFund", "2031-01-10", "2031-01-31", " where JID=" & iDept), True).Tables(0)
+        Assert.AreEqual(1070D, dt.Rows(0)("JOpenAmt"))
+        dt = cd.PRunSelectCmd(o.PGetDeptManageAnalyseSqlText("TmpHelperStock", " where JYear*100+JMonth between 203101 and 203101", " where TDepartment.JID=" & iDept, 203101), True).Tables(0)
+        Assert.AreEqual({37D, 13D, 50D, 250D, 500D}, {dt.Rows(0)("JSaleAmt"), dt.Rows(0)("JGPAmt"), dt.Rows(0)("JOpenAmt"), dt.Rows(0)("JStockAmt"), dt.Rows(0)("JStockInAmt")})
+        Assert.AreEqual(0, cd.PRunSelectCmd("select count(*) from information_schema.TABLES where TABLE_SCHEMA=database() and TABLE_NAME like 'tmphelper%'", True).Tables(0).Rows(0)(0))
+    End Sub
+
+    <Test>
+    Public Sub ColourSizeMatrixOfABillsPrintRows()
+        Dim oBill = T("JGoodsID,JGoodsName:s,JUnit:s,JGridQty,JGridPrice,JDiscRate,JGridAmt", {1, "衬衫", "件", 3, 3.33D, 1, 10D}, {2, "帽子", "顶", 2, 5, 1, 10D})
+        Dim oAtt = T("JGoodsID,JAuxAttID1,JClassCode1:s,JClassName1:s,JAuxAttID2,JClassCode2:s,JAuxQty", {1, 11, "R", "红", 21, "S", 1}, {1, 11, "R", "红", 22, "M", 1}, {1, 12, "W", "白", 21, "S", 1})
+        Dim dt = New ClientShare.RowColumn().PAddAttWithBill(oBill, oAtt, 0)
+        Assert.AreEqual(3, dt.Rows.Count)
+        Assert.AreEqual({"红", 1D, 1D, 2D, 6.66D}, {dt.Rows(0)("JClassName1"), dt.Rows(0)("JGridQty_21"), dt.Rows(0)("JGridQty_22"), dt.Rows(0)("JGridQty"), dt.Rows(0)("JGridAmt")})
+        Assert.AreEqual({"白", 1D, DBNull.Value, 3.34D}, {dt.Rows(1)("JClassName1"), dt.Rows(1)("JGridQty_21"), dt.Rows(1)("JGridQty_22"), dt.Rows(1)("JGridAmt")})
+        Assert.AreEqual({0, "帽子", 2D}, {dt.Rows(2)("JAuxAttID1"), dt.Rows(2)("JGoodsName"), dt.Rows(2)("JGridQty")})
+    End Sub
+
+    <Test>
+    Public Sub HeaderCaptionsFromFieldNames()
+        Dim o As New ClientShare.Header
+        Assert.AreEqual("货品编码", o.HeaderEToC("JGoodsCode", 0))
+        Assert.AreEqual("JNoSuchField", o.HeaderEToC("JNoSuchField", 0))
+        Dim g As New C1.Win.C1FlexGrid.C1FlexGrid
+        Using f As New Form
+            f.Controls.Add(g) : f.Show()
+            g.DataSource = T("JGoodsCode:s,JOpenQty,JOpenAmt")
+            o.PHeaderCenterEtoC(g, 2, 3)
+            Assert.AreEqual({"货品编码", "期初", "期初", "货品编码", "数量", "金额"}, {g(0, 1), g(0, 2), g(0, 3), g(1, 1), g(1, 2), g(1, 3)})
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub MasterRowOpensItsDetailRows()
+        Dim ds As New DataSet
+        ds.Tables.Add(T("JID,JBillCode:s,JBillAmt", {1, "B01", 30}, {2, "B02", 0}))
+        ds.Tables.Add(T("JBillID,JGoodsName:s,JGridQty", {1, "衬衫", 2}, {1, "裤子", 1}))
+        Dim gMaster As New C1.Win.C1FlexGrid.C1FlexGrid With {.Dock = DockStyle.Fill}, gDetail As New C1.Win.C1FlexGrid.C1FlexGrid
+        Using f As New Form
+            f.Controls.Add(gMaster) : f.Show()
+            Dim o As New ClientShare.MasterDetail(gMaster, gDetail) With {.MasterDataTable = ds.Tables(0), .DetailDataTable = ds.Tables(1),
+                .ParentCol = ds.Tables(0).Columns("JID"), .ChildCol = ds.Tables(1).Columns("JBillID"), .iFunID = 1201}
+            o.PMasterDetailGird()
+            Application.DoEvents()
+            Dim oClick = GetType(DataGridView).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            ' a bill without lines, then a cell off the icon column, open nothing; the first bill's icon opens its lines
+            For Each r In {gMaster.GetCellDisplayRectangle(-1, 1, False), gMaster.GetCellDisplayRectangle(1, 0, False), gMaster.GetCellDisplayRectangle(-1, 0, False)}
+                Assert.IsFalse(gDetail.Visible)
+                oClick.Invoke(gMaster, {New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0)})
+            Next
+            Assert.IsTrue(gDetail.Visible)
+            Assert.AreEqual({3, "裤子"}, {gDetail.Rows.Count, gDetail(2, "JGoodsName")})
+            o.PRemoveEvent()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub LevelReportRollsRowsUpTheTree()
+        Dim oTree = T("JID,JParentID,JClassName:s", {1, 0, "服装"}, {2, 1, "上衣"}, {3, 0, "食品"}, {4, 2, "衬衫"})
+        Dim ds As New DataSet : ds.Tables.Add(T("JClassID:i,JAmt", {3, 5}, {2, 10}))
+        Assert.AreEqual(2, New ClientShare.TreeRelation().PLevelReport(ds, oTree, "JClassID", "JClassName", 0, ""))
+        Dim dt = ds.Tables(0)
+        Assert.IsFalse(dt.Columns.Contains("JClassName_3"))
+        Assert.AreEqual({"服装", "上衣", 10D}, {dt.Rows(0)("JClassName_1"), dt.Rows(0)("JClassName_2"), dt.Rows(0)("JAmt")})
+        Assert.AreEqual({"食品", DBNull.Value}, {dt.Rows(1)("JClassName_1"), dt.Rows(1)("JClassName_2")})
+    End Sub
 
     <Test>
     Public Sub LastDateInMonthKnowsLeapYearsAndMovesOn()
