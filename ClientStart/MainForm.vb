@@ -27,6 +27,7 @@ Public Class MainForm
         ' 15 POS
         ' 16 消息与邮件
         ' 17 辅助类
+        PAddJob("17 单据与明细 (MasterDetail)", AddressOf PBillMasterDetail)
         For Each oJob In oJobs
             lstJobs.Items.Add(oJob.Key)
         Next
