@@ -63,3 +63,7 @@ ALTER TABLE TStockAccHist ADD COLUMN IF NOT EXISTS JYear int NOT NULL DEFAULT 0,
   ADD COLUMN IF NOT EXISTS JCurrentOutAmt decimal(18,4) NOT NULL DEFAULT 0, ADD COLUMN IF NOT EXISTS JStockAmt decimal(18,4) NOT NULL DEFAULT 0;
 CREATE OR REPLACE VIEW VStockAccGather AS SELECT JYear, JMonth, JDeptID, SUM(JOpenAmt) AS JOpenAmt, SUM(JCurrentInAmt) AS JCurrentInAmt,
   SUM(JCurrentOutAmt) AS JCurrentOutAmt, SUM(JStockAmt) AS JStockAmt FROM TStockAccHist GROUP BY JYear, JMonth, JDeptID;
+
+-- brands, whose name a bill line takes from the goods' JBrandID (ClientLogic.PGoodsRowToRowBarCode)
+CREATE TABLE IF NOT EXISTS TBrand (JID int AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE TBrand ADD COLUMN IF NOT EXISTS JClassName varchar(50) NOT NULL DEFAULT '';

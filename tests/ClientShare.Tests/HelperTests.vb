@@ -227,4 +227,113 @@ Public Class HelperTests
         Assert.IsFalse(o.PIsNumber("0"))
     End Sub
 
+    <Test>
+    Public Sub GoodsRowsBecomeBillLinesAndCodesAreChecked()
+        Dim o As New ClientShare.ClientLogic
+        X("insert into TBrand (JClassName) values ('辅助牌')")
+        Dim iBrand = cd.PRunSelectCmd("select max(JID) from TBrand", True).Tables(0).Rows(0)(0)
+        Dim oGoods = T("JID:i,JGoodsCode:s,JGoodsName:s,JModel:s,JUnit:s,JBarCode:s,JSale3Price,JPointSalePrice,JBrandID:i", {7, "G7", "衬衫", "L", "件", "697", 9, 10, iBrand})
+        Dim oLine = T("JGoodsID:i,JGoodsCode:s,JGoodsName:s,JModel:s,JUnit:s,JBarCode:s,JSale3Price,JGridQty,JPointSalePrice,JPointSaleAmt,JBrandName:s,JSuitID:i")
+        Dim r = oLine.NewRow : r("JGridQty") = 3
+        o.PGoodsRowToRowBarCode(r, oGoods.Rows(0), 0)
+        Assert.AreEqual({7, "衬衫", "697", 30D, "辅助牌"}, {r("JGoodsID"), r("JGoodsName"), r("JBarCode"), r("JPointSaleAmt"), r("JBrandName")})
+        r = oLine.NewRow
+        o.PGoodsRowToRow(r, oGoods.Rows(0), 0, 4)
+        Assert.AreEqual({7, "G7", 4, 1D}, {r("JGoodsID"), r("JGoodsCode"), r("JSuitID"), r("JGridQty")})
+        oLine.Rows.Add(r) : oLine.Rows.Add(oLine.NewRow) : oLine.Rows.Add(oLine.NewRow)
+        oLine.AcceptChanges() : oLine.Rows(2)("JGoodsCode") = "g8"
+        Dim ds As New DataSet : ds.Tables.Add(oLine)
+        Assert.AreEqual({2, -1, 2, -1}, {o.PChkUniqueCode(ds, "JGoodsCode", "G8"), o.PChkUniqueCode(ds, "JGoodsCode", "G9"),
+            o.PChkUniqueCode(oLine.DefaultView, "JGoodsCode", "G8", 0), o.PChkUniqueCode(oLine.DefaultView, "JGoodsCode", "G8", 2)})
+        oLine.Rows(2).Delete()
+        Assert.AreEqual(-1, o.PChkUniqueCode(ds, "JGoodsCode", "G8"))
+        Dim sLeave = "x"
+        ClientShare.ClientLogic.PChkDataColNull(ds, Nothing, sLeave, 1)
+        Assert.AreEqual({"", 0D, ""}, {oLine.Rows(1)("JGoodsName"), oLine.Rows(1)("JGridQty"), sLeave})
+        Dim s1 = "AB0123", s2 = ""
+        Assert.IsTrue(o.PGetRightNumber(s1, s2))
+        Assert.AreEqual({"AB", "0123"}, {s1, s2})
+    End Sub
+
+    <Test>
+    Public Sub GarmentEditionsCallColourAndSizeByTheirOwnNames()
+        Dim iVer = SystemShare.SystemPara.iVerID
+        Dim p As New Panel, l As New Label With {.Text = "颜色："}, cb As New ComboBox, tv As New TreeView
+        cb.Items.AddRange({"颜色+尺码", "尺码"})
+        tv.Nodes.Add("全部").Nodes.Add("尺码组")
+        p.Controls.AddRange({l, cb, tv})
+        Dim ds As New DataSet : ds.Tables.Add(T("JSystemName:s,JCustomName:s", {"JColorName", "颜色名称"}, {"JGoodsName", "品名"}))
+        Try
+            SystemShare.SystemPara.iVerID = 50
+            ClientShare.ClientLogic.PCustomField(p, "花色", "规格")
+            Assert.AreEqual("颜色：", l.Text)
+            SystemShare.SystemPara.iVerID = 60
+            ClientShare.ClientLogic.PCustomField(p, "花色", "规格")
+            Assert.AreEqual({"花色：", "花色 + 规格", "规格", "规格组"}, {l.Text, cb.Items(0), cb.Items(1), tv.Nodes(0).Nodes(0).Text})
+            ClientPara.sColor = "花色"
+            ClientShare.ClientLogic.PSetCustomField(ds, True)
+            Assert.AreEqual({"花色名称", "品名"}, {ds.Tables(0).Rows(0)("JCustomName"), ds.Tables(0).Rows(1)("JCustomName")})
+        Finally
+            SystemShare.SystemPara.iVerID = iVer : ClientPara.sColor = "颜色"
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub HostXmlFilesAreWrittenMergedAndFiltered()
+        Dim o As New ClientShare.ClientLogic, oDir As New ClientShare.DirFile
+        Dim sName = "HelperTests.xml", sPath = oDir.PGetAppPath & "\" & sName
+        Dim dt = T("JID:i,JName:s", {1, "甲"}, {2, "乙"})
+        dt.TableName = "TSet" : dt.PrimaryKey = {dt.Columns(0)}
+        Dim ds As New DataSet : ds.Tables.Add(dt)
+        Try
+            o.PWriteToHostXml(sPath, ds)
+            dt.Rows(1)("JName") = "丙" : dt.Rows.Add(3, "丁")
+            Assert.IsTrue(o.PUpdateSrvXml(sPath, ds))
+            Dim dsRead = ClientShare.ClientLogic.PSelectFromHostXml(sName, "JID > 1")
+            Assert.AreEqual({"丙", "丁"}, dsRead.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("JName")).ToArray)
+        Finally
+            oDir.PKillExistFile(sPath)
+        End Try
+        Assert.IsFalse(IO.File.Exists(sPath))
+        oDir.PKillExistFile(sPath)
+    End Sub
+
+    <Test>
+    Public Sub ConditionPanelsLayOutTheirVisibleControls()
+        Dim p As New Panel, o As New ClientShare.ControlFix With {.x = 10, .y = 5, .ixRemove = 100, .iyRemove = 30}
+        Dim c = Enumerable.Range(0, 4).Select(Function(i) New RadioButton With {.Name = "rb" & i, .Height = 20}).ToArray
+        Using f As New Form
+            p.Controls.AddRange(c) : f.Controls.Add(p) : f.Show()
+            c(2).Checked = True
+            o.PSingleDisplay(c(1), False)
+            Assert.AreEqual(4, o.PAutoDispose(p, 2))
+            Assert.AreEqual({New Point(10, 5), New Point(110, 5), New Point(10, 35)}, {c(0).Location, c(2).Location, c(3).Location})
+            o.PGetHightOfContainer(p, 7)
+            Assert.AreEqual(62, p.Height)
+            Assert.AreEqual("rb2", o.PGetTrueRadioButtonName(p))
+            o.PHideAllControlsOfContainer(p)
+            Assert.AreEqual(1, o.PAutoDispose(p, 2))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub NumberBoxesRefuseWrongInput()
+        Dim o As New ClientShare.TextLimit, txt As New TextBox With {.Text = "13"}
+        Dim m As New ModalAnswer
+        o.PAskForMonth(txt)
+        StringAssert.Contains("月", m.sText)
+        txt.Text = "-1"
+        m = New ModalAnswer
+        Assert.IsFalse(o.PAskForDecimal(txt, 1))
+        Assert.AreEqual("0", txt.Text)
+        Assert.IsTrue(o.PAskForDecimal(txt, 0))
+        txt.Text = "1.5"
+        Dim e As New KeyPressEventArgs("."c)
+        o.PDecimalLimit(txt, e)
+        Assert.IsTrue(e.Handled)
+        e = New KeyPressEventArgs("7"c)
+        o.PDecimalLimit(txt, e)
+        Assert.IsFalse(e.Handled)
+    End Sub
+
 End Class
