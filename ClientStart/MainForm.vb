@@ -95,6 +95,7 @@ Public Class MainForm
                            End Function)
         PAddJob("G2 群发邮件", Function() New GroupMailForm())
         ' 17 辅助类
+        PAddJob("17 单据与明细 (MasterDetail)", AddressOf PBillMasterDetail)
         For Each oJob In oJobs
             lstJobs.Items.Add(oJob.Key)
         Next
