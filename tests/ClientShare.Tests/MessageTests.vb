@@ -98,10 +98,10 @@ Public Class MessageTests
         oClients.Tables.Add().Columns.Add("JEmail")
         oClients.Tables(0).Rows.Add("jia@example.com")
         oClients.Tables(0).Rows.Add("yi@example.com")
-        Dim iBefore = IO.Directory.GetFiles(sMailDir).Length
+        Dim oBefore = IO.Directory.GetFiles(sMailDir), iBefore = oBefore.Length
         Using o As New ModalCloser
             Assert.AreEqual(1, New GroupMail().PSendEmail("新品", "<b>New arrivals</b>", sAttach, oSender, oClients))
-            Dim oMails = IO.Directory.GetFiles(sMailDir).Select(Function(s) IO.File.ReadAllText(s)).Where(Function(s) s.Contains("PGI+TmV3IGFycml2YWxzPC9iPg==")).ToList()
+            Dim oMails = IO.Directory.GetFiles(sMailDir).Except(oBefore).Select(Function(s) IO.File.ReadAllText(s)).ToList()
             Assert.AreEqual(iBefore + 2, IO.Directory.GetFiles(sMailDir).Length)
             Assert.IsTrue(oMails.Any(Function(s) s.Contains("X-RcptTo: jia@example.com")) And oMails.Any(Function(s) s.Contains("X-RcptTo: yi@example.com")))
             Assert.IsTrue(oMails.All(Function(s) s.Contains("X-MailFrom: shop@example.com") And s.Contains("filename=""=?utf-8?B?5Lu355uu6KGoLnR4dA==?=""")))
