@@ -1,0 +1,73 @@
+Imports System.Reflection
+Imports NUnit.Framework
+Imports ClientDataManage
+Imports ClientShare
+
+''' <summary>The query-condition dialogs (C1 bill, C2 report, D5 member points), filled as a user would.</summary>
+<TestFixture>
+Public Class QueryDialogTests
+    Private cd As ClientData
+
+    <OneTimeSetUp>
+    Public Sub Connect()
+        cd = New ClientData
+        UISupportForm.objClientData = cd
+        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+    End Sub
+
+    Private Sub X(ByVal ParamArray sSql() As String)
+        For Each s In sSql
+            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
+        Next
+    End Sub
+
+    Private Shared Function C(ByVal f As Form, ByVal sName As String) As Control
+        Return f.Controls.Find(sName, True)(0)
+    End Function
+
+    ' types into a box and leaves it
+    Private Shared Sub Fill(ByVal f As Form, ByVal sName As String, ByVal sText As String)
+        Dim o As Control = C(f, sName)
+        o.Text = sText
+        GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Sub Ok(ByVal f As Form)
+        CType(C(f, "btnPOk"), Button).PerformClick()
+    End Sub
+
+    ' the bills of sTable the dialog's where clause selects
+    Private Function Bills(ByVal sTable As String, ByVal f As TSBillQueryConditionForm) As String
+        Dim ds = cd.PRunSelectCmd("select JBillCode from " & sTable & " " & f.sSelectCondition(0) & " order by JBillCode", True)
+        Assert.IsNotNull(ds, f.sSelectCondition(0))
+        Return String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+    End Function
+
+    Private Shared Function Bill(ByVal iID As Integer, ByVal sFrom As String, ByVal sTo As String) As TSBillQueryConditionForm
+        Dim f As New TSBillQueryConditionForm With {.iBillFunctionID = iID}
+        f.Show()
+        CType(C(f, "dtpJBillDate1"), DateTimePicker).Value = CDate(sFrom)
+        CType(C(f, "dtpJBillDate2"), DateTimePicker).Value = CDate(sTo)
+        Return f
+    End Function
+
+    <Test>
+    Public Sub PurchaseBillQuery()
+        X("delete from TStockIOBill where JID between 951 and 959", "delete from TStockIOGrid where JID between 951 and 959",
+          "delete from TSupClient where JID in (951,952)", "delete from TGoods where JID=951",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (951,'S951','供一',30800),(952,'S952','供二',30800)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (951,1),(952,1)",
+          "insert into TGoods (JID,JGoodsCode,JGoodsName) values (951,'G951','货一')",
+          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate) values (951,'P1',1101,1,951,'2026-03-05'),(952,'P2',1101,1,951,'2026-03-06')," &
+          "(953,'P3',1101,1,952,'2026-03-05'),(954,'P4',1101,1,951,'2026-04-01'),(955,'P5',1201,1,951,'2026-03-05'),(956,'P6',1101,1,951,'2026-03-07')",
+          "update TStockIOBill set JUseID=-1 where JID=956",
+          "insert into TStockIOGrid (JID,JBillID,JGoodsID) values (951,951,951),(952,953,951),(953,954,951)")
+        Dim f = Bill(1101, "2026-03-01", "2026-03-31")
+        Fill(f, "idxJDeptID", "01")
+        Fill(f, "idxJSupClientID", "S951")
+        Fill(f, "idxJGoodsID2", "G951")
+        Ok(f)
+        Assert.IsTrue(f.bIsCarryOut)
+        Assert.AreEqual("P1", Bills("TStockIOBill", f))
+    End Sub
+End Class
