@@ -5,3 +5,12 @@
 ALTER TABLE TStockIOBill ADD COLUMN IF NOT EXISTS JReceiveDaten datetime NULL;
 -- a partner's pinyin code, typed in the partner box like its code
 ALTER TABLE TSupClient ADD COLUMN IF NOT EXISTS JPYCode varchar(20) NOT NULL DEFAULT '';
+-- a stock's code, typed in the stock box (unique within its department)
+ALTER TABLE TStock ADD COLUMN IF NOT EXISTS JClassCode varchar(20) NOT NULL DEFAULT '';
+-- payment and collection bills: the paper sheet number and the bank account paid through
+ALTER TABLE TPayCollectBill ADD COLUMN IF NOT EXISTS JSheetNumber varchar(30) NOT NULL DEFAULT '',
+  ADD COLUMN IF NOT EXISTS JBankID int NOT NULL DEFAULT 0;
+-- bank accounts of the departments
+CREATE TABLE IF NOT EXISTS TBank (JID int AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE TBank ADD COLUMN IF NOT EXISTS JBankCode varchar(20) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JBankName varchar(50) NOT NULL DEFAULT '',
+  ADD COLUMN IF NOT EXISTS JDeptID int NOT NULL DEFAULT 0;

@@ -70,4 +70,51 @@ Public Class QueryDialogTests
         Assert.IsTrue(f.bIsCarryOut)
         Assert.AreEqual("P1", Bills("TStockIOBill", f))
     End Sub
+
+    <Test>
+    Public Sub StockBillQuery()
+        X("delete from TStockIOBill where JID between 961 and 969", "delete from TStock where JID=961",
+          "insert into TStock (JID,JClassCode,JClassName,JDeptID) values (961,'K961','二仓',1)",
+          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JStockID,JBillDate) values (961,'T1',1401,1,961,'2026-05-02'),(962,'T2',1401,1,1,'2026-05-02'),(963,'T3',1401,1,961,'2026-06-02')")
+        Dim f = Bill(1401, "2026-05-01", "2026-05-31")
+        Fill(f, "idxJDeptID", "01")
+        Fill(f, "idxJStockID", "K961")
+        Ok(f)
+        Assert.AreEqual("T1", Bills("TStockIOBill", f))
+    End Sub
+
+    <Test>
+    Public Sub PaymentBillQuery()
+        X("delete from TPayCollectBill where JID between 971 and 979", "delete from TBank where JID=971", "delete from TSupClient where JID=971",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (971,'S971','供三',30800)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (971,1)",
+          "insert into TBank (JID,JBankCode,JBankName,JDeptID) values (971,'B971','工行',1)",
+          "insert into TPayCollectBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate,JSheetNumber,JBankID) values " &
+          "(971,'F1',1501,1,971,'2026-07-01','N-1',971),(972,'F2',1501,1,971,'2026-07-01','N-2',971),(973,'F3',1501,1,971,'2026-07-01','N-1',0),(974,'F4',1502,1,971,'2026-07-01','N-1',971)")
+        Dim f = Bill(1501, "2026-07-01", "2026-07-01")
+        Fill(f, "idxJDeptID", "01")
+        Fill(f, "idxJSupClientID", "S971")
+        Fill(f, "txtJSheetNumber", "N-1")
+        Fill(f, "idxJBankID", "B971")
+        Ok(f)
+        Assert.AreEqual("F1", Bills("TPayCollectBill", f))
+    End Sub
+
+    <Test>
+    Public Sub BillQueryRefusesUnknownCodesAndReversedDatesAndCancelRunsNothing()
+        Dim f = Bill(1101, "2026-03-31", "2026-03-01")
+        Dim m As New ModalAnswer
+        Fill(f, "idxJDeptID", "99")
+        StringAssert.Contains("查询不到相关资料", m.sText)
+        Assert.AreEqual("", C(f, "idxJDeptID").Text)
+        Assert.AreEqual(0, f.iJID(1))
+        m = New ModalAnswer
+        Ok(f)
+        StringAssert.Contains("开始日期必须小于或等于截止日期", m.sText)
+        Assert.IsFalse(f.bIsCarryOut)
+        Assert.IsTrue(f.Visible)
+        CType(C(f, "btnPCancel"), Button).PerformClick()
+        Assert.IsFalse(f.bIsCarryOut)
+        Assert.IsNull(f.sSelectCondition(0))
+    End Sub
 End Class
