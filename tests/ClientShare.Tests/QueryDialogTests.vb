@@ -117,4 +117,33 @@ Public Class QueryDialogTests
         Assert.IsFalse(f.bIsCarryOut)
         Assert.IsNull(f.sSelectCondition(0))
     End Sub
+
+    <Test>
+    Public Sub ClearDeptMemberPointsAfterPosDayEnd()
+        X("delete from TMemberCard where JID in (981,982)", "delete from TPosBill where JID=981", "delete from tposcollectgridhist where JID=981",
+          "delete from TDepartment where JID=981", "delete from TUserDeptFunc where JDeptID=981", "insert into TDepartment (JID,JClassCode,JClassName) values (981,'981','分店')",
+          "insert into TUserDeptFunc (JUserID,JDeptID) values (1,981)",
+          "insert into TMemberCard (JID,JDeptID,JEndQty) values (981,981,40),(982,1,30)",
+          "insert into TPosBill (JID,JDeptID,JBillDate) values (981,981,now())", "insert into tposcollectgrid (JID,JBillID,JAmt) values (981,981,5)")
+        Dim f As New TSBillQueryConditionForm With {.iBillFunctionID = 30631}
+        f.Show()
+        Dim m As New ModalAnswer
+        Ok(f)
+        StringAssert.Contains("积分清零的机构", m.sText)
+        Fill(f, "idxJDeptID", "981")
+        Dim sTexts As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim o = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal)
+                               If o IsNot Nothing AndAlso o.DialogResult = DialogResult.None Then sTexts.Add(String.Join("", o.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(o)))) : o.DialogResult = DialogResult.Yes
+                           End Sub
+        t.Start()
+        Ok(f)
+        t.Stop()
+        Assert.That(String.Join("|", sTexts), Does.Match("^[^|]*日结[^|]*\|[^|]*积分清零[^|]*\|清零成功"))
+        Assert.AreEqual(0, cd.PRunSelectCmd("select JEndQty from TMemberCard where JID=981", True).Tables(0).Rows(0)(0))
+        Assert.AreEqual(30, cd.PRunSelectCmd("select JEndQty from TMemberCard where JID=982", True).Tables(0).Rows(0)(0))
+        Assert.AreEqual(1, cd.PRunSelectCmd("select count(*) from tposcollectgridhist where JID=981", True).Tables(0).Rows(0)(0))
+        Assert.IsTrue(f.bIsCarryOut)
+    End Sub
 End Class
