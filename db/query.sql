@@ -14,3 +14,8 @@ ALTER TABLE TPayCollectBill ADD COLUMN IF NOT EXISTS JSheetNumber varchar(30) NO
 CREATE TABLE IF NOT EXISTS TBank (JID int AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE TBank ADD COLUMN IF NOT EXISTS JBankCode varchar(20) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JBankName varchar(50) NOT NULL DEFAULT '',
   ADD COLUMN IF NOT EXISTS JDeptID int NOT NULL DEFAULT 0;
+-- the departments a user may query in reports and bills (all of his departments, inner ones included)
+CREATE OR REPLACE VIEW VUserDeptReportByAll AS SELECT f.JUserID, f.JDeptID, d.JClassCode, d.JClassName, d.JParentID, d.JDeptType, d.JNoUse
+  FROM TUserDeptFunc f JOIN TDepartment d ON d.JID = f.JDeptID;
+CREATE OR REPLACE VIEW VUserDeptFuncByAll AS SELECT * FROM VUserDeptReportByAll;
+CREATE OR REPLACE VIEW VUserDpetStockReportByAll AS SELECT * FROM VUserDeptReportByAll;

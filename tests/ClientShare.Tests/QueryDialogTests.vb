@@ -32,6 +32,17 @@ Public Class QueryDialogTests
         GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, {EventArgs.Empty})
     End Sub
 
+    ' answers every message box with Yes until stopped, keeping their texts
+    Private Shared Function Answering(ByVal sTexts As List(Of String)) As Timer
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim o = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal)
+                               If o IsNot Nothing AndAlso o.DialogResult = DialogResult.None Then sTexts.Add(String.Join("", o.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(o)))) : o.DialogResult = DialogResult.Yes
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
     Private Shared Sub Ok(ByVal f As Form)
         CType(C(f, "btnPOk"), Button).PerformClick()
     End Sub
@@ -132,12 +143,7 @@ Public Class QueryDialogTests
         StringAssert.Contains("积分清零的机构", m.sText)
         Fill(f, "idxJDeptID", "981")
         Dim sTexts As New List(Of String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim o = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal)
-                               If o IsNot Nothing AndAlso o.DialogResult = DialogResult.None Then sTexts.Add(String.Join("", o.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(o)))) : o.DialogResult = DialogResult.Yes
-                           End Sub
-        t.Start()
+        Dim t = Answering(sTexts)
         Ok(f)
         t.Stop()
         Assert.That(String.Join("|", sTexts), Does.Match("^[^|]*日结[^|]*\|[^|]*积分清零[^|]*\|清零成功"))
@@ -145,5 +151,28 @@ Public Class QueryDialogTests
         Assert.AreEqual(30, cd.PRunSelectCmd("select JEndQty from TMemberCard where JID=982", True).Tables(0).Rows(0)(0))
         Assert.AreEqual(1, cd.PRunSelectCmd("select count(*) from tposcollectgridhist where JID=981", True).Tables(0).Rows(0)(0))
         Assert.IsTrue(f.bIsCarryOut)
+    End Sub
+
+    <Test>
+    Public Sub Explore()
+        Dim sT As New List(Of String)
+        Dim t = Answering(sT)
+        For Each i In {61205, 61802, 61230}
+            Dim f As New TSReportQueryConditionForm With {.iReportJID = i}
+            f.Show()
+            If i = 61205 Then
+                CType(C(f, "dtpJBillDate1"), DateTimePicker).Value = #3/1/2026#
+                CType(C(f, "dtpJBillDate2"), DateTimePicker).Value = #3/31/2026#
+            End If
+            Fill(f, "idxJDeptID", "01")
+            Ok(f)
+            Console.WriteLine(String.Join("|", sT))
+            Console.WriteLine(i & " " & f.bIsCarryOut & " " & f.sSelectCondition(0) & " | " & f.sGroupByName & " | " & f.iFirstYM & "-" & f.iLastYM)
+            If f.oReportConditDataSet.Tables.Count > 0 Then
+                For Each r As DataRow In f.oReportConditDataSet.Tables(0).Rows
+                    Console.WriteLine("   " & String.Join(";", r.ItemArray))
+                Next
+            End If
+        Next
     End Sub
 End Class
