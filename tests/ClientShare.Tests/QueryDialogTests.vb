@@ -48,8 +48,8 @@ Public Class QueryDialogTests
     End Sub
 
     ' the bills of sTable the dialog's where clause selects
-    Private Function Bills(ByVal sTable As String, ByVal f As TSBillQueryConditionForm) As String
-        Dim ds = cd.PRunSelectCmd("select JBillCode from " & sTable & " " & f.sSelectCondition(0) & " order by JBillCode", True)
+    Private Function Bills(ByVal sTable As String, ByVal f As TSBillQueryConditionForm, Optional ByVal sCol As String = "JBillCode") As String
+        Dim ds = cd.PRunSelectCmd("select " & sCol & " from " & sTable & " " & f.sSelectCondition(0) & " order by " & sCol, True)
         Assert.IsNotNull(ds, f.sSelectCondition(0))
         Return String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Function
@@ -153,26 +153,81 @@ Public Class QueryDialogTests
         Assert.IsTrue(f.bIsCarryOut)
     End Sub
 
+    Private Shared Function Report(ByVal iID As Integer, Optional ByVal oSaved As TSReportQueryConditionForm = Nothing) As TSReportQueryConditionForm
+        Dim f As New TSReportQueryConditionForm With {.iReportJID = iID, .iCurrentYear = 2026, .iCurrentMonth = 3}
+        ' a report form hands its last conditions on to the next dialog
+        If oSaved IsNot Nothing Then f.oReportConditDataSet = oSaved.oReportConditDataSet : f.iJIDNew = oSaved.iJID : f.sSelectConditionNew = oSaved.sSelectCondition : f.Prices = oSaved.Prices
+        f.Show()
+        Return f
+    End Function
+
     <Test>
-    Public Sub Explore()
-        Dim sT As New List(Of String)
-        Dim t = Answering(sT)
-        For Each i In {61205, 61802, 61230}
-            Dim f As New TSReportQueryConditionForm With {.iReportJID = i}
-            f.Show()
-            If i = 61205 Then
-                CType(C(f, "dtpJBillDate1"), DateTimePicker).Value = #3/1/2026#
-                CType(C(f, "dtpJBillDate2"), DateTimePicker).Value = #3/31/2026#
-            End If
-            Fill(f, "idxJDeptID", "01")
-            Ok(f)
-            Console.WriteLine(String.Join("|", sT))
-            Console.WriteLine(i & " " & f.bIsCarryOut & " " & f.sSelectCondition(0) & " | " & f.sGroupByName & " | " & f.iFirstYM & "-" & f.iLastYM)
-            If f.oReportConditDataSet.Tables.Count > 0 Then
-                For Each r As DataRow In f.oReportConditDataSet.Tables(0).Rows
-                    Console.WriteLine("   " & String.Join(";", r.ItemArray))
-                Next
-            End If
+    Public Sub SalesReportByPriceRangeAndItsConditionsComeBack()
+        X("delete from TStockIOBill where JID between 991 and 999", "delete from TSupClient where JID=991",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (991,'C991','客一',30700)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (991,1)",
+          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate) values (991,'X1',1201,1,991,'2026-02-10'),(992,'X2',1209,1,991,'2026-02-28')," &
+          "(993,'X3',1201,1,0,'2026-02-10'),(994,'X4',1101,1,991,'2026-02-10'),(995,'X5',1201,1,991,'2026-03-01')")
+        Dim f = Report(61205)
+        CType(C(f, "dtpJBillDate1"), DateTimePicker).Value = #2/1/2026#
+        CType(C(f, "dtpJBillDate2"), DateTimePicker).Value = #2/28/2026#
+        Fill(f, "idxJDeptID", "01")
+        Fill(f, "idxJSupClientID", "C991")
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim o = Application.OpenForms.OfType(Of PriceRange).FirstOrDefault
+                               If o Is Nothing Then Return
+                               t.Stop()
+                               C(o, "txtBeginPrice1").Text = "0" : C(o, "txtEndPrice1").Text = "100"
+                               CType(C(o, "btnOk"), Button).PerformClick()
+                           End Sub
+        t.Start()
+        CType(C(f, "rdbJPriceRange"), RadioButton).PerformClick()
+        Assert.AreEqual(100, f.Prices(0, 1))
+        Ok(f)
+        Assert.AreEqual("X1,X2", Bills("TStockIOBill", f))
+        StringAssert.Contains("JPriceRanID", f.sGroupByName)
+        Dim g = Report(61205, f)
+        Assert.AreEqual("总部", C(g, "idxJDeptID").Text)
+        Assert.AreEqual("客一", C(g, "idxJSupClientID").Text)
+        Assert.AreEqual(#2/28/2026#, CType(C(g, "dtpJBillDate2"), DateTimePicker).Value.Date)
+        Assert.IsTrue(CType(C(g, "rdbJPriceRange"), RadioButton).Checked)
+        Ok(g)
+        Assert.AreEqual("X1,X2", Bills("TStockIOBill", g))
+    End Sub
+
+    <Test>
+    Public Sub StockReportByPeriodRefusesAReversedOne()
+        X("delete from TStockAccHist where JID between 1001 and 1009",
+          "insert into TStockAccHist (JID,JYear,JMonth,JDeptID) values (1001,2025,12,1),(1002,2026,1,1),(1003,2026,2,1),(1004,2026,1,2)")
+        Dim f = Report(61802)
+        Fill(f, "txtJMonth1", "2")
+        Fill(f, "txtJMonth2", "1")
+        Fill(f, "idxJDeptID", "01")
+        Dim m As New ModalAnswer
+        Ok(f)
+        StringAssert.Contains("开始期间不能大于截止期间", m.sText)
+        Fill(f, "txtJMonth1", "1")
+        Ok(f)
+        Assert.IsTrue(f.bIsCarryOut)
+        Assert.AreEqual(202601, f.iFirstYM)
+        Assert.AreEqual("1002", Bills("TStockAccHist", f, "JID"))
+    End Sub
+
+    <Test>
+    Public Sub AgeingBandsMustFollowEachOther()
+        Dim f = Report(61230)
+        Dim a = {"1", "30", "31", "60", "61", "90", "91", "120"}
+        For i = 0 To 7
+            Fill(f, "txtLadder" & (i \ 2 + 1) & "_" & (i Mod 2 + 1), a(i))
         Next
+        Fill(f, "txtLadder2_1", "30")
+        Dim m As New ModalAnswer
+        Ok(f)
+        StringAssert.Contains("账龄段设置错误", m.sText)
+        Fill(f, "txtLadder2_1", "31")
+        Ok(f)
+        Assert.IsTrue(f.bIsCarryOut)
+        Assert.AreEqual({1, 30, 31, 60, 61, 90, 91, 120, 121, 121}, f.iLadderDays.Take(10).ToArray)
     End Sub
 End Class
