@@ -64,49 +64,49 @@ Public Class QueryDialogTests
 
     <Test>
     Public Sub PurchaseBillQuery()
-        X("delete from TStockIOBill where JID between 951 and 959", "delete from TStockIOGrid where JID between 951 and 959",
-          "delete from TSupClient where JID in (951,952)", "delete from TGoods where JID=951",
-          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (951,'S951','供一',30800),(952,'S952','供二',30800)",
-          "insert into TSupplyDept (JSupplyID,JDeptID) values (951,1),(952,1)",
-          "insert into TGoods (JID,JGoodsCode,JGoodsName) values (951,'G951','货一')",
-          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate) values (951,'P1',1101,1,951,'2026-03-05'),(952,'P2',1101,1,951,'2026-03-06')," &
-          "(953,'P3',1101,1,952,'2026-03-05'),(954,'P4',1101,1,951,'2026-04-01'),(955,'P5',1201,1,951,'2026-03-05'),(956,'P6',1101,1,951,'2026-03-07')",
-          "update TStockIOBill set JUseID=-1 where JID=956",
-          "insert into TStockIOGrid (JID,JBillID,JGoodsID) values (951,951,951),(952,953,951),(953,954,951)")
+        X("delete from TStockIOBill where JID between 11951 and 11959", "delete from TStockIOGrid where JID between 11951 and 11959",
+          "delete from TSupClient where JID in (11951,11952)", "delete from TGoods where JID=11951",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (11951,'QS951','供一',30800),(11952,'QS952','供二',30800)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (11951,1),(11952,1)",
+          "insert into TGoods (JID,JGoodsCode,JGoodsName) values (11951,'QG951','货一')",
+          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate) values (11951,'P1',1101,1,11951,'2026-03-05'),(11952,'P2',1101,1,11951,'2026-03-06')," &
+          "(11953,'P3',1101,1,11952,'2026-03-05'),(11954,'P4',1101,1,11951,'2026-04-01'),(11955,'P5',1201,1,11951,'2026-03-05'),(11956,'P6',1101,1,11951,'2026-03-07')",
+          "update TStockIOBill set JUseID=-1 where JID=11956",
+          "insert into TStockIOGrid (JID,JBillID,JGoodsID) values (11951,11951,11951),(11952,11953,11951),(11953,11954,11951)")
         Dim f = Bill(1101, "2026-03-01", "2026-03-31")
         Fill(f, "idxJDeptID", "01")
-        Fill(f, "idxJSupClientID", "S951")
-        Fill(f, "idxJGoodsID2", "G951")
+        Fill(f, "idxJSupClientID", "QS951")
+        Fill(f, "idxJGoodsID2", "QG951")
         Ok(f)
         Assert.IsTrue(f.bIsCarryOut)
-        Assert.AreEqual("P1", Bills("TStockIOBill", f))
+        Assert.AreEqual("P1", Bills("TStockIOBill", f), f.sSelectCondition(0))
     End Sub
 
     <Test>
     Public Sub StockBillQuery()
-        X("delete from TStockIOBill where JID between 961 and 969", "delete from TStock where JID=961",
-          "insert into TStock (JID,JClassCode,JClassName,JDeptID) values (961,'K961','二仓',1)",
-          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JStockID,JBillDate) values (961,'T1',1401,1,961,'2026-05-02'),(962,'T2',1401,1,1,'2026-05-02'),(963,'T3',1401,1,961,'2026-06-02')")
+        X("delete from TStockIOBill where JID between 11961 and 11969", "delete from TStock where JID=11961",
+          "insert into TStock (JID,JClassCode,JClassName,JDeptID) values (11961,'QK961','二仓',1)",
+          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JStockID,JBillDate) values (11961,'T1',1401,1,11961,'2026-05-02'),(11962,'T2',1401,1,1,'2026-05-02'),(11963,'T3',1401,1,11961,'2026-06-02')")
         Dim f = Bill(1401, "2026-05-01", "2026-05-31")
         Fill(f, "idxJDeptID", "01")
-        Fill(f, "idxJStockID", "K961")
+        Fill(f, "idxJStockID", "QK961")
         Ok(f)
         Assert.AreEqual("T1", Bills("TStockIOBill", f))
     End Sub
 
     <Test>
     Public Sub PaymentBillQuery()
-        X("delete from TPayCollectBill where JID between 971 and 979", "delete from TBank where JID=971", "delete from TSupClient where JID=971",
-          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (971,'S971','供三',30800)",
-          "insert into TSupplyDept (JSupplyID,JDeptID) values (971,1)",
-          "insert into TBank (JID,JBankCode,JBankName,JDeptID) values (971,'B971','工行',1)",
+        X("delete from TPayCollectBill where JID between 11971 and 11979", "delete from TBank where JID=11971", "delete from TSupClient where JID=11971",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (11971,'QS971','供三',30800)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (11971,1)",
+          "insert into TBank (JID,JBankCode,JBankName,JDeptID) values (11971,'QB971','工行',1)",
           "insert into TPayCollectBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate,JSheetNumber,JBankID) values " &
-          "(971,'F1',1501,1,971,'2026-07-01','N-1',971),(972,'F2',1501,1,971,'2026-07-01','N-2',971),(973,'F3',1501,1,971,'2026-07-01','N-1',0),(974,'F4',1502,1,971,'2026-07-01','N-1',971)")
+          "(11971,'F1',1501,1,11971,'2026-07-01','N-1',11971),(11972,'F2',1501,1,11971,'2026-07-01','N-2',11971),(11973,'F3',1501,1,11971,'2026-07-01','N-1',0),(11974,'F4',1502,1,11971,'2026-07-01','N-1',11971)")
         Dim f = Bill(1501, "2026-07-01", "2026-07-01")
         Fill(f, "idxJDeptID", "01")
-        Fill(f, "idxJSupClientID", "S971")
+        Fill(f, "idxJSupClientID", "QS971")
         Fill(f, "txtJSheetNumber", "N-1")
-        Fill(f, "idxJBankID", "B971")
+        Fill(f, "idxJBankID", "QB971")
         Ok(f)
         Assert.AreEqual("F1", Bills("TPayCollectBill", f))
     End Sub
@@ -131,25 +131,23 @@ Public Class QueryDialogTests
 
     <Test>
     Public Sub ClearDeptMemberPointsAfterPosDayEnd()
-        X("delete from TMemberCard where JID in (981,982)", "delete from TPosBill where JID=981", "delete from tposcollectgridhist where JID=981",
-          "delete from TDepartment where JID=981", "delete from TUserDeptFunc where JDeptID=981", "insert into TDepartment (JID,JClassCode,JClassName) values (981,'981','分店')",
-          "insert into TUserDeptFunc (JUserID,JDeptID) values (1,981)",
-          "insert into TMemberCard (JID,JDeptID,JEndQty) values (981,981,40),(982,1,30)",
-          "insert into TPosBill (JID,JDeptID,JBillDate) values (981,981,now())", "insert into tposcollectgrid (JID,JBillID,JAmt) values (981,981,5)")
+        X("delete from TMemberCard where JID in (11981,11982)", "delete from TPosBill where JID=11981", "delete from tposcollectgridhist where JID=11981",
+          "insert into TMemberCard (JID,JDeptID,JEndQty) values (11981,1,40),(11982,2,30)",
+          "insert into TPosBill (JID,JDeptID,JBillDate) values (11981,1,now())", "insert into tposcollectgrid (JID,JBillID,JAmt) values (11981,11981,5)")
         Dim f As New TSBillQueryConditionForm With {.iBillFunctionID = 30631}
         f.Show()
         Dim m As New ModalAnswer
         Ok(f)
         StringAssert.Contains("积分清零的机构", m.sText)
-        Fill(f, "idxJDeptID", "981")
+        Fill(f, "idxJDeptID", "01")
         Dim sTexts As New List(Of String)
         Dim t = Answering(sTexts)
         Ok(f)
         t.Stop()
         Assert.That(String.Join("|", sTexts), Does.Match("^[^|]*日结[^|]*\|[^|]*积分清零[^|]*\|清零成功"))
-        Assert.AreEqual(0, cd.PRunSelectCmd("select JEndQty from TMemberCard where JID=981", True).Tables(0).Rows(0)(0))
-        Assert.AreEqual(30, cd.PRunSelectCmd("select JEndQty from TMemberCard where JID=982", True).Tables(0).Rows(0)(0))
-        Assert.AreEqual(1, cd.PRunSelectCmd("select count(*) from tposcollectgridhist where JID=981", True).Tables(0).Rows(0)(0))
+        Assert.AreEqual(0, cd.PRunSelectCmd("select JEndQty from TMemberCard where JID=11981", True).Tables(0).Rows(0)(0))
+        Assert.AreEqual(30, cd.PRunSelectCmd("select JEndQty from TMemberCard where JID=11982", True).Tables(0).Rows(0)(0))
+        Assert.AreEqual(1, cd.PRunSelectCmd("select count(*) from tposcollectgridhist where JID=11981", True).Tables(0).Rows(0)(0))
         Assert.IsTrue(f.bIsCarryOut)
     End Sub
 
@@ -163,16 +161,16 @@ Public Class QueryDialogTests
 
     <Test>
     Public Sub SalesReportByPriceRangeAndItsConditionsComeBack()
-        X("delete from TStockIOBill where JID between 991 and 999", "delete from TSupClient where JID=991",
-          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (991,'C991','客一',30700)",
-          "insert into TSupplyDept (JSupplyID,JDeptID) values (991,1)",
-          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate) values (991,'X1',1201,1,991,'2026-02-10'),(992,'X2',1209,1,991,'2026-02-28')," &
-          "(993,'X3',1201,1,0,'2026-02-10'),(994,'X4',1101,1,991,'2026-02-10'),(995,'X5',1201,1,991,'2026-03-01')")
+        X("delete from TStockIOBill where JID between 11991 and 11999", "delete from TSupClient where JID=11991",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (11991,'QC991','客一',30700)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (11991,1)",
+          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate) values (11991,'X1',1201,1,11991,'2026-02-10'),(11992,'X2',1209,1,11991,'2026-02-28')," &
+          "(11993,'X3',1201,1,0,'2026-02-10'),(11994,'X4',1101,1,11991,'2026-02-10'),(11995,'X5',1201,1,11991,'2026-03-01')")
         Dim f = Report(61205)
         CType(C(f, "dtpJBillDate1"), DateTimePicker).Value = #2/1/2026#
         CType(C(f, "dtpJBillDate2"), DateTimePicker).Value = #2/28/2026#
         Fill(f, "idxJDeptID", "01")
-        Fill(f, "idxJSupClientID", "C991")
+        Fill(f, "idxJSupClientID", "QC991")
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim o = Application.OpenForms.OfType(Of PriceRange).FirstOrDefault
@@ -198,8 +196,8 @@ Public Class QueryDialogTests
 
     <Test>
     Public Sub StockReportByPeriodRefusesAReversedOne()
-        X("delete from TStockAccHist where JID between 1001 and 1009",
-          "insert into TStockAccHist (JID,JYear,JMonth,JDeptID) values (1001,2025,12,1),(1002,2026,1,1),(1003,2026,2,1),(1004,2026,1,2)")
+        X("delete from TStockAccHist where JID between 11001 and 11009",
+          "insert into TStockAccHist (JID,JYear,JMonth,JDeptID) values (11001,2025,12,1),(11002,2026,1,1),(11003,2026,2,1),(11004,2026,1,2)")
         Dim f = Report(61802)
         Fill(f, "txtJMonth1", "2")
         Fill(f, "txtJMonth2", "1")
@@ -211,7 +209,7 @@ Public Class QueryDialogTests
         Ok(f)
         Assert.IsTrue(f.bIsCarryOut)
         Assert.AreEqual(202601, f.iFirstYM)
-        Assert.AreEqual("1002", Bills("TStockAccHist", f, "JID"))
+        Assert.AreEqual("11002", Bills("TStockAccHist", f, "JID"))
     End Sub
 
     <Test>
