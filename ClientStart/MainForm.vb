@@ -17,6 +17,22 @@ Public Class MainForm
         PAddJob("B5 价格区间", Function() New PriceRange())
         ' 7 基础窗体
         ' 8 浏览窗体
+        PAddJob("A1 供应商资料 (30800)", Function() New SupClientBrowseForm With {.iFunctionID = 30800})
+        PAddJob("A1 客户资料 (30700)", Function() New SupClientBrowseForm With {.iFunctionID = 30700})
+        PAddJob("A1 货运公司资料 (30701)", Function() New SupClientBrowseForm With {.iFunctionID = 30701})
+        PAddJob("A1 潜在客户资料 (30750)", Function() New SupClientBrowseForm With {.iFunctionID = 30750})
+        PAddJob("A1 客户选择 (30700 选择方式 1)", Function()
+                                                   Dim f As New SupClientBrowseForm With {.iFunctionID = 30700, .iChooseID = 1, .iDoubleClickID = 1}
+                                                   AddHandler f.FormClosed, Sub() If f.oReturnRow IsNot Nothing Then MessageBox.Show(f.oReturnRow("JSupClientCode") & " " & f.oReturnRow("JSupClientName"), "oReturnRow")
+                                                   Return f
+                                               End Function)
+        PAddJob("A3 银行账户 (30710)", Function() New BankBrowseForm())
+        PAddJob("A4 固定资产 (30720)", Function() New InOneAccItemBrowseForm With {.iFunctionID = 30720})
+        PAddJob("A4 待摊费用 (30730)", Function() New InOneAccItemBrowseForm With {.iFunctionID = 30730})
+        PAddJob("A5 货品结构 (31220)", Function() New ConstructionBrowForm With {.iFunctionID = 31220})
+        PAddJob("A5 货品关联 (30909)", Function() New ConstructionBrowForm With {.iFunctionID = 30909})
+        PAddJob("A6 销售促销计划 (31202)", Function() New PromoSaleBrowseForm With {.iFunctionID = 31202})
+        PAddJob("A6 客户促销计划 (31206)", Function() New PromoSaleBrowseForm With {.iFunctionID = 31206})
         ' 8 科目、提醒、日志
         ' 9 货品
         ' 10 选择框

@@ -21,6 +21,11 @@ Partial Public Class PromoSaleBrowseForm
 
 #Region "窗体的Load和Closed事件"
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
     Private Sub PromoSaleBrowseForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '设置标题

@@ -18,4 +18,26 @@ Public Class UIBrowseForm
         Me.pnlUIBrowse.BringToFront()
     End Sub
 
+    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        PHookGrids(Me)
+        MyBase.OnLoad(e)
+    End Sub
+
+    ' Mono's DataGrid starts an edit on entering even when read only, and fails on an empty list
+    ' that allows new rows; a read-only grid adds no rows, so its list is told so on entering.
+    Private Sub PHookGrids(ByVal oParent As System.Windows.Forms.Control)
+        For Each oCtl As System.Windows.Forms.Control In oParent.Controls
+            If TypeOf oCtl Is System.Windows.Forms.DataGrid Then AddHandler oCtl.Enter, AddressOf PGridEnter
+            PHookGrids(oCtl)
+        Next
+    End Sub
+
+    Private Sub PGridEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim oGrid As System.Windows.Forms.DataGrid = sender
+        If Not oGrid.ReadOnly OrElse oGrid.DataSource Is Nothing Then Exit Sub
+        Dim oManager As System.Windows.Forms.CurrencyManager = oGrid.BindingContext(oGrid.DataSource, oGrid.DataMember)
+        Dim oView As DataView = TryCast(oManager.List, DataView)
+        If oView IsNot Nothing Then oView.AllowNew = False
+    End Sub
+
 End Class
