@@ -24,8 +24,8 @@ CREATE OR REPLACE VIEW VBank AS SELECT b.*, CASE b.JBankType WHEN 1 THEN '银行
   d.JClassCode AS JDeptCode, d.JClassName AS JDeptName, IFNULL(c.JClassName, '') AS JClassName
   FROM TBank b JOIN TDepartment d ON d.JID = b.JDeptID LEFT JOIN TBasicSort c ON c.JID = b.JClassID;
 
--- fixed-asset (JFunctionID 30720) and prepaid-expense (30730) accounting items
-CREATE TABLE IF NOT EXISTS TInOneAccount (JID int AUTO_INCREMENT PRIMARY KEY, JFunctionID int NOT NULL DEFAULT 30720, JDeptID int NOT NULL DEFAULT 0,
+-- accounting items: fixed assets (30720, JClassID 1501) and prepaid expenses (30730, JClassID 1301)
+CREATE TABLE IF NOT EXISTS TInOneAccount (JID int AUTO_INCREMENT PRIMARY KEY, JDeptID int NOT NULL DEFAULT 0,
   JAccCode varchar(30) NOT NULL DEFAULT '', JAccName varchar(80) NOT NULL DEFAULT '', JParentID int NOT NULL DEFAULT 0, JDCID int NOT NULL DEFAULT 1,
   JClassID int NOT NULL DEFAULT 0, JNoUse int NOT NULL DEFAULT 0, JIsUsed int NOT NULL DEFAULT 0);
 CREATE OR REPLACE VIEW VInOneAccount AS SELECT a.*, d.JClassName AS JDeptName FROM TInOneAccount a JOIN TDepartment d ON d.JID = a.JDeptID;

@@ -103,9 +103,9 @@ Public Class BrowseFormTests
         X("DELETE FROM TSupClient WHERE JID BETWEEN 88000 AND 88999", "DELETE FROM TSupplyDept WHERE JSupplyID BETWEEN 88000 AND 88999",
           "DELETE FROM TBasicSort WHERE JID BETWEEN 88000 AND 88999",
           "INSERT INTO TBasicSort (JID, JClassCode, JClassName, JParentID, JFunctionID) VALUES (88001, 'BRP', '批发', 0, 30400), (88002, 'BRC', '二级批发', 88001, 30400), (88003, 'BRQ', '零售', 0, 30400)",
-          "INSERT INTO TSupClient (JID, JSupClientCode, JSupClientName, JClassID, JFunctionID) VALUES (88001, 'BR01', '甲客户', 88002, 30700), (88002, 'BR02', '乙客户', 0, 30700), " &
-          "(88003, 'BR03', '外机构客户', 88002, 30700), (88004, 'BR04', '供应商', 0, 30800)",
-          "INSERT INTO TSupplyDept (JSupplyID, JDeptID) VALUES (88001, 1), (88002, 1), (88003, 88002), (88004, 1)")
+          "INSERT INTO TSupClient (JID, JSupClientCode, JSupClientName, JClassID, JFunctionID, JPropertiesID) VALUES (88001, 'BR01', '甲客户', 88002, 30700, 0), " &
+          "(88002, 'BR02', '乙客户', 0, 30700, 0), (88003, 'BR03', '外机构客户', 88002, 30700, 0), (88004, 'BR04', '供应商', 0, 30800, 0), (88005, 'BR05', '货运公司', 0, 30700, 1)",
+          "INSERT INTO TSupplyDept (JSupplyID, JDeptID) VALUES (88001, 1), (88002, 1), (88003, 88002), (88004, 1), (88005, 1)")
     End Sub
 
     Private Shared Sub SelectClass(ByVal f As Form, ByVal iTag As Integer)
@@ -157,12 +157,14 @@ Public Class BrowseFormTests
     End Sub
 
     <Test>
-    Public Sub SuppliersAndPickModeThroughTheFilterPanel()
+    Public Sub SuppliersFreightAndPickModeThroughTheFilterPanel()
         SeedPartners()
-        Dim f = Open(New SupClientBrowseForm With {.iFunctionID = 30800})
-        SelectClass(f, 0)
-        Assert.AreEqual("88004", Listed(f))
-        f.Close()
+        For Each a In {({30800, 88004}), ({30701, 88005})}
+            Dim f = Open(New SupClientBrowseForm With {.iFunctionID = a(0)})
+            SelectClass(f, 0)
+            Assert.AreEqual(a(1).ToString, Listed(f))
+            f.Close()
+        Next
         Dim p = Open(New SupClientBrowseForm With {.iFunctionID = 30700, .iChooseID = 1, .iDoubleClickID = 1})
         C(p, "txtJGoodsName").Text = "客户"
         CType(C(p, "btnSeek"), Button).PerformClick()
@@ -194,16 +196,16 @@ Public Class BrowseFormTests
     <Test>
     Public Sub AccountingItemsListedByTheQueryAndDeleted()
         X("DELETE FROM TInOneAccount WHERE JID BETWEEN 88000 AND 88999",
-          "INSERT INTO TInOneAccount (JID, JFunctionID, JDeptID, JAccCode, JAccName) VALUES (88001, 30720, 1, 'BR1', '设备'), (88002, 30720, 1, 'BR2', '车辆')")
+          "INSERT INTO TInOneAccount (JID, JClassID, JDeptID, JAccCode, JAccName) VALUES (88001, 1501, 1, 'BR1', '设备'), (88002, 1501, 1, 'BR2', '车辆'), (88003, 1301, 1, 'BR3', '房租')")
         Dim o As New OnModal(Sub(d)
                                  CType(d, TSBillQueryConditionForm).bIsCarryOut = True
-                                 CType(d, TSBillQueryConditionForm).sSelectCondition(0) = " Where JAccCode like 'BR%'"
+                                 CType(d, TSBillQueryConditionForm).sSelectCondition(0) = " where JID>0 and JClassID = 1501"
                              End Sub)
         Dim f = Open(New InOneAccItemBrowseForm With {.iFunctionID = 30720}, o)
         Assert.AreEqual("88001,88002", Listed(f))
         Pick(CType(C(f, "dtgInOneAccItemBrowse"), DataGrid), "JID", 88001)
         Press(f, "PDelete")
-        Assert.AreEqual("88002", V("SELECT GROUP_CONCAT(JID) FROM TInOneAccount WHERE JID BETWEEN 88000 AND 88999"))
+        Assert.AreEqual("88002,88003", V("SELECT GROUP_CONCAT(JID ORDER BY JID) FROM TInOneAccount WHERE JID BETWEEN 88000 AND 88999"))
         f.Close()
     End Sub
 
