@@ -27,8 +27,26 @@ Public Class UIBrowseForm
     ' that allows new rows; a read-only grid adds no rows, so its list is told so on entering.
     Private Sub PHookGrids(ByVal oParent As System.Windows.Forms.Control)
         For Each oCtl As System.Windows.Forms.Control In oParent.Controls
-            If TypeOf oCtl Is System.Windows.Forms.DataGrid Then AddHandler oCtl.Enter, AddressOf PGridEnter
+            If TypeOf oCtl Is System.Windows.Forms.DataGrid Then
+                AddHandler oCtl.Enter, AddressOf PGridEnter
+                AddHandler CType(oCtl, System.Windows.Forms.DataGrid).DataSourceChanged, AddressOf PGridBound
+            End If
             PHookGrids(oCtl)
+        Next
+    End Sub
+
+    ' Mono's DataGrid draws only as many columns as it has bound ones, counted from the first, so a
+    ' column style the data lacks (never shown anyway) is moved behind the others.
+    Private Sub PGridBound(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim oGrid As System.Windows.Forms.DataGrid = sender
+        If oGrid.DataSource Is Nothing OrElse oGrid.TableStyles.Count = 0 Then Exit Sub
+        Dim oManager As System.Windows.Forms.CurrencyManager = oGrid.BindingContext(oGrid.DataSource, oGrid.DataMember)
+        Dim oView As DataView = TryCast(oManager.List, DataView)
+        If oView Is Nothing Then Exit Sub
+        Dim oStyles = oGrid.TableStyles(0).GridColumnStyles
+        For Each oStyle In oStyles.Cast(Of System.Windows.Forms.DataGridColumnStyle).Where(Function(c) Not oView.Table.Columns.Contains(c.MappingName)).ToList
+            oStyles.Remove(oStyle)
+            oStyles.Add(oStyle)
         Next
     End Sub
 

@@ -252,6 +252,8 @@ Public Class BrowseFormTests
         Assert.AreEqual("88001,88002", Listed(f), "void and other types left out")
         Assert.AreEqual("每周,星期一,星期三,星期五|每月,1日,10日,11日,31日", String.Join("|", f.listDataset.Tables(0).Select("", "JID").Select(Function(r) r("JPeriodDayDisp"))))
         Dim g = CType(C(f, "dtgPromoSaleBrowse"), DataGrid)
+        Dim oStyles = g.TableStyles(0).GridColumnStyles
+        Assert.Less(oStyles.IndexOf(oStyles("JPeriodDayDisp")), oStyles.IndexOf(oStyles("JGoodsCode")), "the period text drawn before the columns the list lacks")
         Pick(g, "JID", 88001)
         Press(f, "PChkBill")
         Assert.AreEqual({88001, 31206, 1}, {oEdit.iJVID, oEdit.iFunctionID, oEdit.iUseTypeID})
