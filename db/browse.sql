@@ -1,9 +1,5 @@
 -- The browse forms (issue 8, first part): partners, banks, accounting items, structures, promotions.
 
--- a department the user holds and no longer uses is left out of his lists
-CREATE OR REPLACE VIEW VUserDeptFunc AS SELECT f.JUserID, f.JDeptID, d.JClassCode, d.JClassName, d.JParentID, d.JDeptType, d.JNoUse
-  FROM TUserDeptFunc f JOIN TDepartment d ON d.JID = f.JDeptID;
-
 -- partners: JFunctionID 30800 supplier, 30700 client (JPropertiesID 1 freight company), 30750 potential client;
 -- categories in TBasicSort (JFunctionID 30500 suppliers, 30400 clients, 30300 areas); TSupplyDept: the departments using one
 ALTER TABLE TSupClient ADD COLUMN IF NOT EXISTS JTele varchar(30) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JAddress varchar(100) NOT NULL DEFAULT '',
