@@ -121,8 +121,8 @@ Partial Public Class ClientData
         Return Math.Max(n, 1)
     End Function
 
-    ''' <summary>Adds accounts read from Excel (table TAccount: JAccCode, JAccName ...) whose code is new;
-    ''' the parent comes from the code's levels (aryLevel: the digits of each level, e.g. 4-2-2).</summary>
+    ''' <summary>Adds accounts read from Excel (table TAccount: JAccCode, JAccName, JClassName the class's name,
+    ''' JAccDirection 借/贷) whose code is new; the parent comes from the code's levels (aryLevel: the digits of each level, e.g. 4-2-2).</summary>
     Public Function PInsertDataFromExcel(ByVal ds As DataSet, ByVal aryLevel() As String) As Boolean
         Try
             Dim oAcc = PQuery("select JID,JAccCode from TAccount")
@@ -136,8 +136,10 @@ Partial Public Class ClientData
                     iLen += CInt(l) : iLevel += 1
                 Next
                 If iLevel > 0 AndAlso oID.ContainsKey(sCode.Substring(0, iLen)) Then iParent = oID(sCode.Substring(0, iLen))
-                PExec("insert into TAccount (JAccCode,JAccName,JParentID,JDCID,JLevel) values (@p0,@p1,@p2,@p3,@p4)", sCode, r("JAccName"), iParent,
-                      If(ds.Tables(0).Columns.Contains("JDCID") AndAlso Not IsDBNull(r("JDCID")), r("JDCID"), 1), iLevel + 1)
+                Dim sClass = If(ds.Tables(0).Columns.Contains("JClassName"), r("JClassName").ToString, "")
+                Dim bCredit = ds.Tables(0).Columns.Contains("JAccDirection") AndAlso r("JAccDirection").ToString.StartsWith("贷")
+                PExec("insert into TAccount (JAccCode,JAccName,JParentID,JDCID,JClassID) values (@p0,@p1,@p2,@p3,ifnull((select max(JID) from TAccountClass where JClassName=@p4),0))",
+                      sCode, r("JAccName"), iParent, If(bCredit, -1, 1), sClass)
                 oID(sCode) = CInt(PQuery("select JID from TAccount where JAccCode=@p0", sCode).Tables(0).Rows(0)(0))
             Next
             Return True

@@ -18,6 +18,10 @@ Public Class MainForm
         ' 7 基础窗体
         ' 8 浏览窗体
         ' 8 科目、提醒、日志
+        PAddJob("A7 会计科目 (30770)", Function() New AccBrowse With {.iDeptID = ClientDataManage.ClientPara.iDeptID})
+        PAddJob("A7 选择末级科目", Function() New AccBrowse With {.iDeptID = ClientDataManage.ClientPara.iDeptID, .iAccChooseID = 1})
+        PAddJob("A10 客户生日提醒 (30700, 30天)", Function() New RemindBrowse With {.iFunctionID = 30700, .DayForNotice = 30})
+        PAddJob("A11 操作日志 (80010)", Function() New DailyBookForm With {.iFunctionID = 80010})
         ' 9 货品
         ' 10 选择框
         ' 11 查询条件

@@ -169,9 +169,9 @@ Public Class Print
     ''' <summary>
     ''' 按报表导出Excel: like PLoadToExcel for a report grid: the header controls' texts, then every
     ''' grid row over its visible columns, as wide as on screen; the first iFixedRows rows are the
-    ''' column headers. Shared, as RemindBrowse calls it through its oPrint without creating one.
+    ''' column headers.
     ''' </summary>
-    Public Shared Sub PExportExcelByReport(ByVal oGrid As Object, ByVal sTitle As String, ByVal ctlAppendTitle() As Control, ByVal iFixedRows As Integer)
+    Public Sub PExportExcelByReport(ByVal oGrid As Object, ByVal sTitle As String, ByVal ctlAppendTitle() As Control, ByVal iFixedRows As Integer)
         Dim sFileName As String = PAskExcelFile(sTitle)
         If sFileName = "" Then Exit Sub
         Dim oBook As IWorkbook = PNewWorkbook(sFileName)

@@ -118,6 +118,7 @@ Public Class RemindBrowse
             Case "PExcel"
                 Dim oAppendTitle(2) As Control
                 oAppendTitle(0) = Me.lblTitleTxt
+                oPrint = New Print
                 oPrint.PExportExcelByReport(Me.flgdBrowse, Me.Text, oAppendTitle, 1)
             Case "PExit"
                 Me.Close()

@@ -201,6 +201,8 @@ Partial Public Class TSReportQueryConditionForm
                     iJID(0) = CInt(Trim(Me.txtJYear1.Text)) * 100 + CInt(Trim(Me.txtJMonth1.Text))
                 Case 80010
                     sSelectCondition(0) = " where JLoginTime > = '" & Format(Me.dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and JLogoutTime < = '" & Format(Me.dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "'"
+                    If iJID(JFieldCode.cJDeptID) <> 0 Then sSelectCondition(0) &= sSelectCondition(JFieldCode.cJDeptID)
+                    If iJID(JFieldCode.cJInputrID) <> 0 Then sSelectCondition(0) &= sSelectCondition(JFieldCode.cJInputrID)
                 Case 61703, 61701
                     sSelectCondition(0) = Me.PGetDateCondition() & " and JBillType in (1503,1601,1201,1502,1207) "
                     If idxJDeptID.Text = "" Then
