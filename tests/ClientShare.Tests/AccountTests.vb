@@ -66,6 +66,13 @@ Public Class AccountTests
         End Sub
     End Class
 
+    Private Shared Iterator Function All(ByVal c As Control) As IEnumerable(Of Control)
+        Yield c
+        For Each k As Control In c.Controls
+            For Each o In All(k) : Yield o : Next
+        Next
+    End Function
+
     ' a tree as text: each node followed by its children in brackets
     Private Shared Function Tree(ByVal n As TreeNode) As String
         Return n.Text & If(n.Nodes.Count = 0, "", "(" & String.Join(",", n.Nodes.Cast(Of TreeNode).Select(AddressOf Tree)) & ")")
@@ -201,7 +208,18 @@ Public Class AccountTests
         Dim oForm As New RemindBrowse With {.iFunctionID = 30700, .DayForNotice = iDays}
         oForm.Show()
         Assert.AreEqual("B1,B2", String.Join(",", oForm.listDataset.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("JSupClientCode")).Where(Function(s) s Like "B#")))
-        Press(oForm, "PExcel", Answer(DialogResult.Cancel))
+        Dim sFile = IO.Path.Combine(IO.Path.GetTempPath(), "acc_remind.xls")
+        IO.File.Delete(sFile)
+        Press(oForm, "PExcel", Sub(d)
+                                   All(d).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                                   CType(All(d).First(Function(c) TypeOf c Is Button AndAlso c.Text = "Save"), Button).PerformClick()
+                               End Sub)
+        Using s = IO.File.OpenRead(sFile)
+            Dim oSheet = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheetAt(0)
+            Dim sCells = String.Join(",", Enumerable.Range(0, oSheet.LastRowNum + 1).SelectMany(Function(i) oSheet.GetRow(i).Cells.Select(Function(x) x.ToString)))
+            StringAssert.StartsWith("客户生日提醒,No.,客户编码,客户名称", sCells)
+            StringAssert.Contains(",B2,元旦,", sCells)
+        End Using
         oForm.Close()
     End Sub
 
@@ -225,7 +243,7 @@ Public Class AccountTests
         Assert.AreEqual("收银甲 2026-03-03", String.Join(",", CType(dtg.DataSource, DataSet).Tables("VUserLog").Rows.Cast(Of DataRow).Select(Function(r) r("JUserName") & " " & CDate(r("JLoginTime")).ToString("yyyy-MM-dd"))))
         Press(oForm, "PSeek", Seek(""))
         Assert.AreEqual(2, CType(dtg.DataSource, DataSet).Tables("VUserLog").Rows.Count)
-        X("delete from TUserLog")
+        X("delete from TUserLog", "delete from TUser where JID=99601")
         StringAssert.Contains("没有要查询的结果！", Press(oForm, "PSeek", Seek(""), Answer(DialogResult.OK)).sTexts)
         oForm.Close()
     End Sub
