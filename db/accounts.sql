@@ -27,10 +27,8 @@ INSERT IGNORE INTO TFinancePara (JID, JParaText) VALUES (41001, '3422');
 CREATE TABLE IF NOT EXISTS TAccGrid (JID int AUTO_INCREMENT PRIMARY KEY, JBillID int NOT NULL DEFAULT 0, JAccID int NOT NULL DEFAULT 0);
 CREATE TABLE IF NOT EXISTS TAccountAcc (JID int AUTO_INCREMENT PRIMARY KEY, JAccID int NOT NULL DEFAULT 0);
 
--- clients' birthdays and contacts
-ALTER TABLE TSupClient ADD COLUMN IF NOT EXISTS JDeptID int NOT NULL DEFAULT 0, ADD COLUMN IF NOT EXISTS JBirthday datetime NULL,
-  ADD COLUMN IF NOT EXISTS JTele varchar(30) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JEmail varchar(60) NOT NULL DEFAULT '';
-CREATE OR REPLACE VIEW VSupClient AS SELECT s.*, d.JClassName AS JDeptName FROM TSupClient s LEFT JOIN TDepartment d ON d.JID = s.JDeptID;
+-- clients' birthdays (VSupClient, made in browse.sql after this file, shows them)
+ALTER TABLE TSupClient ADD COLUMN IF NOT EXISTS JBirthday datetime NULL;
 
 -- the users' log-ins, written by the client program
 CREATE TABLE IF NOT EXISTS TUserLog (JID int AUTO_INCREMENT PRIMARY KEY, JUserID int NOT NULL DEFAULT 0, JDeptID int NOT NULL DEFAULT 0,

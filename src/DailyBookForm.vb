@@ -26,8 +26,6 @@ Public Class DailyBookForm
         If listDataset IsNot Nothing Then
             dtgDailyBook.TableStyles(0).MappingName = "VUserLog"
             dtgDailyBook.SetDataBinding(listDataset, "VUserLog")
-            ' The grid is read-only, so its list takes no new row (Mono's DataGrid would edit a new row it never drew).
-            CType(CType(BindingContext(listDataset, "VUserLog"), CurrencyManager).List, DataView).AllowNew = False
         End If
 
     End Sub
@@ -71,7 +69,6 @@ Public Class DailyBookForm
                         End If
                         dtgDailyBook.TableStyles(0).MappingName = "VUserLog"
                         dtgDailyBook.SetDataBinding(listDataset, "VUserLog")
-                        CType(CType(BindingContext(listDataset, "VUserLog"), CurrencyManager).List, DataView).AllowNew = False
 
                     End If
                 End If

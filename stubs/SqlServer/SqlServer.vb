@@ -2,7 +2,7 @@
 ' statement after the T-SQL forms the project's SQL sends are rewritten: exec/bare procedure calls
 ' with @name= arguments, isnull, getdate, select top n, alias = expr and @v = expr in a select list,
 ' convert(char/varchar(n), x[, 102]), + joining strings, [names], "> =", the declare/set/select
-' batch, if exists(...) ... else ... and insert into T select without columns.  Nothing more is translated.
+' batch and if exists(...) ... else ....  Nothing more is translated.
 Imports MySqlConnector
 Imports System.Text.RegularExpressions
 
@@ -30,7 +30,7 @@ Public Class SqlServerConnection
     Public Function PFill(ByVal sSql As String) As DataSet
         Dim ds As New DataSet
         Using c = POpen()
-            For Each s In PTranslate(c, sSql)
+            For Each s In PTranslate(c, PInsertColumns(c, sSql))
                 Using cmd As New MySqlCommand(s.Item1, c)
                     If s.Item2 Then
                         Dim ods As New DataSet
@@ -54,7 +54,7 @@ Public Class SqlServerConnection
     Public Function PExecute(ByVal sSql As String) As Integer
         Dim n As Integer
         Using c = POpen()
-            For Each s In PTranslate(c, sSql)
+            For Each s In PTranslate(c, PInsertColumns(c, sSql))
                 Using cmd As New MySqlCommand(s.Item1, c)
                     n += cmd.ExecuteNonQuery()
                 End Using
@@ -118,16 +118,6 @@ Public Class SqlServerConnection
         If sFirst = "exec" OrElse sFirst = "execute" OrElse (Not sKeyWords.Contains(sFirst) AndAlso (iAfter >= t.Count OrElse t(iAfter).StartsWith("@"))) Then
             oRet.Add(Tuple.Create(PProcCall(c, t, iName), True))
             Return oRet
-        End If
-        If sFirst = "insert" AndAlso PWordAt(t, PNext(t, PNext(t, 0) + 1)) = "into" Then
-            ' insert into T select ... without a column list fills T's columns but its identity, as SQL Server does.
-            Dim iT = PNext(t, PNext(t, PNext(t, 0) + 1) + 1), iSel = PNext(t, iT + 1)
-            If PWordAt(t, iSel) = "select" Then
-                Using cmd As New MySqlCommand("select group_concat(COLUMN_NAME order by ORDINAL_POSITION) from information_schema.COLUMNS where TABLE_SCHEMA=database() and TABLE_NAME=lower(@p) and EXTRA not like '%auto_increment%'", c)
-                    cmd.Parameters.AddWithValue("@p", t(iT).Trim("["c, "]"c))
-                    t.Insert(iSel, " (" & cmd.ExecuteScalar().ToString & ") ")
-                End Using
-            End If
         End If
         oRet.Add(Tuple.Create(PRewrite(t), True))
         Return oRet
@@ -290,5 +280,15 @@ Public Class SqlServerConnection
             End If
         End While
         Return String.Concat(t)
+    End Function
+
+    ' insert into T select ... naming no columns fills T's columns but its identity, as SQL Server does.
+    Private Shared Function PInsertColumns(ByVal c As MySqlConnection, ByVal sSql As String) As String
+        Dim m = Regex.Match(sSql, "^\s*insert\s+into\s+\[?(\w+)\]?\s+(?=select\b)", RegexOptions.IgnoreCase)
+        If Not m.Success Then Return sSql
+        Using cmd As New MySqlCommand("select group_concat(COLUMN_NAME order by ORDINAL_POSITION) from information_schema.COLUMNS where TABLE_SCHEMA=database() and TABLE_NAME=lower(@p) and EXTRA not like '%auto_increment%'", c)
+            cmd.Parameters.AddWithValue("@p", m.Groups(1).Value)
+            Return m.Value & "(" & cmd.ExecuteScalar().ToString & ") " & sSql.Substring(m.Length)
+        End Using
     End Function
 End Class

@@ -221,6 +221,7 @@ Public Class AccountTests
             StringAssert.Contains(",B2,元旦,", sCells)
         End Using
         oForm.Close()
+        X("delete from TSupClient where JID between 99501 and 99509", "delete from TSupplyDept where JSupplyID between 99501 and 99509")
     End Sub
 
     <Test>
