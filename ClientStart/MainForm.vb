@@ -35,6 +35,10 @@ Public Class MainForm
         PAddJob("A6 销售促销计划 (31202)", Function() New PromoSaleBrowseForm With {.iFunctionID = 31202})
         PAddJob("A6 客户促销计划 (31206)", Function() New PromoSaleBrowseForm With {.iFunctionID = 31206})
         ' 8 科目、提醒、日志
+        PAddJob("A7 会计科目 (30770)", Function() New AccBrowse With {.iDeptID = ClientDataManage.ClientPara.iDeptID})
+        PAddJob("A7 选择末级科目", Function() New AccBrowse With {.iDeptID = ClientDataManage.ClientPara.iDeptID, .iAccChooseID = 1})
+        PAddJob("A10 客户生日提醒 (30700, 30天)", Function() New RemindBrowse With {.iFunctionID = 30700, .DayForNotice = 30})
+        PAddJob("A11 操作日志 (80010)", Function() New DailyBookForm With {.iFunctionID = 80010})
         ' 9 货品
         PAddJob("A8 货品浏览与选择 (30600)", Function() New GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1})
         PAddJob("A9 货品查询：价格、图片、库存 (30601)", Function() New GoodsInfo())

@@ -32,7 +32,7 @@ Public Class SqlServerConnection
     Public Function PFill(ByVal sSql As String) As DataSet
         Dim ds As New DataSet
         Using c = POpen()
-            For Each s In PTranslate(c, sSql)
+            For Each s In PTranslate(c, PInsertColumns(c, sSql))
                 Using cmd As New MySqlCommand(s.Item1, c)
                     If s.Item2 Then
                         Dim ods As New DataSet
@@ -56,7 +56,7 @@ Public Class SqlServerConnection
     Public Function PExecute(ByVal sSql As String) As Integer
         Dim n As Integer
         Using c = POpen()
-            For Each s In PTranslate(c, sSql)
+            For Each s In PTranslate(c, PInsertColumns(c, sSql))
                 Using cmd As New MySqlCommand(s.Item1, c)
                     n += cmd.ExecuteNonQuery()
                 End Using
@@ -338,5 +338,15 @@ Public Class SqlServerConnection
             End If
         End While
         Return String.Concat(t)
+    End Function
+
+    ' insert into T select ... naming no columns fills T's columns but its identity, as SQL Server does.
+    Private Shared Function PInsertColumns(ByVal c As MySqlConnection, ByVal sSql As String) As String
+        Dim m = Regex.Match(sSql, "^\s*insert\s+into\s+\[?(\w+)\]?\s+(?=select\b)", RegexOptions.IgnoreCase)
+        If Not m.Success Then Return sSql
+        Using cmd As New MySqlCommand("select group_concat(COLUMN_NAME order by ORDINAL_POSITION) from information_schema.COLUMNS where TABLE_SCHEMA=database() and TABLE_NAME=lower(@p) and EXTRA not like '%auto_increment%'", c)
+            cmd.Parameters.AddWithValue("@p", m.Groups(1).Value)
+            Return m.Value & "(" & cmd.ExecuteScalar().ToString & ") " & sSql.Substring(m.Length)
+        End Using
     End Function
 End Class
