@@ -9,7 +9,7 @@ Public Class MainForm
 
     Public Sub New()
         Text = "ClientShare - " & ClientDataManage.ClientPara.sUserName
-        Size = New Size(480, 600)
+        Size = New Size(480, 820)
         lstJobs.Dock = DockStyle.Fill
         Controls.Add(lstJobs)
         PAddJob("B1 货品分类选择 (30600)", Function() New BasicDataListForm With {.iFunctionID = 30600})
