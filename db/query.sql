@@ -14,14 +14,7 @@ ALTER TABLE TPayCollectBill ADD COLUMN IF NOT EXISTS JSheetNumber varchar(30) NO
 CREATE TABLE IF NOT EXISTS TBank (JID int AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE TBank ADD COLUMN IF NOT EXISTS JBankCode varchar(20) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JBankName varchar(50) NOT NULL DEFAULT '',
   ADD COLUMN IF NOT EXISTS JDeptID int NOT NULL DEFAULT 0;
--- the departments whose reports (and stocks) a user sees, and a user's departments in every function (as db/base.sql)
-CREATE TABLE IF NOT EXISTS TUserDeptReport (JID int AUTO_INCREMENT PRIMARY KEY, JUserID int NOT NULL, JDeptID int NOT NULL);
-CREATE TABLE IF NOT EXISTS TUserStockReport (JID int AUTO_INCREMENT PRIMARY KEY);
-ALTER TABLE TUserStockReport ADD COLUMN IF NOT EXISTS JUserID int NOT NULL DEFAULT 0, ADD COLUMN IF NOT EXISTS JDeptID int NOT NULL DEFAULT 0;
-CREATE OR REPLACE VIEW VUserDeptFuncByAll AS SELECT f.JUserID, f.JDeptID, d.JClassCode, d.JClassName, d.JParentID, d.JDeptType
-  FROM TUserDeptFunc f JOIN TDepartment d ON d.JID = f.JDeptID;
-CREATE OR REPLACE VIEW VUserDeptReportByAll AS SELECT r.JUserID, r.JDeptID, d.JClassCode, d.JClassName, d.JParentID, d.JDeptType
-  FROM TUserDeptReport r JOIN TDepartment d ON d.JID = r.JDeptID;
+-- the stocks whose reports a user sees (TUserStockReport, db/base.sql)
 CREATE OR REPLACE VIEW VUserDpetStockReportByAll AS SELECT r.JUserID, r.JDeptID, d.JClassCode, d.JClassName, d.JParentID, d.JDeptType
   FROM TUserStockReport r JOIN TDepartment d ON d.JID = r.JDeptID;
 -- admin sees the reports and stocks of his department
