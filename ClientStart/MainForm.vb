@@ -20,8 +20,12 @@ Public Class MainForm
         ' 8 科目、提醒、日志
         ' 9 货品
         ' 10 选择框
+        PAddJob("B2 会员卡选择 (30680)", Function() New DBGridForm With {.iChID = 30680})
         ' 11 查询条件
         ' 12 批量操作
+        PAddJob("D1 客户批量设置使用机构 (30700)", Function() New BatchSetSupplyDept With {.iFunctionID = 30700, .iFuncClass = 30400})
+        PAddJob("D2 会员卡积分清零", Function() New ClearCardIntegral())
+        PAddJob("D3 导入储值卡", Function() New ImportCard())
         ' 13 标签打印
         ' 14 打印
         ' 15 POS

@@ -158,6 +158,14 @@ Namespace C1.Win.C1TrueDBGrid
             End Set
         End Property
 
+        ''' <summary>A DoubleClick handler may close the grid's form; the grid then has nothing left to do.</summary>
+        Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
+            Try
+                MyBase.OnDoubleClick(e)
+            Catch ex As ObjectDisposedException
+            End Try
+        End Sub
+
         Public Sub SetDataBinding(ByVal oSource As Object, ByVal sMember As String)
             DataSource = oSource
             DataMember = sMember
