@@ -2,8 +2,6 @@
 -- brands and seasons (BasicDataSeekForm's idxJBrandID / idxJSeasonID, ChooseForm 30640 / 30630)
 CREATE TABLE IF NOT EXISTS TBrand (JID int AUTO_INCREMENT PRIMARY KEY, JClassCode varchar(20) NOT NULL DEFAULT '', JClassName varchar(50) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TClothingSeason (JID int AUTO_INCREMENT PRIMARY KEY, JClassCode varchar(20) NOT NULL DEFAULT '', JClassName varchar(50) NOT NULL DEFAULT '');
--- the card picker (ChooseForm 30635) lists the cards in use
-ALTER TABLE TMemberCard ADD COLUMN IF NOT EXISTS JNoUse int NOT NULL DEFAULT 0;
 ALTER TABLE TSupClient ADD COLUMN IF NOT EXISTS JAreaID int NOT NULL DEFAULT 0;
 -- rows to try the pickers from the start: goods categories (30600, a tree), client categories (30400), areas (30300),
 -- clients of department 1, member cards (JStateID 3 in use, 4 replaced)
