@@ -35,12 +35,12 @@ Partial Public Class ClientData
     End Sub
 
     ''' <summary>Clears member cards' integral: sCondition(2) the card filter (" and JID=n"), (1) a bill-date
-    ''' filter (" WHERE ...": only cards with no POS bill in it), (3) "0" keeps the balance, (4) "0" keeps the
-    ''' accumulated integral (unset: both cleared, as ClearCardIntegral sends them); iDeptID 0 all branches.</summary>
+    ''' filter (" WHERE ...": only cards with no POS bill in it), (3) "0" keeps the balance (unset, as
+    ''' ClearCardIntegral sends it, clears it: its form's required option), (4) "1" the accumulated integral; iDeptID 0 all branches.</summary>
     Public Function PClearCardIntegral(ByVal sCondition() As String, ByVal iDeptID As Integer, ByVal iUserID As Integer) As Boolean
         Dim oSet As New List(Of String)
         If sCondition(3) <> "0" Then oSet.Add("JEndQty=0")
-        If sCondition(4) <> "0" Then oSet.Add("JYearQty=0")
+        If sCondition(4) = "1" Then oSet.Add("JYearQty=0")
         If oSet.Count = 0 Then Return False
         Dim s = "update TMemberCard set " & String.Join(",", oSet) & " where (" & iDeptID & "=0 or JDeptID=" & iDeptID & ") " & sCondition(2)
         If sCondition(1) <> "" Then s &= " and JID not in (select JSaveCardID from TPosBill " & sCondition(1) & ")"

@@ -10,17 +10,23 @@ Partial Public Class BasicDataSeekForm
     End Sub
 
     Private Sub BasicDataSeekForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Only the fields the condition of iOperationID reads are shown.
+        ' Only the fields the condition of iOperationID reads are shown; the buttons follow them.
+        Dim oShown() As Panel
         Select Case iOperationID
-            Case 31220, 30909
-                For Each p As Panel In New Panel() {pnlJGoodsCode, pnlJGoodsName, pnlJClassCode, pnlJClassName2, pnlJClassName3}
-                    p.Visible = (iOperationID = 31220 OrElse p Is pnlJGoodsCode OrElse p Is pnlJGoodsName)
-                Next
+            Case 31220
+                oShown = New Panel() {pnlJGoodsCode, pnlJGoodsName, pnlJClassCode, pnlJClassName2, pnlJClassName3}
+            Case 30909
+                oShown = New Panel() {pnlJGoodsCode, pnlJGoodsName}
             Case Else
-                For Each p As Panel In New Panel() {pnlJCode, pnlJName, pnlJDeptID, pnlJClassID, pnlJAreaID}
-                    p.Visible = True
-                Next
+                oShown = New Panel() {pnlJCode, pnlJName, pnlJDeptID, pnlJClassID, pnlJAreaID}
         End Select
+        For Each p As Panel In oShown
+            p.Visible = True
+        Next
+        pnlCondition.PerformLayout()
+        pnlCondition.Height = oShown.Max(Function(p) p.Bottom) + 8
+        pnlBtn.Top = pnlCondition.Bottom
+        ClientSize = New Size(ClientSize.Width, pnlBtn.Top + pnlOKCacel.Bottom + 12)
         bSure = False
     End Sub
 
@@ -111,6 +117,17 @@ Partial Public Class BasicDataSeekForm
         oChooseForm.ShowDialog()
         oRecRow = oChooseForm.oReturnRow
         iSeekAreaID = PPicked(idxJAreaID, iSeekAreaID)
+    End Sub
+    Private Sub btnJDeptID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJDeptID.Click
+        PShowChooseForm(30101)
+        iSeekDeptID = PPicked(idxJDeptID, iSeekDeptID, , "JDeptID")
+        sDeptName = idxJDeptID.Text
+    End Sub
+    Private Sub btnJClassID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJClassID.Click
+        oChooseForm = New ChooseForm With {.iChooseID = 30000, .iFuncID = iOperationID}
+        oChooseForm.ShowDialog()
+        oRecRow = oChooseForm.oReturnRow
+        iSeekClassID = PPicked(idxJClassID, iSeekClassID)
     End Sub
     Private Sub btnJBrandID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJBrandID.Click
         PShowChooseForm(30640)

@@ -154,7 +154,8 @@ Namespace C1.Win.C1TrueDBGrid
                 Return RowTemplate.Height
             End Get
             Set(ByVal value As Integer)
-                RowTemplate.Height = value
+                ' Mono draws no cell text in a row lower than the text's line (CJK fonts are taller).
+                RowTemplate.Height = Math.Max(value, TextRenderer.MeasureText("卡", Font).Height + 6)
             End Set
         End Property
 
@@ -162,7 +163,7 @@ Namespace C1.Win.C1TrueDBGrid
         Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
             Try
                 MyBase.OnDoubleClick(e)
-            Catch ex As ObjectDisposedException
+            Catch ex As ObjectDisposedException When IsDisposed
             End Try
         End Sub
 

@@ -96,7 +96,7 @@ Public Class BatchTests
         Answered(Sub() PickerTests.Click(f, "btnSure"), DialogResult.No)
         Assert.AreEqual("50.0000 80.0000,30.0000 40.0000", V("select concat(JEndQty,' ',JYearQty) from TMemberCard where JEmpCode like 'BC%' order by JEmpCode"))
         StringAssert.Contains("清零成功", Answered(Sub() PickerTests.Click(f, "btnSure"), DialogResult.Yes))
-        Assert.AreEqual("0.0000 0.0000,30.0000 40.0000", V("select concat(JEndQty,' ',JYearQty) from TMemberCard where JEmpCode like 'BC%' order by JEmpCode"))
+        Assert.AreEqual("0.0000 80.0000,30.0000 40.0000", V("select concat(JEndQty,' ',JYearQty) from TMemberCard where JEmpCode like 'BC%' order by JEmpCode"))
     End Sub
 
     <Test>
