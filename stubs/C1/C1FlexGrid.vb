@@ -441,7 +441,7 @@ Namespace C1.Win.C1FlexGrid
             AllowUserToDeleteRows = False
             AllowUserToResizeRows = False
             RowHeadersWidth = 23
-            RowTemplate.Height = Math.Max(18, TextRenderer.MeasureText("卡", Font).Height + 6)  ' Mono draws no text in a row lower than its line
+            RowTemplate.Height = 18
             BackgroundColor = SystemColors.Window
         End Sub
 
