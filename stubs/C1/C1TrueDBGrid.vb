@@ -154,8 +154,8 @@ Namespace C1.Win.C1TrueDBGrid
                 Return RowTemplate.Height
             End Get
             Set(ByVal value As Integer)
-                ' Mono draws no cell text in a row lower than the text's line (CJK fonts are taller).
-                RowTemplate.Height = Math.Max(value, TextRenderer.MeasureText("卡", Font).Height + 6)
+                ' Mono draws no text that a lower row cannot hold in full (Chinese glyphs are taller), as in C1FlexGrid.
+                RowTemplate.Height = Math.Max(value, 22)
             End Set
         End Property
 
