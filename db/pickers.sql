@@ -1,7 +1,9 @@
 -- The pickers' own objects and rows (BasicDataListForm, DBGridForm, BasicDataSeekForm). Loaded after schema.sql.
 -- brands and seasons (BasicDataSeekForm's idxJBrandID / idxJSeasonID, ChooseForm 30640 / 30630)
-CREATE TABLE IF NOT EXISTS TBrand (JID int AUTO_INCREMENT PRIMARY KEY, JClassCode varchar(20) NOT NULL DEFAULT '', JClassName varchar(50) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS TClothingSeason (JID int AUTO_INCREMENT PRIMARY KEY, JClassCode varchar(20) NOT NULL DEFAULT '', JClassName varchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TBrand (JID int AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE TBrand ADD COLUMN IF NOT EXISTS JClassCode varchar(20) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JClassName varchar(50) NOT NULL DEFAULT '';
+CREATE TABLE IF NOT EXISTS TClothingSeason (JID int AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE TClothingSeason ADD COLUMN IF NOT EXISTS JClassCode varchar(20) NOT NULL DEFAULT '', ADD COLUMN IF NOT EXISTS JClassName varchar(50) NOT NULL DEFAULT '';
 ALTER TABLE TSupClient ADD COLUMN IF NOT EXISTS JAreaID int NOT NULL DEFAULT 0;
 -- rows to try the pickers from the start: goods categories (30600, a tree), client categories (30400), areas (30300),
 -- clients of department 1, member cards (JStateID 3 in use, 4 replaced)
