@@ -43,6 +43,7 @@ Public Class MainForm
         PAddJob("A8 货品浏览与选择 (30600)", Function() New GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1})
         PAddJob("A9 货品查询：价格、图片、库存 (30601)", Function() New GoodsInfo())
         ' 10 选择框
+        PAddJob("B2 会员卡选择 (30680)", Function() New DBGridForm With {.iChID = 30680})
         ' 11 查询条件
         ' the host runs the query on OK (here it shows the where clause) and hands a report's last conditions on
         Dim oReports As New Dictionary(Of Integer, TSReportQueryConditionForm)
@@ -64,6 +65,9 @@ Public Class MainForm
         PAddJob("C2 库存月报表 (61802)", Function() oReport(61802))
         PAddJob("D5 会员积分清零 (30631)", Function() oQuery(New TSBillQueryConditionForm With {.iBillFunctionID = 30631}))
         ' 12 批量操作
+        PAddJob("D1 客户批量设置使用机构 (30700)", Function() New BatchSetSupplyDept With {.iFunctionID = 30700, .iFuncClass = 30400})
+        PAddJob("D2 会员卡积分清零", Function() New ClearCardIntegral())
+        PAddJob("D3 导入储值卡", Function() New ImportCard())
         ' 13 标签打印
         PAddJob("E1 标签打印（货品）", Function() New TagPrint())
         PAddJob("E1 标签打印（单据：最近一张出入库单）", Function() New TagPrint With {.iFunctionID = 1101, .objDataSet2 = UISupportForm.objClientData.PRunSelectCmd(

@@ -154,9 +154,18 @@ Namespace C1.Win.C1TrueDBGrid
                 Return RowTemplate.Height
             End Get
             Set(ByVal value As Integer)
-                RowTemplate.Height = value
+                ' Mono draws no text that a lower row cannot hold in full (Chinese glyphs are taller), as in C1FlexGrid.
+                RowTemplate.Height = Math.Max(value, 22)
             End Set
         End Property
+
+        ''' <summary>A DoubleClick handler may close the grid's form; the grid then has nothing left to do.</summary>
+        Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
+            Try
+                MyBase.OnDoubleClick(e)
+            Catch ex As ObjectDisposedException When IsDisposed
+            End Try
+        End Sub
 
         Public Sub SetDataBinding(ByVal oSource As Object, ByVal sMember As String)
             DataSource = oSource
