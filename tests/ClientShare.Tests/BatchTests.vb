@@ -16,6 +16,11 @@ Public Class BatchTests
         Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
     End Sub
 
+    <TearDown>
+    Public Sub CloseForms()
+        PickerTests.CloseMine()
+    End Sub
+
     Private Sub X(ByVal ParamArray sSql() As String)
         For Each s In sSql
             Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)

@@ -15,6 +15,20 @@ Public Class PickerTests
         Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
     End Sub
 
+    ''' <summary>Closes the windows the tests opened, so that no later test finds them.</summary>
+    <TearDown>
+    Public Sub CloseForms()
+        CloseMine()
+    End Sub
+
+    Friend Shared Sub CloseMine()
+        Dim oTypes() As Type = {GetType(BasicDataListForm), GetType(DBGridForm), GetType(BasicDataSeekForm), GetType(InputInfo), GetType(PriceRange),
+            GetType(BatchSetSupplyDept), GetType(ClearCardIntegral), GetType(ImportCard)}
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) oTypes.Contains(x.GetType)).ToList
+            f.Dispose()
+        Next
+    End Sub
+
     Private Sub X(ByVal ParamArray sSql() As String)
         For Each s In sSql
             Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
