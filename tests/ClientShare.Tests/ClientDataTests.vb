@@ -42,7 +42,7 @@ Public Class ClientDataTests
         Assert.AreEqual(1, ds.Tables(0).Rows(0)("JID"))
         ds = cd.PSelectByOrderFieldsWithCut("TStock", " JID,JClassName ", " where JDeptID=1 ", " order by JID ", True)
         Assert.AreEqual("总仓", ds.Tables(0).Rows(0)("JClassName"))
-        ds = cd.PGetDataToFillOneDSByCon(New String() {"select JCount=isnull(count(*),0) from TUser where JID = 1", "select * from TStock"}, New String() {"A", "B"}, True)
+        ds = cd.PGetDataToFillOneDSByCon(New String() {"select JCount=isnull(count(*),0) from TUser where JID = 1", "select * from TStock where JID = 1"}, New String() {"A", "B"}, True)
         Assert.AreEqual(1, ds.Tables("A").Rows(0)("JCount"))
         Assert.AreEqual(1, ds.Tables("B").Rows.Count)
         Assert.AreEqual(2, cd.PFindRecord(New String() {"TUser", "TStock"}, New String() {" Where JID=1", ""}))
