@@ -6,20 +6,7 @@ Imports ClientShare
 ''' <summary>The chart of accounts (A7), the birthday reminder (A10) and the user log (A11), opened as the start does.</summary>
 <TestFixture>
 Public Class AccountTests
-    Private cd As ClientData
-
-    <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        UISupportForm.objClientData = cd
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
-    End Sub
-
-    Private Sub X(ByVal ParamArray sSql() As String)
-        For Each s In sSql
-            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
-        Next
-    End Sub
+    Inherits DbFixture
 
     Private Function V(ByVal sSql As String) As Object
         Return cd.PRunSelectCmd(sSql, True).Tables(0).Rows(0)(0)

@@ -6,15 +6,12 @@ Imports System.Reflection
 ''' <summary>The base form's services (UISupportForm, jobs H1 to H9) on MariaDB rows of the tests' own.</summary>
 <TestFixture>
 Public Class BaseFormTests
-    Private cd As ClientData
+    Inherits DbFixture
     Private f As UISupportForm
     Private g As New DataGrid
 
     <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        UISupportForm.objClientData = cd
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+    Public Sub BaseForm()
         X("delete from TDepartment where JID=7101", "insert into TDepartment (JID,JClassCode,JClassName) values (7101,'7101','七店')")
         f = New UISupportForm
         f.Controls.Add(g) : f.Show()
@@ -23,12 +20,6 @@ Public Class BaseFormTests
     <OneTimeTearDown>
     Public Sub Done()
         f.Dispose()
-    End Sub
-
-    Private Sub X(ByVal ParamArray sSql() As String)
-        For Each s In sSql
-            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
-        Next
     End Sub
 
     Private Function V(ByVal sSql As String) As Object

@@ -7,24 +7,11 @@ Imports NPOI.XSSF.UserModel
 ''' <summary>The batch operations (D1 to D3) from their windows, on MariaDB rows of the tests' own.</summary>
 <TestFixture>
 Public Class BatchTests
-    Private cd As ClientData
-
-    <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        UISupportForm.objClientData = cd
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
-    End Sub
+    Inherits DbFixture
 
     <TearDown>
     Public Sub CloseForms()
         PickerTests.CloseMine()
-    End Sub
-
-    Private Sub X(ByVal ParamArray sSql() As String)
-        For Each s In sSql
-            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
-        Next
     End Sub
 
     Private Function V(ByVal sSql As String) As String

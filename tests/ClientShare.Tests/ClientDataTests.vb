@@ -4,19 +4,7 @@ Imports ClientDataManage
 ''' <summary>The data layer on MariaDB (database clientshare_test, loaded from db/) with the tests' own rows.</summary>
 <TestFixture>
 Public Class ClientDataTests
-    Private cd As ClientData
-
-    <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
-    End Sub
-
-    Private Sub X(ByVal ParamArray sSql() As String)
-        For Each s In sSql
-            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
-        Next
-    End Sub
+    Inherits DbFixture
 
     Private Function V(ByVal sSql As String) As Object
         Return cd.PRunSelectCmd(sSql, True).Tables(0).Rows(0)(0)

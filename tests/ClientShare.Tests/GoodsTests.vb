@@ -5,22 +5,17 @@ Imports ClientDataManage
 ''' <summary>The goods forms: GoodsBrowseForm (list, filter, pick) and GoodsInfo (look-up, stock).</summary>
 <TestFixture>
 Public Class GoodsTests
-    Private cd As ClientData
+    Inherits DbFixture
 
     <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
-        ClientShare.UISupportForm.objClientData = cd
-        For Each s In {"delete from TGoods where JGoodsCode like 'GT%'", "delete from TBasicSort where JID in (971,972,973)",
+    Public Sub GoodsRows()
+        X("delete from TGoods where JGoodsCode like 'GT%'", "delete from TBasicSort where JID in (971,972,973)",
             "insert into TBasicSort (JID,JClassCode,JClassName,JParentID,JFunctionID) values (971,'T1','食品',0,30600),(972,'T11','饼干',971,30600),(973,'T2','饮料',0,30600)",
             "insert into TGoods (JID,JGoodsCode,JGoodsName,JModel,JBarCode,JClassID,JSalePrice) values (971,'GT01','苏打饼干','200g','6901',972,5),(972,'GT02','可乐','330ml','6902',973,3),(973,'GT03','梳打饼','100g','6903',972,4)",
             "insert into TGoods (JID,JGoodsCode,JGoodsName,JMainProductsMark) values (974,'GT04','上门安装',10)",
             "delete from TStockIOGrid where JBillID=971", "delete from TStockIOBill where JID=971",
             "insert into TStockIOBill (JID,JBillType,JStockID,JBillDate,JChkrID) values (971,1101,1,'2026-01-02',1)",
-            "insert into TStockIOGrid (JBillID,JGoodsID,JGridQty) values (971,973,12)"}
-            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
-        Next
+            "insert into TStockIOGrid (JBillID,JGoodsID,JGridQty) values (971,973,12)")
     End Sub
 
     Friend Shared Sub Run(ByVal o As Object, ByVal sName As String, ParamArray a() As Object)

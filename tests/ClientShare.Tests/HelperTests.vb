@@ -5,15 +5,13 @@ Imports ClientDataManage
 ''' subtotals, print matrices, captions, the master/detail grid and the report SQL run on MariaDB.</summary>
 <TestFixture>
 Public Class HelperTests
+    Inherits DbFixture
 
-    Private cd As ClientData
     Private iDept As Integer
 
     ' A department of its own with goods sold in Dec 2030 and Jan 2031, its banks and their bills.
     <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+    Public Sub SalesAndBanks()
         X("delete from TDepartment where JClassCode='HT9'", "insert into TDepartment (JClassCode,JClassName) values ('HT9','辅助部')")
         iDept = cd.PRunSelectCmd("select max(JID) from TDepartment", True).Tables(0).Rows(0)(0)
         X("delete from TGoods where JGoodsCode like 'HT%'", "insert into TGoods (JGoodsCode,JGoodsName) values ('HT1','衬衫'),('HT2','裤子')")
@@ -28,12 +26,6 @@ Public Class HelperTests
           "insert into TBankIOBill (JBillDate,JDeptID,JBankID,JOperationType,JBillAmt) values ('2031-01-05'," & iDept & "," & b & ",1,100)",
           "insert into TIncomeExpensesBill (JBillDate,JDeptID,JBillType,JBankID,JBillAmt) values ('2031-01-05'," & iDept & ",1503," & b & ",30)",
           "insert into TStockAccHist (JYear,JMonth,JDeptID,JOpenAmt,JCurrentInAmt,JCurrentOutAmt,JStockAmt) values (2031,1," & iDept & ",50,500,300,250)")
-    End Sub
-
-    Private Sub X(ByVal ParamArray sSql() As String)
-        For Each s In sSql
-            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
-        Next
     End Sub
 
     Private Function T(ByVal sCols As String, ByVal ParamArray oRows()() As Object) As DataTable

@@ -6,18 +6,13 @@ Imports ClientShare.Tests.GoodsTests
 ''' <summary>Label printing: TagPrint through the FastReport stand-in, and the label printers' settings and output.</summary>
 <TestFixture>
 Public Class LabelTests
-    Private cd As ClientData
+    Inherits DbFixture
 
     <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
-        ClientShare.UISupportForm.objClientData = cd
-        For Each s In {"delete from TGoods where JGoodsCode like 'GL%'", "delete from TGoodsPrice where JGoodsID in (981,982)", "delete from TMultiUnit where JGoodsID=981",
+    Public Sub LabelRows()
+        X("delete from TGoods where JGoodsCode like 'GL%'", "delete from TGoodsPrice where JGoodsID in (981,982)", "delete from TMultiUnit where JGoodsID=981",
             "insert into TGoods (JID,JGoodsCode,JGoodsName,JBarCode,JPointSalePrice) values (981,'GL01','标签饼干','6911',5),(982,'GL02','标签可乐','',3)",
-            "insert into TGoodsPrice (JDeptID,JGoodsID,JPointSalePrice) values (1,981,4.5)", "insert into TMultiUnit (JGoodsID,JUnit,JBarCode,JPointSalePrice) values (981,'箱','16911',50)"}
-            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
-        Next
+            "insert into TGoodsPrice (JDeptID,JGoodsID,JPointSalePrice) values (1,981,4.5)", "insert into TMultiUnit (JGoodsID,JUnit,JBarCode,JPointSalePrice) values (981,'箱','16911',50)")
     End Sub
 
     <Test>

@@ -5,6 +5,7 @@ Imports ClientShare
 ''' <summary>Messages between users, the recipient chooser and group mail (to the local SMTP server of mail.sh).</summary>
 <TestFixture>
 Public Class MessageTests
+    Inherits DbFixture
     Private Const sMailDir As String = "/var/lib/clientshare-mail/Maildir/new"
 
     ''' <summary>Answers every modal window (the mail's message boxes) while it lives, counting them.</summary>
@@ -26,12 +27,6 @@ Public Class MessageTests
             oTimer.Dispose()
         End Sub
     End Class
-
-    <OneTimeSetUp>
-    Public Sub Connect()
-        UISupportForm.objClientData = New ClientData
-        ClientPara.PLoad(UISupportForm.objClientData, "admin")
-    End Sub
 
     Private Function PMsgCount() As Integer
         Return UISupportForm.objClientData.PRunSelectCmd("select count(*) from TInformText where JText like 'test %'", True).Tables(0).Rows(0)(0)

@@ -6,14 +6,7 @@ Imports ClientShare
 ''' <summary>The pickers and small dialogs (B1 to B5), driven as a user would, on rows of the tests' own.</summary>
 <TestFixture>
 Public Class PickerTests
-    Private cd As ClientData
-
-    <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        UISupportForm.objClientData = cd
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
-    End Sub
+    Inherits DbFixture
 
     ''' <summary>Closes the windows the tests opened, so that no later test finds them.</summary>
     <TearDown>
@@ -26,12 +19,6 @@ Public Class PickerTests
             GetType(BatchSetSupplyDept), GetType(ClearCardIntegral), GetType(ImportCard)}
         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) oTypes.Contains(x.GetType)).ToList
             f.Dispose()
-        Next
-    End Sub
-
-    Private Sub X(ByVal ParamArray sSql() As String)
-        For Each s In sSql
-            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
         Next
     End Sub
 

@@ -5,14 +5,7 @@ Imports ClientShare
 ''' <summary>Printing (E3-E8): print and page setup, custom headers, the previews printed to the PDF printer.</summary>
 <TestFixture>
 Public Class PrintTests
-    Private cd As ClientData
-
-    <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        UISupportForm.objClientData = cd
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
-    End Sub
+    Inherits DbFixture
 
     Private Shared Function C(ByVal f As Form, ByVal sName As String) As Control
         Return f.Controls.Find(sName, True)(0)

@@ -6,20 +6,7 @@ Imports ClientShare
 ''' <summary>The query-condition dialogs (C1 bill, C2 report, D5 member points), filled as a user would.</summary>
 <TestFixture>
 Public Class QueryDialogTests
-    Private cd As ClientData
-
-    <OneTimeSetUp>
-    Public Sub Connect()
-        cd = New ClientData
-        UISupportForm.objClientData = cd
-        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
-    End Sub
-
-    Private Sub X(ByVal ParamArray sSql() As String)
-        For Each s In sSql
-            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
-        Next
-    End Sub
+    Inherits DbFixture
 
     Private Shared Function C(ByVal f As Form, ByVal sName As String) As Control
         Return f.Controls.Find(sName, True)(0)

@@ -1,4 +1,26 @@
 Imports System.Reflection
+Imports NUnit.Framework
+Imports ClientDataManage
+Imports ClientShare
+
+''' <summary>A fixture on the test database: logs in admin once through the program's data layer; X runs
+''' statements that must succeed.</summary>
+Public MustInherit Class DbFixture
+    Protected cd As ClientData
+
+    <OneTimeSetUp>
+    Public Sub Connect()
+        cd = New ClientData
+        UISupportForm.objClientData = cd
+        Assert.IsTrue(ClientPara.PLoad(cd, "admin"))
+    End Sub
+
+    Protected Sub X(ByVal ParamArray sSql() As String)
+        For Each s In sSql
+            Assert.IsTrue(cd.PRunSelectCmdNoReturn(s), s)
+        Next
+    End Sub
+End Class
 
 ''' <summary>
 ''' Answers the next modal window (a message box) from a timer while it is shown, and keeps the
