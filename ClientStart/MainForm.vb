@@ -12,11 +12,11 @@ Public Class MainForm
         Size = New Size(480, 820)
         lstJobs.Dock = DockStyle.Fill
         Controls.Add(lstJobs)
-        PAddJob("B1 货品分类选择 (30600)", Function() New BasicDataListForm With {.iFunctionID = 30600})
-        PAddJob("B4 报表类型与名称", Function() New InputInfo())
-        PAddJob("B5 价格区间", Function() New PriceRange())
+        PAddJob("B1 货品分类选择 (30600)", Function() PDialog(New BasicDataListForm With {.iFunctionID = 30600}, Function(f) PRow(f.oReturnRow)))
+        PAddJob("B4 报表类型与名称", Function() PDialog(New InputInfo(), Function(f) f.DialogResult.ToString & " " & f.iReportType & " " & f.sReportName))
+        PAddJob("B5 价格区间", Function() PDialog(New PriceRange(), Function(f) f.DialogResult.ToString & " " & String.Join(" ", Enumerable.Range(0, 5).Select(Function(i) f.Prices(i, 0) & "-" & f.Prices(i, 1)))))
         ' 7 基础窗体
-        PAddJob("H1 选择框：部门 (30100)", Function() New ChooseForm With {.iChooseID = 30100})
+        PAddJob("H1 选择框：部门 (30100)", Function() PDialog(New ChooseForm With {.iChooseID = 30100}, Function(f) PRow(f.oReturnRow)))
         ' 8 浏览窗体
         PAddJob("A1 供应商资料 (30800)", Function() New SupClientBrowseForm With {.iFunctionID = 30800})
         PAddJob("A1 客户资料 (30700)", Function() New SupClientBrowseForm With {.iFunctionID = 30700})
@@ -36,14 +36,14 @@ Public Class MainForm
         PAddJob("A6 客户促销计划 (31206)", Function() New PromoSaleBrowseForm With {.iFunctionID = 31206})
         ' 8 科目、提醒、日志
         PAddJob("A7 会计科目 (30770)", Function() New AccBrowse With {.iDeptID = ClientDataManage.ClientPara.iDeptID})
-        PAddJob("A7 选择末级科目", Function() New AccBrowse With {.iDeptID = ClientDataManage.ClientPara.iDeptID, .iAccChooseID = 1})
+        PAddJob("A7 选择末级科目", Function() PDialog(New AccBrowse With {.iDeptID = ClientDataManage.ClientPara.iDeptID, .iAccChooseID = 1}, Function(f) PRow(f.oReturnRow)))
         PAddJob("A10 客户生日提醒 (30700, 30天)", Function() New RemindBrowse With {.iFunctionID = 30700, .DayForNotice = 30})
         PAddJob("A11 操作日志 (80010)", Function() New DailyBookForm With {.iFunctionID = 80010})
         ' 9 货品
-        PAddJob("A8 货品浏览与选择 (30600)", Function() New GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1})
+        PAddJob("A8 货品浏览与选择 (30600)", Function() PDialog(New GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1}, Function(f) PRow(f.oReturnRow)))
         PAddJob("A9 货品查询：价格、图片、库存 (30601)", Function() New GoodsInfo())
         ' 10 选择框
-        PAddJob("B2 会员卡选择 (30680)", Function() New DBGridForm With {.iChID = 30680})
+        PAddJob("B2 会员卡选择 (30680)", Function() PDialog(New DBGridForm With {.iChID = 30680}, Function(f) PRow(f.oReturnRow)))
         ' 11 查询条件
         ' the host runs the query on OK (here it shows the where clause) and hands a report's last conditions on
         Dim oReports As New Dictionary(Of Integer, TSReportQueryConditionForm)
@@ -148,8 +148,20 @@ Public Class MainForm
         oJobs.Add(New KeyValuePair(Of String, Func(Of Form))(sName, oCreate))
     End Sub
 
+    ''' <summary>A job that hands back a value: shown modal, as its callers show it, then what it returned.</summary>
+    Private Function PDialog(Of T As Form)(ByVal f As T, ByVal oResult As Func(Of T, String)) As Form
+        f.ShowDialog()
+        MessageBox.Show(oResult(f), f.Text)
+        f.Dispose()
+        Return Nothing
+    End Function
+
+    Private Shared Function PRow(ByVal oRow As DataRow) As String
+        Return If(oRow Is Nothing, "Nothing", String.Join(" | ", oRow.ItemArray))
+    End Function
+
     Private Sub PRunJob() Handles lstJobs.DoubleClick
-        If lstJobs.SelectedIndex >= 0 Then oJobs(lstJobs.SelectedIndex).Value.Invoke().Show()
+        If lstJobs.SelectedIndex >= 0 Then oJobs(lstJobs.SelectedIndex).Value.Invoke()?.Show()
     End Sub
 
     Private Sub lstJobs_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles lstJobs.KeyDown

@@ -54,6 +54,10 @@ Partial Public Class GoodsBrowseForm
         iSeekStockID = iStockID
         cmbJMainProductsMark.SelectedIndex = 0
         pnlCondition.Visible = True
+        If Int(SystemShare.SystemPara.iVerID / 10) = 6 Then   '服装版：费用下拉中的“导入服装条码”
+            tbbPExpense.Visible = True
+            mnuImportDressCode.Visible = True
+        End If
         oReturnRow = Nothing
         sVSelectCondition = PSeekCondition("JGoodsCode", "JGoodsName") & sRecSeleCon
         If ClientPara.bLimitGoods = True Then

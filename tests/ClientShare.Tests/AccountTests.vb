@@ -184,15 +184,15 @@ Public Class AccountTests
     End Sub
 
     <Test>
-    Public Sub BirthdayListHoldsTheClientsDueUpToNewYear()
-        Dim iDays = (New Date(Now.Year + 1, 1, 1) - Now.Date).Days
-        Dim sBorn = Function(d As Date) "'1990-" & d.ToString("MM-dd") & "'"
+    Public Sub BirthdayListHoldsTheClientsDueInTheComingDays()
+        ' born in a leap year, so that 29 February is a date too
+        Dim sBorn = Function(i As Integer) "'1992-" & Now.AddDays(i).ToString("MM-dd") & "'"
         X("delete from TSupClient where JID between 99501 and 99509", "delete from TSupplyDept where JSupplyID between 99501 and 99509",
           "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID,JNoUse,JBirthday) values " &
-          "(99501,'B1','明天',30700,0," & sBorn(Now.AddDays(1)) & "),(99502,'B2','元旦',30700,0,'1990-01-01'),(99503,'B3','今天',30700,0," & sBorn(Now) & ")," &
-          "(99504,'B4','一月二日',30700,0,'1990-01-02'),(99505,'B5','停用',30700,1,'1990-01-01'),(99506,'B6','别家',30700,0,'1990-01-01'),(99507,'B7','供应商',30800,0,'1990-01-01')",
+          "(99501,'B1','明天',30700,0," & sBorn(1) & "),(99502,'B2','第30天',30700,0," & sBorn(30) & "),(99503,'B3','今天',30700,0," & sBorn(0) & ")," &
+          "(99504,'B4','第31天',30700,0," & sBorn(31) & "),(99505,'B5','停用',30700,1," & sBorn(30) & "),(99506,'B6','别家',30700,0," & sBorn(30) & "),(99507,'B7','供应商',30800,0," & sBorn(30) & ")",
           "insert into TSupplyDept (JSupplyID,JDeptID) values (99501,1),(99502,1),(99503,1),(99504,1),(99505,1),(99506,99),(99507,1)")
-        Dim oForm As New RemindBrowse With {.iFunctionID = 30700, .DayForNotice = iDays}
+        Dim oForm As New RemindBrowse With {.iFunctionID = 30700, .DayForNotice = 30}
         oForm.Show()
         Assert.AreEqual("B1,B2", String.Join(",", oForm.listDataset.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("JSupClientCode")).Where(Function(s) s Like "B#")))
         Dim sFile = IO.Path.Combine(IO.Path.GetTempPath(), "acc_remind.xls")
@@ -205,7 +205,7 @@ Public Class AccountTests
             Dim oSheet = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheetAt(0)
             Dim sCells = String.Join(",", Enumerable.Range(0, oSheet.LastRowNum + 1).SelectMany(Function(i) oSheet.GetRow(i).Cells.Select(Function(x) x.ToString)))
             StringAssert.StartsWith("客户生日提醒,No.,客户编码,客户名称", sCells)
-            StringAssert.Contains(",B2,元旦,", sCells)
+            StringAssert.Contains(",B2,第30天,", sCells)
         End Using
         oForm.Close()
         X("delete from TSupClient where JID between 99501 and 99509", "delete from TSupplyDept where JSupplyID between 99501 and 99509")

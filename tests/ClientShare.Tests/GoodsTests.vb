@@ -112,6 +112,22 @@ Public Class GoodsTests
     End Sub
 
     <Test>
+    Public Sub DressCodeImportOfferedInGarmentEditionsOnly()
+        Try
+            For Each iVer In {62, 10}
+                SystemShare.SystemPara.iVerID = iVer
+                Using f As New ClientShare.GoodsBrowseForm With {.iFunctionID = 30600}
+                    f.Show()
+                    Dim b As ToolBarButton = CType(C(f, "tlbUISupport"), ToolBar).Buttons.Cast(Of ToolBarButton).First(Function(x) x.Tag = "PExpense")
+                    Assert.AreEqual(iVer = 62, b.Visible AndAlso b.DropDownMenu.MenuItems.Cast(Of MenuItem).Single(Function(m) m.Text = "导入服装条码").Visible, "edition " & iVer)
+                End Using
+            Next
+        Finally
+            SystemShare.SystemPara.iVerID = 0
+        End Try
+    End Sub
+
+    <Test>
     Public Sub InfoFindsGoodsAndShowsTheirStock()
         Using f As New ClientShare.GoodsInfo
             f.Show()
