@@ -296,7 +296,7 @@ Partial Public Class PrintPreview
 ' marker branch cannot fire twice on one page.
 BeginAddRow:
         ' The bound also stops at the last grid row on the final page.
-        For RowIndex = SingleRowIndex To Math.Min(iRowsNumPerPage + 1, (rows + iSelfButtomRowNum) - 1)  '当SelfRowsNum≥2的时候
+        For RowIndex = SingleRowIndex To Math.Min(iRowsNumPerPage + If(iReportID = 1704, 0, 1), (rows + iSelfButtomRowNum) - 1)  '当SelfRowsNum≥2的时候
             For ColIndex = iCurrentColIndex To MaxColNumPerRound(PageIndex + 1)
                 If thisGrid.Cols(ColIndex).Visible = True Then
                     iReturnRowsNum = iReturnRowsNum + 1

@@ -25,9 +25,14 @@ Public Class PrintTests
 
     ' prints the document to the PDF printer (CUPS-PDF, files under ~/PDF); the text of each page
     Private Shared Function Pdf(ByVal d As Printing.PrintDocument) As String()
+        Return Pdf(AddressOf d.Print)
+    End Function
+
+    ' the text of each page of the PDF that oPrint prints
+    Friend Shared Function Pdf(ByVal oPrint As Action) As String()
         Dim sDir As String = Environment.GetEnvironmentVariable("HOME") & "/PDF"
         Dim sOld As String() = If(IO.Directory.Exists(sDir), IO.Directory.GetFiles(sDir), {})
-        d.Print()
+        oPrint()
         For i As Integer = 1 To 150
             Threading.Thread.Sleep(200)
             If Not IO.Directory.Exists(sDir) Then Continue For
@@ -190,6 +195,26 @@ Public Class PrintTests
         StringAssert.Contains("R31C1", s(0))
         StringAssert.DoesNotContain("R31C6", s(0))
         StringAssert.Contains("R31C6", s(1))
+    End Sub
+
+    <Test>
+    Public Sub PriceReportPrintsEachRowOnce()
+        Dim p As New PrintPreview With {.sReportTitle = "货品价格表", .sReportDaten = "2024-05-01", .iReportID = 1704}
+        Dim g = p.thisGrid
+        g.Cols.Count = 3
+        g.Rows.Count = 91
+        For c As Integer = 1 To 2
+            g.Cols(c).Width = 110
+            g(0, c) = {"编码", "品名"}(c - 1)
+            For r As Integer = 1 To 90
+                g(r, c) = {"H" & r.ToString("000"), "货品" & r}(c - 1)
+            Next
+        Next
+        p.Document = p.oReportPrintDocument
+        Dim s As String() = Pdf(p.oReportPrintDocument)
+        Assert.AreEqual(2, s.Length)
+        Assert.AreEqual(Enumerable.Range(1, 90).Select(Function(r) "H" & r.ToString("000")),
+                        Text.RegularExpressions.Regex.Matches(String.Join("", s), "H\d{3}").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Value))
     End Sub
 
     <Test>
