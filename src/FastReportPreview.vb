@@ -41,12 +41,16 @@ Public Class FastReportPreview
     End Sub
 
     ''' <summary>
-    ''' Prints the labels on the printer chosen in the print dialog.
+    ''' Prints the labels on the printer chosen in the print dialog, through a printer's controller
+    ''' (the preview control leaves its own on the document).
     ''' </summary>
     Private Sub PPrint(ByVal sender As Object, ByVal e As EventArgs)
         If oDocument Is Nothing Then Return
         Using dlgPrint As New PrintDialog With {.Document = oDocument, .UseEXDialog = True}
-            If dlgPrint.ShowDialog(Me) = DialogResult.OK Then oDocument.Print()
+            If dlgPrint.ShowDialog(Me) = DialogResult.OK Then
+                oDocument.PrintController = New StandardPrintController
+                oDocument.Print()
+            End If
         End Using
     End Sub
 End Class

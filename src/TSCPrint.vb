@@ -14,7 +14,7 @@ Public Class TSCPrint
     Protected iSettingRow As Integer = 0
     Protected oPrnParaRow As DataRow
 
-    Private Declare Unicode Function OpenPrinterW Lib "winspool.drv" (ByVal sPrinter As String, ByRef hPrinter As IntPtr, ByVal pDefault As IntPtr) As Boolean
+    Private Declare Unicode Function OpenPrinterW Lib "winspool.drv" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPWStr)> ByVal sPrinter As String, ByRef hPrinter As IntPtr, ByVal pDefault As IntPtr) As Boolean
     Private Declare Unicode Function StartDocPrinterW Lib "winspool.drv" (ByVal hPrinter As IntPtr, ByVal iLevel As Integer, ByRef di As POSOperate.DOCINFOW) As Integer
     Private Declare Function WritePrinter Lib "winspool.drv" (ByVal hPrinter As IntPtr, ByVal bData As Byte(), ByVal iCount As Integer, ByRef iWritten As Integer) As Boolean
     Private Declare Function EndDocPrinter Lib "winspool.drv" (ByVal hPrinter As IntPtr) As Boolean

@@ -138,9 +138,10 @@ Namespace FastReport
             Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
                 MyBase.OnPrintPage(e)
                 Dim g As Graphics = e.Graphics
-                ' Sizes are in mm; drawn in device pixels (text in mm units is laid out wrongly by Mono's GDI+).
-                g.PageUnit = GraphicsUnit.Pixel
-                fK = g.DpiX / 25.4F
+                ' Sizes are in mm; drawn in points (Mono's GDI+ lays out text in mm units wrongly, and on a printer it
+                ' places text given in pixels as if in points, where the text's layout box clips it away).
+                g.PageUnit = GraphicsUnit.Point
+                fK = 72 / 25.4F
                 If iNext >= oLabels.Count Then Return
                 Dim oPage As ReportPage = oPages(iNext)
                 Dim x As Single = oPage.Left, y As Single = oPage.Top

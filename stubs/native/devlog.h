@@ -36,13 +36,11 @@ static inline void rec_str(FILE *f, const char *s)
     rec_bytes(f, (const unsigned char *)s, n, 1);
 }
 
-/* a UTF-16 string (Unicode Declare / LPWStr), written as UTF-8 */
-static inline void rec_wstr(FILE *f, const uint16_t *s)
+/* a UTF-16 string as UTF-8 into b (4096 bytes, ended by a 0); returns its length */
+static inline long wstr_utf8(const uint16_t *s, unsigned char *b)
 {
-    unsigned char b[4096];
     long n = 0;
-    if (!s) { fputs("null", f); return; }
-    for (; *s && n < (long)sizeof b - 4; s++) {
+    for (; *s && n < 4096 - 5; s++) {
         uint32_t c = *s;
         if (c >= 0xD800 && c < 0xDC00 && s[1] >= 0xDC00 && s[1] < 0xE000) c = 0x10000 + ((c - 0xD800) << 10) + (*++s - 0xDC00);
         if (c < 0x80) b[n++] = c;
@@ -50,7 +48,16 @@ static inline void rec_wstr(FILE *f, const uint16_t *s)
         else if (c < 0x10000) { b[n++] = 0xE0 | c >> 12; b[n++] = 0x80 | (c >> 6 & 63); b[n++] = 0x80 | (c & 63); }
         else { b[n++] = 0xF0 | c >> 18; b[n++] = 0x80 | (c >> 12 & 63); b[n++] = 0x80 | (c >> 6 & 63); b[n++] = 0x80 | (c & 63); }
     }
-    rec_bytes(f, b, n, 1);
+    b[n] = 0;
+    return n;
+}
+
+/* a UTF-16 string (Unicode Declare / LPWStr), written as UTF-8 */
+static inline void rec_wstr(FILE *f, const uint16_t *s)
+{
+    unsigned char b[4096];
+    if (!s) { fputs("null", f); return; }
+    rec_bytes(f, b, wstr_utf8(s, b), 1);
 }
 
 static inline int rec_end(FILE *f, int ret)

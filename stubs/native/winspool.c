@@ -1,23 +1,37 @@
 /* Stands in for the Windows print spooler (winspool.drv) entry points that POSOperate declares
    for RAW printing (POSOperate.7.vb; called in POSOperate.4.vb PDevicePrint): OpenPrinterW,
-   StartDocPrinterW, WritePrinter, EndDocPrinter, ClosePrinter. Nothing reaches a printer: each
+   StartDocPrinterW, WritePrinter, EndDocPrinter, ClosePrinter. OpenPrinterW opens only a printer
+   that CUPS knows, as the spooler opens only an installed one. Nothing reaches a printer: each
    call is recorded, with its arguments and the bytes written, as one line in the file named by
    the environment variable CS_DEVICE_LOG (see devlog.h), e.g.
      OpenPrinterW("PDF") -> 1
      WritePrinter(1, 5, "\x1bp\x002?") -> 1
    Built by .ci/run: gcc -shared -fPIC -O2 -o libwinspool.so winspool.c
    and mapped by the dllmap in ClientShare.dll.config (dll="winspool.drv"). */
+#include <dlfcn.h>
 #include "devlog.h"
 
 typedef struct { const uint16_t *pDocName, *pOutputFile, *pDatatype; } DOC_INFO_1W;
 
 static intptr_t iLastHandle;
 
-/* a named printer opens (handle 1, 2, ...); no name fails, as nothing can be opened */
+/* a printer CUPS knows: the cups library (libcups.so.2) finds it by name */
+static int printer_known(const uint16_t *pName)
+{
+    unsigned char b[4096];
+    void *hCups = dlopen("libcups.so.2", RTLD_LAZY), *pDest = NULL;
+    void *(*pGet)(void *, const char *, const char *) = hCups ? dlsym(hCups, "cupsGetNamedDest") : NULL;
+    void (*pFree)(int, void *) = hCups ? dlsym(hCups, "cupsFreeDests") : NULL;
+    wstr_utf8(pName, b);
+    if (pGet && pFree && (pDest = pGet(NULL, (const char *)b, NULL))) pFree(1, pDest);
+    return pDest != NULL;
+}
+
+/* an installed printer opens (handle 1, 2, ...); no name or one CUPS doesn't know fails, as on Windows */
 int OpenPrinterW(const uint16_t *pPrinterName, intptr_t *phPrinter, void *pDefault)
 {
     FILE *f = rec_open("OpenPrinterW");
-    int ok = pPrinterName && *pPrinterName;
+    int ok = pPrinterName && *pPrinterName && printer_known(pPrinterName);
     if (f) rec_wstr(f, pPrinterName);
     if (ok && phPrinter) *phPrinter = ++iLastHandle;
     return rec_end(f, ok ? (int)iLastHandle : 0);

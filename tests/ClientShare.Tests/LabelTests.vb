@@ -56,6 +56,84 @@ Public Class LabelTests
     End Sub
 
     <Test>
+    Public Sub PreviewPrintsTheLabelsOnTheChosenPrinter()
+        Using f As New ClientShare.TagPrint
+            f.Show()
+            C(f, "txtJGoodsName").Text = "标签"
+            Run(f, "btnSeek_Click")
+            Run(f, "btnAddAll_Click")
+            C(f, "txtLoadPath").Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LabelStyle2.frx")
+            Dim s As String() = PrintTests.Pdf(Sub()
+                                                   OnModal(Sub(d)
+                                                               ' the print dialog opened over the preview: OK on its printer (PDF)
+                                                               Dim t As New Timer With {.Interval = 50}
+                                                               AddHandler t.Tick, Sub()
+                                                                                      Dim dlg = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x IsNot d)
+                                                                                      If dlg IsNot Nothing Then t.Stop() : dlg.DialogResult = DialogResult.OK
+                                                                                  End Sub
+                                                               t.Start()
+                                                               d.Controls.OfType(Of ToolStrip).First.Items(0).PerformClick()
+                                                               d.Close()
+                                                           End Sub)
+                                                   Run(f, "btnPrint_Click")
+                                               End Sub)
+            Assert.AreEqual(1, s.Length)
+            For Each sText In {"标签饼干", "标签可乐", "5.00", "50.00", "3.00", "6911", "16911"}
+                StringAssert.Contains(sText, s(0))
+            Next
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub BillLabelsPrintedOnTheirOwnCarryTheirText()
+        Dim ds As DataSet = cd.PRunSelectCmd("select JID,JGoodsCode,JGoodsName,JBarCode,JModel,JUnit,JPointSalePrice,2.0 as JGridQty from TGoods where JID=981", True)
+        Using f As New ClientShare.TagPrint With {.iFunctionID = 1101, .objDataSet2 = ds}
+            f.Show()
+            C(f, "txtLoadPath").Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LabelStyle1.frx")
+            Dim s As String() = Nothing
+            OnModal(Sub(d)
+                        Dim doc As PrintDocument = d.Controls.OfType(Of PrintPreviewControl).First.Document
+                        doc.PrintController = New StandardPrintController
+                        s = PrintTests.Pdf(AddressOf doc.Print)
+                        d.Close()
+                    End Sub)
+            Run(f, "btnPrint_Click")
+            Assert.AreEqual(1, s.Length)
+            For Each sText In {"标签饼干", "GL01", "5.00", "6911"}
+                StringAssert.Contains(sText, s(0))
+            Next
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub TscLabelsOpenThePrinterByItsName()
+        Dim sXml As String = IO.Path.Combine(Application.StartupPath, "GodexPrintSetting.xml"), sLog As String = IO.Path.GetTempFileName
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GodexPrintSetting.xml"), sXml, True)
+        Environment.SetEnvironmentVariable("CS_DEVICE_LOG", sLog)
+        Dim ds As New DataSet, dt As DataTable = ds.Tables.Add("TGoods")
+        For Each s In {"JGoodsName", "JPointSalePrice", "JBarCode", "JAuxQty"} : dt.Columns.Add(s) : Next
+        dt.Rows.Add("标签饼干", "4.5", "6901234567892", 1)
+        ' a refusal is shown in a message box: answered, so the record tells
+        Dim t As New Timer With {.Interval = 50, .Enabled = True}
+        AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList.ForEach(Sub(x) x.DialogResult = DialogResult.OK)
+        Try
+            Using f As New ClientShare.GodexPrintSettingForm With {.oGoodsDS = ds}
+                f.Show()
+                CType(C(f, "cmbchooseprint"), ComboBox).SelectedIndex = 0
+                CType(C(f, "cmbPrinter"), ComboBox).SelectedItem = "PDF"
+                Run(f, "btnPrint_Click")
+            End Using
+            Dim sRec As String = IO.File.ReadAllText(sLog)
+            StringAssert.IsMatch("OpenPrinterW\(""PDF""\) -> [1-9]", sRec)
+            StringAssert.Contains("6901234567892", sRec)
+        Finally
+            t.Dispose()
+            Environment.SetEnvironmentVariable("CS_DEVICE_LOG", Nothing)
+            IO.File.Delete(sLog)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub PrinterSettingsRoundTripAndArgoxRecordsEachLabel()
         Dim sXml As String = IO.Path.Combine(Application.StartupPath, "GodexPrintSetting.xml"), sLog As String = IO.Path.GetTempFileName
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GodexPrintSetting.xml"), sXml, True)

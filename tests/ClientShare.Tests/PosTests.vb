@@ -204,10 +204,10 @@ Public Class PosTests
         Assert.AreEqual(ChrW(28) & "!" & ChrW(8) & "可乐" & New String(" "c, 21) & ChrW(28) & "!" & ChrW(0) & "  " & ChrW(27) & "!" & ChrW(17) & "3" & ChrW(27) & "!" & ChrW(0) & vbCrLf &
             ChrW(28) & "!" & ChrW(8) & "(少冰)" & ChrW(28) & "!" & ChrW(0) & vbCrLf, o.PSetPrintEachRowTxt110(dt.Rows(1), 2))
         '厨房打印机: 按名称 RAW 打印, 切纸与加粗码同去
-        o.PPOSPrint110(1, s, "KITCHEN")
-        o.PCutPaper110(3, "KITCHEN")
+        o.PPOSPrint110(1, s, "PDF")
+        o.PCutPaper110(3, "PDF")
         Dim sLog = IO.File.ReadAllText(IO.Path.Combine(sDir, "CS_DEVICE_LOG"))
-        Assert.AreEqual(2, Split(sLog, "OpenPrinterW(""KITCHEN"")").Length - 1)
+        Assert.AreEqual(2, Split(sLog, "OpenPrinterW(""PDF"")").Length - 1)
         StringAssert.Contains(", 3, ""\x1bE\x01"")", sLog)
     End Sub
 
