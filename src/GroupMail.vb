@@ -105,6 +105,10 @@ Public Class GroupMail
                 oMailMessage.Bcc.Clear()
                 ' An invalid address throws here and is recorded as a failure like a send error.
                 oMailMessage.Bcc.Add(New MailAddress(drClientInfo("JEmail")))
+                ' Each send reads the attachments' streams to their end: rewound for the next client.
+                For Each oAttachment As Attachment In oMailMessage.Attachments
+                    oAttachment.ContentStream.Position = 0
+                Next
                 client.Send(oMailMessage)
                 MessageBox.Show("邮件已经成功发送到" + oMailMessage.Bcc.ToString)
             Catch ex As Exception

@@ -99,7 +99,7 @@ Public Class MessageTests
             Dim oMails = IO.Directory.GetFiles(sMailDir).Except(oBefore).Select(Function(s) IO.File.ReadAllText(s)).ToList()
             Assert.AreEqual(iBefore + 2, IO.Directory.GetFiles(sMailDir).Length)
             Assert.IsTrue(oMails.Any(Function(s) s.Contains("X-RcptTo: jia@example.com")) And oMails.Any(Function(s) s.Contains("X-RcptTo: yi@example.com")))
-            Assert.IsTrue(oMails.All(Function(s) s.Contains("X-MailFrom: shop@example.com") And s.Contains("filename=""=?utf-8?B?5Lu355uu6KGoLnR4dA==?=""")))
+            Assert.IsTrue(oMails.All(Function(s) s.Contains("X-MailFrom: shop@example.com") And s.Contains("filename=""=?utf-8?B?5Lu355uu6KGoLnR4dA==?=""") And s.Contains(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("price list")))))
             oClients.Tables(0).Rows.Add("not an address")
             Assert.AreEqual(2, New GroupMail().PSendEmail("新品", "<b>New arrivals</b>", "", oSender, oClients))
             oClients.Tables(0).Rows.RemoveAt(0) : oClients.Tables(0).Rows.RemoveAt(0)
