@@ -105,7 +105,7 @@ Namespace FastReport
             Private oLabels As List(Of KeyValuePair(Of DataBand, DataRow))
             Private oPages As List(Of ReportPage)
             Private iNext As Integer
-            Private fK As Single
+            Private fK, fKText As Single
 
             Public Sub New(ByVal oOwner As Report)
                 oReport = oOwner
@@ -138,10 +138,12 @@ Namespace FastReport
             Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
                 MyBase.OnPrintPage(e)
                 Dim g As Graphics = e.Graphics
-                ' Sizes are in mm; drawn in points (Mono's GDI+ lays out text in mm units wrongly, and on a printer it
-                ' places text given in pixels as if in points, where the text's layout box clips it away).
-                g.PageUnit = GraphicsUnit.Point
-                fK = 72 / 25.4F
+                ' Sizes are in mm; drawn in device pixels (text in mm units is laid out wrongly by Mono's GDI+).
+                ' Mono's printer graphics (not a preview's 96 dpi bitmap) places text in points, and clips it
+                ' to its layout box elsewhere: there text boxes are given in points and drawn unclipped.
+                g.PageUnit = GraphicsUnit.Pixel
+                fK = g.DpiX / 25.4F
+                fKText = If(Type.GetType("Mono.Runtime") IsNot Nothing AndAlso g.DpiX <> 96, 72 / 25.4F, fK)
                 If iNext >= oLabels.Count Then Return
                 Dim oPage As ReportPage = oPages(iNext)
                 Dim x As Single = oPage.Left, y As Single = oPage.Top
@@ -165,11 +167,11 @@ Namespace FastReport
                     Dim sFont() As String = If(xText.Attribute("Font")?.Value, "SimSun,9").Split(","c)
                     Dim fStyle As FontStyle = If(sFont.Length > 2 AndAlso sFont(2).Trim = "Bold", FontStyle.Bold, FontStyle.Regular)
                     Using oFont As New Font(sFont(0).Trim, Single.Parse(sFont(1), Globalization.CultureInfo.InvariantCulture), fStyle)
-                        Using oFormat As New StringFormat
+                        Using oFormat As New StringFormat(StringFormatFlags.NoClip)
                             oFormat.Alignment = If(xText.Attribute("Align")?.Value = "Center", StringAlignment.Center,
                                                    If(xText.Attribute("Align")?.Value = "Right", StringAlignment.Far, StringAlignment.Near))
-                            Dim oRect As New RectangleF((x + PNum(xText, "Left", 0)) * fK, (y + PNum(xText, "Top", 0)) * fK,
-                                                        PNum(xText, "Width", oBand.Width) * fK, PNum(xText, "Height", 5) * fK)
+                            Dim oRect As New RectangleF((x + PNum(xText, "Left", 0)) * fKText, (y + PNum(xText, "Top", 0)) * fKText,
+                                                        PNum(xText, "Width", oBand.Width) * fKText, PNum(xText, "Height", 5) * fKText)
                             g.DrawString(oReport.PEval(xText.Value.Trim, oRow, If(xText.Attribute("Format")?.Value, "")), oFont, Brushes.Black, oRect, oFormat)
                         End Using
                     End Using
