@@ -202,7 +202,7 @@ Partial Public Class TSBillQueryConditionForm
                     If oIDName.iID = 0 Then
                         iJID(4) = 0
                         idxJSupClientID.Text = ""
-                        idxJSupClientID.Focus()
+                        bPressQuickKey = True : idxJSupClientID.Focus() : bPressQuickKey = False
                     Else
                         idxJSupClientID.Text = oIDName.sName
                         iJID(4) = oIDName.iID
@@ -262,7 +262,7 @@ smexend:
                         ' moves to the department box.
                         objMsg.PMsgIDFromXml(60002)
                         idxJSupClientID.Text = ""
-                        idxJDeptID.Focus()
+                        bPressQuickKey = True : idxJDeptID.Focus() : bPressQuickKey = False
                     End If
 
             End Select

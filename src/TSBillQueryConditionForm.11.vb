@@ -78,7 +78,7 @@ Partial Public Class TSBillQueryConditionForm
             ' A zero ID means no match in the allowed set: the text is cleared and focus returns,
             ' while iJID(8) and sSelectCondition(8) keep their earlier values.
             If oIDName.iID = 0 Then
-                Me.idxJSecondDeptID.Focus()
+                bPressQuickKey = True : Me.idxJSecondDeptID.Focus() : bPressQuickKey = False
                 Me.idxJSecondDeptID.Text = ""
             Else
                 Me.idxJSecondDeptID.Text = oIDName.sName
@@ -145,7 +145,7 @@ Partial Public Class TSBillQueryConditionForm
                 ' keeps its previous value.
                 objMsg.PMsgIDFromXml(60001)
                 Me.txtJbillAmt.Text = ""
-                Me.txtJbillAmt.Focus()
+                bPressQuickKey = True : Me.txtJbillAmt.Focus() : bPressQuickKey = False
             End If
         Else
             iJID(13) = 0
@@ -478,7 +478,7 @@ Partial Public Class TSBillQueryConditionForm
                     Else
                         objMsg.PMsgIDFromXml(60002)
                         Me.idxJBankID.Text = ""
-                        Me.idxJDeptID.Focus()
+                        bPressQuickKey = True : Me.idxJDeptID.Focus() : bPressQuickKey = False
                     End If
             End Select
         Else
@@ -611,7 +611,7 @@ Partial Public Class TSBillQueryConditionForm
             Else
                 objMsg.PMsgIDFromXml(60002)
                 Me.idxJAccID.Text = ""
-                Me.idxJDeptID.Focus()
+                bPressQuickKey = True : Me.idxJDeptID.Focus() : bPressQuickKey = False
             End If
         Else
             If Trim(Me.idxJAccID.Text) = "" Then
@@ -669,7 +669,7 @@ Partial Public Class TSBillQueryConditionForm
             Else
                 objMsg.PMsgIDFromXml(60153)
                 Me.idxJMoveInStockID.Text = ""
-                Me.idxJSecondDeptID.Focus()
+                bPressQuickKey = True : Me.idxJSecondDeptID.Focus() : bPressQuickKey = False
             End If
         Else
             If Trim(Me.idxJMoveInStockID.Text) = "" Then

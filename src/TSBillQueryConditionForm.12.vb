@@ -458,7 +458,7 @@ Partial Public Class TSBillQueryConditionForm
             Else
                 objMsg.PMsgIDFromXml(60002)
                 idxJPayBankID.Text = ""
-                idxJDeptID.Focus()
+                bPressQuickKey = True : idxJDeptID.Focus() : bPressQuickKey = False
             End If
         Else
             If Trim(idxJPayBankID.Text) = "" Then
@@ -502,7 +502,7 @@ Partial Public Class TSBillQueryConditionForm
             Else
                 objMsg.PMsgIDFromXml(60002)
                 idxJCollectBankID.Text = ""
-                idxJDeptID.Focus()
+                bPressQuickKey = True : idxJDeptID.Focus() : bPressQuickKey = False
             End If
         Else
             If Trim(idxJCollectBankID.Text) = "" Then

@@ -400,7 +400,7 @@ Partial Public Class TSBillQueryConditionForm
             ' An unknown code clears the box and keeps focus here; the check after the If then
             ' zeroes slot 78.
             If oIDName.iID = 0 Then
-                idxJToDeptID.Focus()
+                bPressQuickKey = True : idxJToDeptID.Focus() : bPressQuickKey = False
                 idxJToDeptID.Text = ""
             Else
                 idxJToDeptID.Text = oIDName.sName
@@ -693,7 +693,7 @@ Partial Public Class TSBillQueryConditionForm
             If oIDName.iID = 0 Then
                 iJID(93) = 0
                 idxJLastAccountID.Text = ""
-                idxJLastAccountID.Focus()
+                bPressQuickKey = True : idxJLastAccountID.Focus() : bPressQuickKey = False
             Else
                 idxJLastAccountID.Text = oIDName.sName
                 iJID(93) = oIDName.iID

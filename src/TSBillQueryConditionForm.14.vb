@@ -23,7 +23,7 @@ Partial Public Class TSBillQueryConditionForm
                 Me.idxJHandleID2.Text = ""
                 ' With no department chosen, the handler text is dropped and focus goes to the
                 ' department box so it is filled in first.
-                Me.idxJDeptID.Focus()
+                bPressQuickKey = True : Me.idxJDeptID.Focus() : bPressQuickKey = False
             End If
         Else    ' --没有输入值（一般不会发生）
             If Trim(Me.idxJHandleID2.Text) = "" Then iJID(13) = 0
@@ -87,7 +87,7 @@ Partial Public Class TSBillQueryConditionForm
             If oIDName.iID = 0 Then
                 iJID(95) = 0
                 Me.idxJGoodsID2.Text = ""
-                Me.idxJGoodsID2.Focus()
+                bPressQuickKey = True : Me.idxJGoodsID2.Focus() : bPressQuickKey = False
             Else
                 Select Case iBillFunctionID
                     Case 61840     '---- 生产加工详细信息查询

@@ -392,13 +392,15 @@ Partial Public Class TSBillQueryConditionForm
     ''' <summary>
     ''' A failed lookup (iID = 0) clears the ID and text and refocuses the box, but leaves
     ''' sSelectCondition untouched. Callers must clear that slot themselves, as
-    ''' idxJPurchSaleMethod_Leave does.
+    ''' idxJPurchSaleMethod_Leave does. Here and in every Leave handler, bPressQuickKey is set
+    ''' around the refocus: Mono raises the Leave of the box being moved to (before its GotFocus,
+    ''' so sIdxTxChange still holds this box's text) inside a Focus() made during a Leave.
     ''' </summary>
     Protected Sub PGetOrClearCondition(ByVal oidxControl As TextBox, ByVal iJIDNumber As Integer)
         If oIDName.iID = 0 Then
             iJID(iJIDNumber) = 0
             oidxControl.Text = ""
-            oidxControl.Focus()
+            bPressQuickKey = True : oidxControl.Focus() : bPressQuickKey = False
         Else
 
             Select Case iBillFunctionID
@@ -465,7 +467,7 @@ label1:
         If oIDName.iID = 0 Then
             iJID(iJIDNumber) = 0
             oidxControl.Text = ""
-            oidxControl.Focus()
+            bPressQuickKey = True : oidxControl.Focus() : bPressQuickKey = False
         Else
             oidxControl.Text = oIDName.sName
             iJID(iJIDNumber) = oIDName.iID
@@ -480,7 +482,7 @@ label1:
         If oIDName.iID = 0 Then
             iJID(iJIDNumber) = 0
             oidxControl.Text = ""
-            oidxControl.Focus()
+            bPressQuickKey = True : oidxControl.Focus() : bPressQuickKey = False
         Else
             oidxControl.Text = oIDName.sName
             iJID(iJIDNumber) = oIDName.iID
@@ -495,7 +497,7 @@ label1:
         If oIDName.iID = 0 Then
             iJID(iJIDNumber) = 0
             oidxControl.Text = ""
-            oidxControl.Focus()
+            bPressQuickKey = True : oidxControl.Focus() : bPressQuickKey = False
         Else
             oidxControl.Text = oIDName.sName
             iJID(iJIDNumber) = oIDName.iID

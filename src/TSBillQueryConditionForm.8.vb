@@ -12,7 +12,7 @@ Partial Public Class TSBillQueryConditionForm
             ' skips zero slots even if old text is left in sSelectCondition.
             iJID(iJIDNumber) = 0
             oidxControl.Text = ""
-            oidxControl.Focus()
+            bPressQuickKey = True : oidxControl.Focus() : bPressQuickKey = False
         Else
             oidxControl.Text = oIDName.sName
             iJID(iJIDNumber) = oIDName.iID

@@ -307,7 +307,7 @@ A:              PSupClientChooseForm()
                 ' department field.
                 objMsg.PMsgIDFromXml(60002) 'C.4=请您输入查询条件部门
                 idxJStockID.Text = ""
-                idxJDeptID.Focus()
+                bPressQuickKey = True : idxJDeptID.Focus() : bPressQuickKey = False
             End If
         Else
             If Trim(idxJStockID.Text) = "" Then
@@ -343,7 +343,7 @@ A:              PSupClientChooseForm()
             Else
                 objMsg.PMsgIDFromXml(60002)
                 idxJHandleID.Text = ""
-                idxJDeptID.Focus()
+                bPressQuickKey = True : idxJDeptID.Focus() : bPressQuickKey = False
             End If
         Else
             ' An emptied handler field clears slot 3 so no handler condition remains.

@@ -255,7 +255,7 @@ Partial Public Class TSReportQueryConditionForm
         If Not oDataAnalyse.PIsPlusInt(Trim(txtJYear1.Text)) Then
             objMsg.PMsgIDFromXml(MsgID.Year)
             txtJYear1.Text = iCurrentYear.ToString
-            txtJYear1.Focus()
+            bPressQuickKey = True : txtJYear1.Focus() : bPressQuickKey = False
         End If
         ' For report 170201 the end year always follows the start year, including after a reset.
         If iReportJID = 170201 Then
@@ -267,7 +267,7 @@ Partial Public Class TSReportQueryConditionForm
         If Not oDataAnalyse.PIsMonth(Trim(txtJMonth1.Text)) Then
             objMsg.PMsgIDFromXml(MsgID.Month)
             txtJMonth1.Text = iCurrentMonth.ToString
-            txtJMonth1.Focus()
+            bPressQuickKey = True : txtJMonth1.Focus() : bPressQuickKey = False
         End If
     End Sub
 
@@ -275,7 +275,7 @@ Partial Public Class TSReportQueryConditionForm
         If Not oDataAnalyse.PIsPlusInt(Trim(txtJYear2.Text)) Then
             objMsg.PMsgIDFromXml(MsgID.Year)
             txtJYear2.Text = iCurrentYear.ToString
-            txtJYear2.Focus()
+            bPressQuickKey = True : txtJYear2.Focus() : bPressQuickKey = False
         End If
     End Sub
 
@@ -283,7 +283,7 @@ Partial Public Class TSReportQueryConditionForm
         If Not oDataAnalyse.PIsMonth(Trim(txtJMonth2.Text)) Then
             objMsg.PMsgIDFromXml(MsgID.Month)
             txtJMonth2.Text = iCurrentMonth.ToString
-            txtJMonth2.Focus()
+            bPressQuickKey = True : txtJMonth2.Focus() : bPressQuickKey = False
         End If
     End Sub
 #End Region

@@ -70,6 +70,29 @@ Public Class QueryDialogTests
     End Sub
 
     <Test>
+    Public Sub WrongCodeLeavesTheNextBoxAndItsCondition()
+        X("delete from TStockIOBill where JID between 11941 and 11949", "delete from TSupClient where JID in (11941,11942)",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (11941,'QS941','供甲',30800),(11942,'QS942','供乙',30800)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (11941,1),(11942,1)",
+          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate) values (11941,'W1',1101,1,11941,'2026-03-05'),(11942,'W2',1101,1,11942,'2026-03-05')")
+        Dim f = Bill(1101, "2026-03-01", "2026-03-31")
+        Fill(f, "idxJDeptID", "01")
+        Fill(f, "idxJSupClientID", "QS941")
+        ' a wrong 经办人 code, then Tab on to the next box (供应商), as a user does
+        C(f, "idxJHandleID").Focus()
+        C(f, "idxJHandleID").Text = "QE-NONE"
+        Dim sTexts As New List(Of String)
+        Dim t = Answering(sTexts)
+        C(f, "idxJSupClientID").Focus()
+        Application.DoEvents()
+        t.Stop()
+        Assert.AreEqual(1, sTexts.Count, String.Join("|", sTexts))
+        Assert.AreEqual("供甲", C(f, "idxJSupClientID").Text)
+        Ok(f)
+        Assert.AreEqual("W1", Bills("TStockIOBill", f), f.sSelectCondition(0))
+    End Sub
+
+    <Test>
     Public Sub StockBillQuery()
         X("delete from TStockIOBill where JID between 11961 and 11969", "delete from TStock where JID=11961",
           "insert into TStock (JID,JClassCode,JClassName,JDeptID) values (11961,'QK961','二仓',1)",
