@@ -43,6 +43,10 @@ Partial Public Class TSBillQueryConditionForm
         InitializeComponent()
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
+        ' Format Custom with no CustomFormat: Windows shows the short date, Mono no text at all.
+        For Each dtp As DateTimePicker In {dtpJBillDate1, dtpJBillDate2, dtpJPayDate, dtpJPayDate1}
+            dtp.CustomFormat = Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern
+        Next
 
     End Sub
 
