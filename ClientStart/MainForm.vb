@@ -111,6 +111,7 @@ Public Class MainForm
                                                    o.oPrintDocument.PrinterSettings.PrinterName = oSet.sPrinterName
                                                    o.oPrintDocument.Print()
                                                End If
+                                               oSet.Dispose()
                                                Return o
                                            End Function)
         PAddJob("E8 货品价格报表打印预览 (1704)", Function()

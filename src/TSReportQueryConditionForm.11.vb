@@ -195,6 +195,7 @@ Partial Public Class TSReportQueryConditionForm
         Dim oPriceRange As New PriceRange
         oPriceRange.Prices = CType(Prices.Clone, Integer(,))
         If oPriceRange.ShowDialog() = DialogResult.OK Then Prices = oPriceRange.Prices
+        oPriceRange.Dispose()
     End Sub
 
 #Region "项目（收支项目）"

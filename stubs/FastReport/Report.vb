@@ -94,7 +94,7 @@ Namespace FastReport
                                   End Sub
             frm.Controls.Add(txt)
             frm.Controls.Add(btn)
-            If bModal Then frm.ShowDialog() Else frm.Show()
+            If bModal Then frm.ShowDialog() : frm.Dispose() Else frm.Show()
         End Sub
 
         ''' <summary>Prints the labels: each data row of every page's DataBands that passes the band's filter,
