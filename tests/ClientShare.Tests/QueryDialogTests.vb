@@ -71,8 +71,9 @@ Public Class QueryDialogTests
 
     <Test>
     Public Sub WrongCodeLeavesTheNextBoxAndItsCondition()
-        X("delete from TStockIOBill where JID between 11941 and 11949", "delete from TSupClient where JID in (11941,11942)",
-          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (11941,'QS941','供甲',30800),(11942,'QS942','供乙',30800)",
+        Dim sClean = {"delete from TStockIOBill where JID between 11941 and 11949", "delete from TSupplyDept where JSupplyID in (11941,11942)", "delete from TSupClient where JID in (11941,11942)"}
+        X(sClean)
+        X("insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (11941,'QS941','供甲',30800),(11942,'QS942','供乙',30800)",
           "insert into TSupplyDept (JSupplyID,JDeptID) values (11941,1),(11942,1)",
           "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate) values (11941,'W1',1101,1,11941,'2026-03-05'),(11942,'W2',1101,1,11942,'2026-03-05')")
         Dim f = Bill(1101, "2026-03-01", "2026-03-31")
@@ -90,6 +91,7 @@ Public Class QueryDialogTests
         Assert.AreEqual("供甲", C(f, "idxJSupClientID").Text)
         Ok(f)
         Assert.AreEqual("W1", Bills("TStockIOBill", f), f.sSelectCondition(0))
+        X(sClean)
     End Sub
 
     <Test>
