@@ -30,8 +30,12 @@ CREATE OR REPLACE VIEW VInOneAccount AS SELECT a.*, d.JClassName AS JDeptName FR
 ALTER TABLE TGoods ADD COLUMN IF NOT EXISTS JPlace varchar(50) NOT NULL DEFAULT '';
 CREATE TABLE IF NOT EXISTS TConstruction (JID int AUTO_INCREMENT PRIMARY KEY, JMainGoodsID int NOT NULL, JGoodsID int NOT NULL,
   JGridQty decimal(18,4) NOT NULL DEFAULT 0);
+-- a goods item's function category (TBasicSort 31221) and part category (31222), searched by name in the structure seek
+ALTER TABLE TGoods ADD COLUMN IF NOT EXISTS JClassID2 int NOT NULL DEFAULT 0, ADD COLUMN IF NOT EXISTS JClassID3 int NOT NULL DEFAULT 0;
 CREATE OR REPLACE VIEW VMainConstruction AS SELECT g.JID AS JMainGoodsID, g.JGoodsCode, g.JGoodsName, g.JModel, g.JUnit, g.JBarCode, g.JPlace,
-  IFNULL(c.JClassName, '') AS JClassName FROM TGoods g LEFT JOIN TBasicSort c ON c.JID = g.JClassID
+  IFNULL(c.JClassCode, '') AS JClassCode, IFNULL(c.JClassName, '') AS JClassName, IFNULL(f.JClassName, '') AS JClassName2,
+  IFNULL(p.JClassName, '') AS JClassName3 FROM TGoods g LEFT JOIN TBasicSort c ON c.JID = g.JClassID
+  LEFT JOIN TBasicSort f ON f.JID = g.JClassID2 LEFT JOIN TBasicSort p ON p.JID = g.JClassID3
   WHERE g.JID IN (SELECT JMainGoodsID FROM TConstruction);
 CREATE OR REPLACE VIEW VConstruction AS SELECT t.JID, t.JMainGoodsID, t.JGoodsID, t.JGridQty, g.JGoodsCode, g.JGoodsName, g.JModel, g.JUnit,
   g.JBarCode, g.JPlace, IFNULL(c.JClassName, '') AS JClassName FROM TConstruction t JOIN TGoods g ON g.JID = t.JGoodsID LEFT JOIN TBasicSort c ON c.JID = g.JClassID;
@@ -49,7 +53,9 @@ CREATE TABLE IF NOT EXISTS TPromoSaleGrid (JID int AUTO_INCREMENT PRIMARY KEY, J
 CREATE OR REPLACE VIEW VPromoSaleBill AS SELECT b.*, d.JClassCode AS JDeptCode, d.JClassName AS JDeptName,
   CASE b.JIsPeriod WHEN 1 THEN '是' ELSE '否' END AS JIsPeriodDisp, CAST(b.JPeriodDay AS char(200)) AS JPeriodDayDisp,
   IFNULL(DATE_FORMAT(b.JBeginTime, '%Y-%m-%d %H:%i'), '') AS JBeginTimeDisp, IFNULL(DATE_FORMAT(b.JEndTime, '%Y-%m-%d %H:%i'), '') AS JEndTimeDisp,
-  u.JUserCode, u.JUserName, IFNULL(k.JUserName, '') AS JChkrName, g.JGoodsCode, g.JGoodsName, g.JModel, g.JUnit, g.JSalePrice AS JPointSalePrice,
+  u.JUserCode, u.JUserName, IFNULL(k.JUserName, '') AS JChkrName, p.JGoodsID, g.JGoodsCode, g.JGoodsName, g.JModel, g.JUnit, g.JSalePrice AS JPointSalePrice,
   p.JPromoSalePrice, p.JPromoSaleTaxPrice
   FROM TPromoSaleBill b JOIN TDepartment d ON d.JID = b.JDeptID LEFT JOIN TUser u ON u.JID = b.JUserID LEFT JOIN TUser k ON k.JID = b.JChkrID
   LEFT JOIN TPromoSaleGrid p ON p.JBillID = b.JID LEFT JOIN TGoods g ON g.JID = p.JGoodsID;
+-- the clients a client promotion plan (31206) is for
+CREATE TABLE IF NOT EXISTS TPromoSaleMember (JID int AUTO_INCREMENT PRIMARY KEY, JPromoSaleID int NOT NULL, JSupClientID int NOT NULL);

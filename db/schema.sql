@@ -9,8 +9,8 @@ CREATE TABLE TUser (JID int AUTO_INCREMENT PRIMARY KEY, JUserCode varchar(20) NO
 CREATE TABLE TDepartment (JID int AUTO_INCREMENT PRIMARY KEY, JClassCode varchar(20) NOT NULL DEFAULT '', JClassName varchar(50) NOT NULL DEFAULT '',
   JParentID int NOT NULL DEFAULT 0, JDeptType int NOT NULL DEFAULT 1, JIndieDeptID int NOT NULL DEFAULT 0, JNoUse int NOT NULL DEFAULT 0);
 CREATE TABLE TUserDeptFunc (JID int AUTO_INCREMENT PRIMARY KEY, JUserID int NOT NULL, JDeptID int NOT NULL);
-CREATE VIEW VUserDeptFunc AS SELECT f.JUserID, f.JDeptID, d.JClassCode, d.JClassName, d.JParentID, d.JDeptType, d.JNoUse
-  FROM TUserDeptFunc f JOIN TDepartment d ON d.JID = f.JDeptID;
+CREATE VIEW VUserDeptFunc AS SELECT f.JUserID, f.JDeptID, d.JClassCode, d.JClassName, d.JParentID, d.JDeptType, d.JNoUse, u.JUserCode, u.JUserName
+  FROM TUserDeptFunc f JOIN TDepartment d ON d.JID = f.JDeptID JOIN TUser u ON u.JID = f.JUserID;
 -- a right: the user may do JOperationID (35010 add, 35020 modify, 35030 delete ...) in function JFunctionID
 CREATE TABLE TUserPower (JID int AUTO_INCREMENT PRIMARY KEY, JUserID int NOT NULL, JFunctionID int NOT NULL, JOperationID int NOT NULL);
 -- ClientPara's settings: JParaName is the field's name
