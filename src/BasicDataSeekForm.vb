@@ -200,6 +200,8 @@ Partial Public Class BasicDataSeekForm
                 If sClassCode <> "" Then sCon &= " and JClassCode LIKE '" & Replace(sClassCode, "'", "''") & "%'"
                 If iJItemClassName1 > 0 Then sCon &= " and JClassName2 = '" & Replace(idxJClassName2.Text, "'", "''") & "'"
                 If iJItemClassName2 > 0 Then sCon &= " and JClassName3 = '" & Replace(idxJClassName3.Text, "'", "''") & "'"
+                ' 30909 lists relation groups: those holding a goods item that matches
+                If iOperationID = 30909 AndAlso sCon <> "" Then sCon = " and JGroup in (select JGroup from VGoodsRelation where " & sCon.Substring(5) & ")"
             Case Else           '往来单位：30400 客户、30401 潜在客户、30402 货运公司、30500 供应商
                 sSeekCode = txtJCode.Text : sSeekName = txtJName.Text
                 sCon = sLike("JSupClientCode", sSeekCode) & sLike("JSupClientName", sSeekName)

@@ -102,6 +102,25 @@ Public Class PickerTests
     End Sub
 
     <Test>
+    Public Sub RelationSeekListsTheGroupsHoldingTheGoods()
+        X("delete from TGoodsRelation where JGroup in (97031,97032)", "delete from TGoods where JID in (97031,97032)",
+          "insert into TGoods (JID,JGoodsCode,JGoodsName) values (97031,'PKG1','关联甲'),(97032,'PKG2','关联乙')",
+          "insert into TGoodsRelation (JGroup,JGoodsID) values (97031,97031),(97031,97032),(97032,97032)")
+        Try
+            Dim f As New BasicDataSeekForm With {.iOperationID = 30909}
+            f.Show()
+            C(f, "txtJGoodsCode").Text = "PKG1"
+            Click(f, "btnPSure")
+            ' the goods relation list (A5, 30909) lists its groups by the condition
+            Dim ds = cd.PRunSelectCmd("SELECT DISTINCT JGroup  FROM TGoodsRelation " & f.sVSelectCondition, True)
+            Assert.IsNotNull(ds, f.sVSelectCondition)
+            Assert.AreEqual({97031}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CInt(r("JGroup"))).ToArray)
+        Finally
+            X("delete from TGoodsRelation where JGroup in (97031,97032)", "delete from TGoods where JID in (97031,97032)")
+        End Try
+    End Sub
+
+    <Test>
     Public Sub ReportTypeAndNameNeedAName()
         Dim f As New InputInfo
         f.Show()
