@@ -209,12 +209,18 @@ Partial Public Class BasicDataSeekForm
                 If iSeekAreaID > 0 Then sCon &= " and JAreaID = " & iSeekAreaID
                 If iSeekDeptID > 0 Then sCon &= " and JID in (select JSupplyID from TSupplyDept where JDeptID = " & iSeekDeptID & ")"
                 If iNoUseID = 1 Then sCon &= " and JNoUse = 0"
+                ' the scope of the browse form's tree: the kind (freight companies apart) and the user's departments
                 Select Case iOperationID
-                    Case 30400 : sCon &= " and JFunctionID = 30700"
+                    Case 30400 : sCon &= " and JFunctionID = 30700 and JPropertiesID = 0"
                     Case 30402 : sCon &= " and JFunctionID = 30700 and JPropertiesID = 1"
-                    Case 30401 : sCon &= " and JFunctionID = 30750"
-                    Case 30500 : sCon &= " and JFunctionID = 30800"
+                    Case 30401 : sCon &= " and JFunctionID = 30750 and JPropertiesID = 0"
+                    Case 30500
+                        Select Case iReportID
+                            Case 61507, 61506, 61517, 61516, 61601, 61602, 1501, 1502 : sCon &= " and (JFunctionID = 30800 or (JFunctionID = 30700 and JPropertiesID = 1))"
+                            Case Else : sCon &= " and JFunctionID = 30800 and JPropertiesID = 0"
+                        End Select
                 End Select
+                If iSeekDeptID = 0 Then sCon &= " and JID in (select JSupplyID from TSupplyDept where JDeptID in (select JDeptID from VUserDeptFunc where JNoUse = 0 and JUserID = " & ClientPara.iUserID & "))"
         End Select
         sVSelectCondition = If(sCon = "", "", " Where " & sCon.Substring(5))
         bSure = True

@@ -102,6 +102,24 @@ Public Class PickerTests
     End Sub
 
     <Test>
+    Public Sub SeekWithoutConditionsKeepsTheClientListsScope()
+        X("delete from TSupClient where JID between 97021 and 97023", "delete from TSupplyDept where JSupplyID between 97021 and 97023",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID,JPropertiesID) values (97021,'PKS1','本店客户',30700,0),(97022,'PKS2','本店货运',30700,1),(97023,'PKS3','外店客户',30700,0)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (97021,1),(97022,1),(97023,97021)")
+        Try
+            Dim f As New BasicDataSeekForm With {.iOperationID = 30400}
+            f.Show()
+            Click(f, "btnPSure")
+            ' the client list (A1, 30700) lists VSupClient by the condition: its clients, not freight companies, of the user's departments
+            Dim ds = cd.PSelect("VSupClient", f.sVSelectCondition & " Order By JSupClientCode", True)
+            Assert.IsNotNull(ds, f.sVSelectCondition)
+            Assert.AreEqual({"PKS1"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("JSupClientCode"))).Where(Function(x) x.StartsWith("PKS")).ToArray)
+        Finally
+            X("delete from TSupClient where JID between 97021 and 97023", "delete from TSupplyDept where JSupplyID between 97021 and 97023")
+        End Try
+    End Sub
+
+    <Test>
     Public Sub RelationSeekListsTheGroupsHoldingTheGoods()
         X("delete from TGoodsRelation where JGroup in (97031,97032)", "delete from TGoods where JID in (97031,97032)",
           "insert into TGoods (JID,JGoodsCode,JGoodsName) values (97031,'PKG1','关联甲'),(97032,'PKG2','关联乙')",
