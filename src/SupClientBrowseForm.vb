@@ -795,9 +795,8 @@ LoadDone:
 
     Private Sub idxJClassID_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles idxJClassID.Leave
         If PChkIdxText(idxJClassID.Text) Then
-            ' Accepts only leaf categories, meaning rows that are no other row's parent. It
-            ' filters by iOperationID, not iFuncClass.
-            sVSelectCondition = " Where JClassCode = '" & Trim(idxJClassID.Text).Replace("'", "''") & "' and JFunctionID = " & iOperationID & " and JID NOT IN (Select JParentID From TBasicSort)"
+            ' Accepts only leaf categories, meaning rows that are no other row's parent.
+            sVSelectCondition = " Where JClassCode = '" & Trim(idxJClassID.Text).Replace("'", "''") & "' and JFunctionID = " & iFuncClass & " and JID NOT IN (Select JParentID From TBasicSort)"
             oIDName = PCodetoIDName(sVSelectCondition, "TBasicsort", "JClassName", "JID")
             ' An unknown code clears the box and keeps focus on it.
             If oIDName.iID = 0 Then

@@ -19,7 +19,7 @@ Public Class BatchTests
     End Function
 
     ''' <summary>Runs a, answering sAnswer to every message box it shows; gives their texts.</summary>
-    Private Shared Function Answered(ByVal a As Action, Optional ByVal sAnswer As DialogResult = DialogResult.OK) As String
+    Friend Shared Function Answered(ByVal a As Action, Optional ByVal sAnswer As DialogResult = DialogResult.OK) As String
         Dim s As String = "", tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList

@@ -16,7 +16,7 @@ Public Class PickerTests
 
     Friend Shared Sub CloseMine()
         Dim oTypes() As Type = {GetType(BasicDataListForm), GetType(DBGridForm), GetType(BasicDataSeekForm), GetType(InputInfo), GetType(PriceRange),
-            GetType(BatchSetSupplyDept), GetType(ClearCardIntegral), GetType(ImportCard)}
+            GetType(BatchSetSupplyDept), GetType(ClearCardIntegral), GetType(ImportCard), GetType(SupClientBrowseForm)}
         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) oTypes.Contains(x.GetType)).ToList
             f.Dispose()
         Next
@@ -135,6 +135,28 @@ Public Class PickerTests
             Assert.AreEqual({97031}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CInt(r("JGroup"))).ToArray)
         Finally
             X("delete from TGoodsRelation where JGroup in (97031,97032)", "delete from TGoods where JID in (97031,97032)")
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub PickModeFilterTakesATypedCategoryCode()
+        X("delete from TBasicSort where JID=97041", "delete from TSupClient where JID in (97041,97042)", "delete from TSupplyDept where JSupplyID in (97041,97042)",
+          "insert into TBasicSort (JID,JClassCode,JClassName,JFunctionID) values (97041,'PKK1','零售类',30400)",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JClassID,JFunctionID) values (97041,'PKF1','筛选甲',97041,30700),(97042,'PKF2','筛选乙',0,30700)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (97041,1),(97042,1)")
+        Try
+            Dim f As New SupClientBrowseForm With {.iFunctionID = 30700, .iChooseID = 1, .iDoubleClickID = 1}
+            f.Show()
+            C(f, "txtJGoodsCode").Text = "PKF"
+            Dim s = BatchTests.Answered(Sub()
+                                            C(f, "idxJClassID").Text = "PKK1"
+                                            Raise(C(f, "idxJClassID"), "OnLeave")
+                                        End Sub)
+            Assert.AreEqual("零售类", C(f, "idxJClassID").Text, s)
+            Click(f, "btnSeek")
+            Assert.AreEqual({"PKF1"}, f.listDataset.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("JSupClientCode"))).ToArray)
+        Finally
+            X("delete from TBasicSort where JID=97041", "delete from TSupClient where JID in (97041,97042)", "delete from TSupplyDept where JSupplyID in (97041,97042)")
         End Try
     End Sub
 
