@@ -80,30 +80,38 @@ Partial Public Class TSBillQueryConditionForm
         ' 清空仓库条件
         iJID(2) = 0
         idxJStockID.Text = ""
+        sSelectCondition(2) = ""
 
         ' 清空经手人条件
         iJID(3) = 0
         idxJHandleID.Text = ""
+        sSelectCondition(3) = ""
 
         ' 清空客户条件
         iJID(4) = 0
         idxJSupClientID.Text = ""
+        sSelectCondition(4) = ""
 
         ' 清空银行条件
         iJID(23) = 0
         idxJBankID.Text = ""
+        sSelectCondition(23) = ""
 
         iJID(37) = 0
         idxJSupplierID.Text = ""
+        sSelectCondition(37) = ""
         iJID(51) = 0
         idxJAccountID.Text = ""
+        sSelectCondition(51) = ""
         iJID(93) = 0    '用于上期末余
         idxJLastAccountID.Text = "" '用于上期末余
+        sSelectCondition(93) = ""
 
         ' The inputter field is only department-scoped for function 80010.
         If iBillFunctionID = 80010 Then
             iJID(17) = 0
             idxJInputrID.Text = ""
+            sSelectCondition(17) = ""
         End If
 
         ' 清空客户表名及客户条件

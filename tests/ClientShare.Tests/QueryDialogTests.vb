@@ -182,6 +182,31 @@ Public Class QueryDialogTests
     End Sub
 
     <Test>
+    Public Sub ReportDepartmentChangeDropsTheClientCondition()
+        Dim sClean() As String = {"delete from TStockIOBill where JID in (11941,11942)", "delete from TSupClient where JID=11941", "delete from TSupplyDept where JSupplyID=11941",
+          "delete from TDepartment where JID=11941", "delete from TUserDeptReport where JDeptID=11941"}
+        X(sClean)
+        X("insert into TDepartment (JID,JClassCode,JClassName) values (11941,'QD941','二店')", "insert into TUserDeptReport (JUserID,JDeptID) values (1,11941)",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID) values (11941,'QC941','客四',30700)", "insert into TSupplyDept (JSupplyID,JDeptID) values (11941,1)",
+          "insert into TStockIOBill (JID,JBillCode,JBillType,JDeptID,JSupClientID,JBillDate) values (11941,'Y1',1201,11941,11941,'2026-02-10'),(11942,'Y2',1201,11941,0,'2026-02-10')")
+        Try
+            Dim f = Report(61205)
+            CType(C(f, "dtpJBillDate1"), DateTimePicker).Value = #2/1/2026#
+            CType(C(f, "dtpJBillDate2"), DateTimePicker).Value = #2/28/2026#
+            Fill(f, "idxJDeptID", "01")
+            Fill(f, "idxJSupClientID", "QC941")
+            Assert.AreEqual("客四", C(f, "idxJSupClientID").Text)
+            ' another department empties the client box, and so the client condition
+            Fill(f, "idxJDeptID", "QD941")
+            Assert.AreEqual("", C(f, "idxJSupClientID").Text)
+            Ok(f)
+            Assert.AreEqual("Y1,Y2", Bills("TStockIOBill", f), f.sSelectCondition(0))
+        Finally
+            X(sClean)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub StockReportByPeriodRefusesAReversedOne()
         X("delete from TStockAccHist where JID between 11001 and 11009",
           "insert into TStockAccHist (JID,JYear,JMonth,JDeptID) values (11001,2025,12,1),(11002,2026,1,1),(11003,2026,2,1),(11004,2026,1,2)")
