@@ -43,7 +43,7 @@ Partial Public Class ClientData
         If sCondition(4) = "1" Then oSet.Add("JYearQty=0")
         If oSet.Count = 0 Then Return False
         Dim s = "update TMemberCard set " & String.Join(",", oSet) & " where (" & iDeptID & "=0 or JDeptID=" & iDeptID & ") " & sCondition(2)
-        If sCondition(1) <> "" Then s &= " and JID not in (select JSaveCardID from TPosBill " & sCondition(1) & ")"
+        If sCondition(1) <> "" Then s &= " and JID not in (select JCustomID from TPosBill " & sCondition(1) & ")"
         Return PRunSelectCmdNoReturn(s)
     End Function
 

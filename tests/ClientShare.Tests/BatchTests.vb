@@ -92,6 +92,29 @@ Public Class BatchTests
     End Sub
 
     <Test>
+    Public Sub ClearOfCardsWithoutBusinessKeepsTheCardsWithAMemberSale()
+        X("delete from TMemberCard where JID in (97111,97112)", "delete from TPosBill where JID in (97111,97112)", "delete from TDepartment where JID=97111",
+          "delete from TUserDeptFunc where JDeptID=97111", "insert into TDepartment (JID,JClassCode,JClassName) values (97111,'BD2','清零店')",
+          "insert into TUserDeptFunc (JUserID,JDeptID) values (1,97111)",
+          "insert into TMemberCard (JID,JEmpCode,JEmpName,JDeptID,JEndQty) values (97111,'BM1','有消费',97111,60),(97112,'BM2','无消费',97111,20)",
+          "insert into TPosBill (JID,JDeptID,JBillDate,JCustomID,JSaveCardID) values (97111,97111,'2026-03-05',97111,0),(97112,97111,'2026-03-05',0,97112)")
+        Try
+            Dim f As New ClearCardIntegral
+            f.Show()
+            Fill(f, "idxJDeptID", "BD2")
+            CType(PickerTests.C(f, "chkTip"), CheckBox).Checked = True
+            CType(PickerTests.C(f, "dtpJBeginDate"), DateTimePicker).Value = #1/1/2026#
+            CType(PickerTests.C(f, "dtpJEndDate"), DateTimePicker).Value = #12/31/2026#
+            StringAssert.Contains("清零成功", Answered(Sub() PickerTests.Click(f, "btnSure"), DialogResult.Yes))
+            ' the member card of the sale (JCustomID) is kept; a stored-value card of the same number is no member's business
+            Assert.AreEqual("60.0000,0.0000", V("select JEndQty from TMemberCard where JID in (97111,97112) order by JID"))
+        Finally
+            X("delete from TMemberCard where JID in (97111,97112)", "delete from TPosBill where JID in (97111,97112)", "delete from TDepartment where JID=97111",
+              "delete from TUserDeptFunc where JDeptID=97111")
+        End Try
+    End Sub
+
+    <Test>
     Public Sub ImportAddsTheNewCardsOfAWorkbookAndSkipsTheKnownOnes()
         X("delete from TSaveCard where JSaveCardCode like 'IC%'", "insert into TSaveCard (JSaveCardCode,JSaveCardName) values ('IC2','旧卡')")
         Dim sFile = IO.Path.Combine(IO.Path.GetTempPath, "pick_cards.xlsx")

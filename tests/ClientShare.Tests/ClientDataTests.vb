@@ -89,7 +89,7 @@ Public Class ClientDataTests
         X("delete from TMemberCard where JID in (921,922,923)", "delete from TMemberCardReplace where JID=921", "delete from TPosBill where JID=921",
           "insert into TMemberCard (JID,JDeptID,JEndQty,JYearQty,JBalance,JStateID) values (921,1,50,80,10,3),(922,1,0,0,0,1),(923,1,7,9,0,3)",
           "insert into TMemberCardReplace (JID,JOldCardID,JNewCardID) values (921,921,922)",
-          "insert into TPosBill (JID,JSaveCardID,JBillDate) values (921,923,'2026-03-05')")
+          "insert into TPosBill (JID,JCustomID,JBillDate) values (921,923,'2026-03-05')")
         Assert.Greater(cd.PCheckMemberCardReplace(921), 0)
         Assert.AreEqual(0, cd.PCheckMemberCardReplace(921))
         Assert.AreEqual("4 3 50.0000 10.0000", V("select concat(o.JStateID,' ',n.JStateID,' ',n.JEndQty,' ',n.JBalance) from TMemberCard o, TMemberCard n where o.JID=921 and n.JID=922"))
