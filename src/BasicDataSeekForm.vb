@@ -200,6 +200,8 @@ Partial Public Class BasicDataSeekForm
                 If sClassCode <> "" Then sCon &= " and JClassCode LIKE '" & Replace(sClassCode, "'", "''") & "%'"
                 If iJItemClassName1 > 0 Then sCon &= " and JClassName2 = '" & Replace(idxJClassName2.Text, "'", "''") & "'"
                 If iJItemClassName2 > 0 Then sCon &= " and JClassName3 = '" & Replace(idxJClassName3.Text, "'", "''") & "'"
+                ' 30909 lists relation groups: those holding a goods item that matches
+                If iOperationID = 30909 AndAlso sCon <> "" Then sCon = " and JGroup in (select JGroup from VGoodsRelation where " & sCon.Substring(5) & ")"
             Case Else           '往来单位：30400 客户、30401 潜在客户、30402 货运公司、30500 供应商
                 sSeekCode = txtJCode.Text : sSeekName = txtJName.Text
                 sCon = sLike("JSupClientCode", sSeekCode) & sLike("JSupClientName", sSeekName)
@@ -207,12 +209,18 @@ Partial Public Class BasicDataSeekForm
                 If iSeekAreaID > 0 Then sCon &= " and JAreaID = " & iSeekAreaID
                 If iSeekDeptID > 0 Then sCon &= " and JID in (select JSupplyID from TSupplyDept where JDeptID = " & iSeekDeptID & ")"
                 If iNoUseID = 1 Then sCon &= " and JNoUse = 0"
+                ' the scope of the browse form's tree: the kind (freight companies apart) and the user's departments
                 Select Case iOperationID
-                    Case 30400 : sCon &= " and JFunctionID = 30700"
+                    Case 30400 : sCon &= " and JFunctionID = 30700 and JPropertiesID = 0"
                     Case 30402 : sCon &= " and JFunctionID = 30700 and JPropertiesID = 1"
-                    Case 30401 : sCon &= " and JFunctionID = 30750"
-                    Case 30500 : sCon &= " and JFunctionID = 30800"
+                    Case 30401 : sCon &= " and JFunctionID = 30750 and JPropertiesID = 0"
+                    Case 30500
+                        Select Case iReportID
+                            Case 61507, 61506, 61517, 61516, 61601, 61602, 1501, 1502 : sCon &= " and (JFunctionID = 30800 or (JFunctionID = 30700 and JPropertiesID = 1))"
+                            Case Else : sCon &= " and JFunctionID = 30800 and JPropertiesID = 0"
+                        End Select
                 End Select
+                If iSeekDeptID = 0 Then sCon &= " and JID in (select JSupplyID from TSupplyDept where JDeptID in (select JDeptID from VUserDeptFunc where JNoUse = 0 and JUserID = " & ClientPara.iUserID & "))"
         End Select
         sVSelectCondition = If(sCon = "", "", " Where " & sCon.Substring(5))
         bSure = True

@@ -16,7 +16,7 @@ Public Class PickerTests
 
     Friend Shared Sub CloseMine()
         Dim oTypes() As Type = {GetType(BasicDataListForm), GetType(DBGridForm), GetType(BasicDataSeekForm), GetType(InputInfo), GetType(PriceRange),
-            GetType(BatchSetSupplyDept), GetType(ClearCardIntegral), GetType(ImportCard)}
+            GetType(BatchSetSupplyDept), GetType(ClearCardIntegral), GetType(ImportCard), GetType(SupClientBrowseForm)}
         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) oTypes.Contains(x.GetType)).ToList
             f.Dispose()
         Next
@@ -99,6 +99,65 @@ Public Class PickerTests
         f.Show()
         Click(f, "btnPCancel")
         Assert.IsFalse(f.bSure)
+    End Sub
+
+    <Test>
+    Public Sub SeekWithoutConditionsKeepsTheClientListsScope()
+        X("delete from TSupClient where JID between 97021 and 97023", "delete from TSupplyDept where JSupplyID between 97021 and 97023",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID,JPropertiesID) values (97021,'PKS1','本店客户',30700,0),(97022,'PKS2','本店货运',30700,1),(97023,'PKS3','外店客户',30700,0)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (97021,1),(97022,1),(97023,97021)")
+        Try
+            Dim f As New BasicDataSeekForm With {.iOperationID = 30400}
+            f.Show()
+            Click(f, "btnPSure")
+            ' the client list (A1, 30700) lists VSupClient by the condition: its clients, not freight companies, of the user's departments
+            Dim ds = cd.PSelect("VSupClient", f.sVSelectCondition & " Order By JSupClientCode", True)
+            Assert.IsNotNull(ds, f.sVSelectCondition)
+            Assert.AreEqual({"PKS1"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("JSupClientCode"))).Where(Function(x) x.StartsWith("PKS")).ToArray)
+        Finally
+            X("delete from TSupClient where JID between 97021 and 97023", "delete from TSupplyDept where JSupplyID between 97021 and 97023")
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub RelationSeekListsTheGroupsHoldingTheGoods()
+        X("delete from TGoodsRelation where JGroup in (97031,97032)", "delete from TGoods where JID in (97031,97032)",
+          "insert into TGoods (JID,JGoodsCode,JGoodsName) values (97031,'PKG1','关联甲'),(97032,'PKG2','关联乙')",
+          "insert into TGoodsRelation (JGroup,JGoodsID) values (97031,97031),(97031,97032),(97032,97032)")
+        Try
+            Dim f As New BasicDataSeekForm With {.iOperationID = 30909}
+            f.Show()
+            C(f, "txtJGoodsCode").Text = "PKG1"
+            Click(f, "btnPSure")
+            ' the goods relation list (A5, 30909) lists its groups by the condition
+            Dim ds = cd.PRunSelectCmd("SELECT DISTINCT JGroup  FROM TGoodsRelation " & f.sVSelectCondition, True)
+            Assert.IsNotNull(ds, f.sVSelectCondition)
+            Assert.AreEqual({97031}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CInt(r("JGroup"))).ToArray)
+        Finally
+            X("delete from TGoodsRelation where JGroup in (97031,97032)", "delete from TGoods where JID in (97031,97032)")
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub PickModeFilterTakesATypedCategoryCode()
+        X("delete from TBasicSort where JID=97041", "delete from TSupClient where JID in (97041,97042)", "delete from TSupplyDept where JSupplyID in (97041,97042)",
+          "insert into TBasicSort (JID,JClassCode,JClassName,JFunctionID) values (97041,'PKK1','零售类',30400)",
+          "insert into TSupClient (JID,JSupClientCode,JSupClientName,JClassID,JFunctionID) values (97041,'PKF1','筛选甲',97041,30700),(97042,'PKF2','筛选乙',0,30700)",
+          "insert into TSupplyDept (JSupplyID,JDeptID) values (97041,1),(97042,1)")
+        Try
+            Dim f As New SupClientBrowseForm With {.iFunctionID = 30700, .iChooseID = 1, .iDoubleClickID = 1}
+            f.Show()
+            C(f, "txtJGoodsCode").Text = "PKF"
+            Dim s = BatchTests.Answered(Sub()
+                                            C(f, "idxJClassID").Text = "PKK1"
+                                            Raise(C(f, "idxJClassID"), "OnLeave")
+                                        End Sub)
+            Assert.AreEqual("零售类", C(f, "idxJClassID").Text, s)
+            Click(f, "btnSeek")
+            Assert.AreEqual({"PKF1"}, f.listDataset.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("JSupClientCode"))).ToArray)
+        Finally
+            X("delete from TBasicSort where JID=97041", "delete from TSupClient where JID in (97041,97042)", "delete from TSupplyDept where JSupplyID in (97041,97042)")
+        End Try
     End Sub
 
     <Test>
