@@ -269,4 +269,63 @@ Public Class BrowseFormTests
         f.Close()
     End Sub
 
+    <Test>
+    Public Sub StructuresSoughtWhenTheirEmptyListHadTheFocus()
+        X("DELETE FROM TConstruction WHERE JMainGoodsID = 88001", "INSERT INTO TConstruction (JMainGoodsID, JGoodsID, JGridQty) VALUES (88001, 88002, 2)")
+        Dim f = Open(New ConstructionBrowForm With {.iFunctionID = 31220})
+        Dim g = CType(C(f, "dtgMainBrowse"), DataGrid)
+        g.Select()
+        Dim o As New OnModal(Sub(d)
+                                 CType(d, BasicDataSeekForm).bSure = True
+                                 CType(d, BasicDataSeekForm).sVSelectCondition = " Where JGoodsCode = 'BR1'"
+                             End Sub)
+        CType(C(f, "tlbUISupport"), Control).Select()
+        Press(f, "PSeek")
+        o.Stop()
+        Assert.AreEqual(88001, CType(g.BindingContext(g.DataSource, g.DataMember).Current, DataRowView)("JMainGoodsID"))
+        f.Close()
+        X("DELETE FROM TConstruction WHERE JMainGoodsID = 88001")
+    End Sub
+
+    <Test>
+    Public Sub AccountingItemsDeletedFromTheEndOfTheList()
+        X("DELETE FROM TInOneAccount WHERE JID BETWEEN 88000 AND 88999",
+          "INSERT INTO TInOneAccount (JID, JClassID, JDeptID, JAccCode, JAccName) VALUES (88011, 1501, 1, 'BR11', '设备'), (88012, 1501, 1, 'BR12', '车辆')")
+        Dim o As New OnModal(Sub(d)
+                                 CType(d, TSBillQueryConditionForm).bIsCarryOut = True
+                                 CType(d, TSBillQueryConditionForm).sSelectCondition(0) = " where JID in (88011, 88012) and JClassID = 1501"
+                             End Sub)
+        Dim f = Open(New InOneAccItemBrowseForm With {.iFunctionID = 30720}, o)
+        Dim g = CType(C(f, "dtgInOneAccItemBrowse"), DataGrid)
+        Pick(g, "JID", 88012)
+        CType(C(f, "tlbUISupport"), Control).Select()
+        Press(f, "PDelete")
+        g.Select()
+        CType(C(f, "tlbUISupport"), Control).Select()
+        Press(f, "PDelete")
+        Assert.IsNull(V("SELECT JID FROM TInOneAccount WHERE JID BETWEEN 88000 AND 88999"), "the row left current after the first delete is deleted next")
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub LogListTakesKeysWhileEmpty()
+        X("DELETE FROM TUserLog WHERE JLoginIP = 'BR21'", "INSERT INTO TUserLog (JUserID, JDeptID, JLoginTime, JLoginIP) VALUES (1, 1, '2026-03-02 08:00', 'BR21')")
+        Dim f = Open(New DailyBookForm With {.iFunctionID = 80010})
+        Dim g = CType(C(f, "dtgDailyBook"), DataGrid)
+        Dim Key = Sub() g.PreProcessControlMessage(Message.Create(g.Handle, &H100, New IntPtr(Keys.Right), IntPtr.Zero))
+        g.Select()
+        Key()
+        Dim o As New OnModal(Sub(d)
+                                 CType(d, TSReportQueryConditionForm).bIsCarryOut = True
+                                 CType(d, TSReportQueryConditionForm).sSelectCondition(0) = " Where JLoginIP = 'BR21'"
+                             End Sub)
+        Press(f, "PSeek")
+        o.Stop()
+        g.Select()
+        Key()
+        Assert.AreEqual(1, g.CurrentCell.ColumnNumber, "Right moves along a listed row")
+        f.Close()
+        X("DELETE FROM TUserLog WHERE JLoginIP = 'BR21'")
+    End Sub
+
 End Class
