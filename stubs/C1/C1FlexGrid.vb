@@ -242,6 +242,10 @@ Namespace C1.Win.C1FlexGrid
             If oCol Is Nothing Then Return
             oGrid.Columns.Remove(oCol)
             oGrid.Columns.Insert(Math.Min(Math.Max(iIndex - oGrid.Cols.Fixed, 0), oGrid.Columns.Count), oCol)
+            ' Mono keeps a column's display position through Remove and Insert; columns show in index order.
+            For Each c As DataGridViewColumn In oGrid.Columns
+                c.DisplayIndex = c.Index
+            Next
         End Sub
     End Class
 
@@ -516,8 +520,10 @@ Namespace C1.Win.C1FlexGrid
             End If
         End Sub
 
+        ''' <summary>Removes the row; a bound row is deleted from its data, which takes it off the grid.</summary>
         Public Sub RemoveItem(ByVal iRow As Integer)
-            MyBase.Rows.RemoveAt(iRow - Rows.Fixed)
+            Dim r As DataGridViewRow = MyBase.Rows(iRow - Rows.Fixed)
+            If TypeOf r.DataBoundItem Is DataRowView Then CType(r.DataBoundItem, DataRowView).Delete() Else MyBase.Rows.Remove(r)
         End Sub
 
         Public Shadows Property DataSource() As Object
@@ -706,8 +712,25 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Protected Overrides Sub OnScroll(ByVal e As ScrollEventArgs)
+            If e.ScrollOrientation = ScrollOrientation.HorizontalScroll Then PScrollColumns(e.NewValue)
             MyBase.OnScroll(e)
             RaiseEvent AfterScroll(Me, New RangeEventArgs(oLastSel, oLastSel))
+        End Sub
+
+        ''' <summary>Mono's grid finds its first shown column for a scroll offset counting the widths of hidden
+        ''' columns too, so with hidden columns in front its cells never move; the column is found over the
+        ''' shown ones and set in Mono's own field (the grid has no other way to take it).</summary>
+        Private Sub PScrollColumns(ByVal iOffset As Integer)
+            Dim oFirst As Reflection.FieldInfo = GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Dim oCols As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn).OrderBy(Function(c) c.DisplayIndex).ToList
+            Dim iFirst As Integer = 0
+            For i As Integer = 0 To oCols.Count - 1
+                If Not oCols(i).Visible Then Continue For
+                iFirst = i
+                If iOffset < oCols(i).Width Then Exit For
+                iOffset -= oCols(i).Width
+            Next
+            If oFirst IsNot Nothing Then oFirst.SetValue(Me, iFirst)
         End Sub
 
         Protected Overrides Sub OnCellPainting(ByVal e As DataGridViewCellPaintingEventArgs)
