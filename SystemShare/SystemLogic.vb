@@ -139,7 +139,7 @@ Public Class SystemLogic
             If TypeOf oCurrent Is DataRowView Then Return CInt(CType(oCurrent, DataRowView)(sKeyCol))
         Catch ex As Exception
         End Try
-        If oGrid.CurrentRowIndex < 0 Or oGrid.CurrentRowIndex >= oView.Count Then Return -1
+        If oView Is Nothing OrElse oGrid.CurrentRowIndex < 0 OrElse oGrid.CurrentRowIndex >= oView.Count Then Return -1
         Return CInt(oView(oGrid.CurrentRowIndex)(sKeyCol))
     End Function
 

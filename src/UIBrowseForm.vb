@@ -35,6 +35,7 @@ Public Class UIBrowseForm
             If TypeOf oCtl Is System.Windows.Forms.DataGrid Then
                 AddHandler oCtl.Enter, AddressOf PGridEnter
                 AddHandler oCtl.PreviewKeyDown, AddressOf PGridKey
+                PGridMouseUp(oCtl)
                 AddHandler CType(oCtl, System.Windows.Forms.DataGrid).DataSourceChanged, AddressOf PGridBound
                 For Each oStyle As System.Windows.Forms.DataGridTableStyle In CType(oCtl, System.Windows.Forms.DataGrid).TableStyles
                     AddHandler oStyle.GridColumnStyles.CollectionChanged, Sub() PGridColumnsChanged(oStyle)
@@ -92,6 +93,26 @@ Public Class UIBrowseForm
         Dim oManager As System.Windows.Forms.CurrencyManager = oGrid.BindingContext(oGrid.DataSource, oGrid.DataMember)
         Dim oView As DataView = TryCast(oManager.List, DataView)
         If oView IsNot Nothing Then oView.AllowNew = False
+    End Sub
+
+    ' Mono's DataGrid names row 0 current on an empty list, where Windows names -1, and the forms'
+    ' MouseUp handlers then select a row that isn't there: while they run, an empty list's current row is -1.
+    Private Sub PGridMouseUp(ByVal oGrid As System.Windows.Forms.DataGrid)
+        Dim oFlags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim oKey As Object = GetType(Control).GetField("MouseUpEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)?.GetValue(Nothing)
+        Dim oCell As Reflection.FieldInfo = GetType(System.Windows.Forms.DataGrid).GetField("current_cell", oFlags)
+        If oKey Is Nothing OrElse oCell Is Nothing Then Exit Sub
+        Dim oEvents As System.ComponentModel.EventHandlerList = GetType(System.ComponentModel.Component).GetProperty("Events", oFlags).GetValue(oGrid)
+        Dim oForms As [Delegate] = oEvents(oKey), oKept As Object = Nothing
+        oEvents.RemoveHandler(oKey, oForms)
+        AddHandler oGrid.MouseUp, Sub()
+                                      oKept = Nothing
+                                      If oGrid.DataSource Is Nothing OrElse oGrid.BindingContext(oGrid.DataSource, oGrid.DataMember).Count > 0 Then Exit Sub
+                                      oKept = oCell.GetValue(oGrid)
+                                      oCell.SetValue(oGrid, New DataGridCell(-1, oGrid.CurrentCell.ColumnNumber))
+                                  End Sub
+        oEvents.AddHandler(oKey, oForms)
+        AddHandler oGrid.MouseUp, Sub() If oKept IsNot Nothing Then oCell.SetValue(oGrid, oKept)
     End Sub
 
     ' Mono's DataGrid fails moving its current cell on an empty list (Tab, Right, Home, End, page

@@ -270,6 +270,17 @@ Public Class BrowseFormTests
     End Sub
 
     <Test>
+    Public Sub EmptyClientListTakesAClick()
+        SeedPartners()
+        Dim f = Open(New SupClientBrowseForm With {.iFunctionID = 30700})
+        SelectClass(f, 88003)
+        Dim g = CType(C(f, "dtgSupCientBrowse"), DataGrid)
+        Assert.AreEqual(0, g.BindingContext(g.DataSource, g.DataMember).Count)
+        Run(g, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 60, 60, 0))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub StructuresSoughtWhenTheirEmptyListHadTheFocus()
         X("DELETE FROM TConstruction WHERE JMainGoodsID = 88001", "INSERT INTO TConstruction (JMainGoodsID, JGoodsID, JGridQty) VALUES (88001, 88002, 2)")
         Dim f = Open(New ConstructionBrowForm With {.iFunctionID = 31220})
