@@ -116,6 +116,7 @@ Partial Public Class BasicDataSeekForm
         oChooseForm = New ChooseForm With {.iChooseID = 30000, .iFuncID = 30300}
         oChooseForm.ShowDialog()
         oRecRow = oChooseForm.oReturnRow
+        oChooseForm.Dispose()
         iSeekAreaID = PPicked(idxJAreaID, iSeekAreaID)
     End Sub
     Private Sub btnJDeptID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJDeptID.Click
@@ -127,6 +128,7 @@ Partial Public Class BasicDataSeekForm
         oChooseForm = New ChooseForm With {.iChooseID = 30000, .iFuncID = iOperationID}
         oChooseForm.ShowDialog()
         oRecRow = oChooseForm.oReturnRow
+        oChooseForm.Dispose()
         iSeekClassID = PPicked(idxJClassID, iSeekClassID)
     End Sub
     Private Sub btnJBrandID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJBrandID.Click
