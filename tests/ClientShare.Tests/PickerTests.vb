@@ -99,6 +99,7 @@ Public Class PickerTests
         f.Show()
         Click(f, "btnPCancel")
         Assert.IsFalse(f.bSure)
+        X("delete from TSupClient where JID between 97001 and 97004", "delete from TSupplyDept where JSupplyID between 97001 and 97004")
     End Sub
 
     <Test>

@@ -104,6 +104,7 @@ Public Class QueryDialogTests
         Fill(f, "idxJStockID", "QK961")
         Ok(f)
         Assert.AreEqual("T1", Bills("TStockIOBill", f))
+        X("delete from TStockIOBill where JID between 11961 and 11969", "delete from TStock where JID=11961")
     End Sub
 
     <Test>
