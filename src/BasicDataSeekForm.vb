@@ -31,13 +31,16 @@ Partial Public Class BasicDataSeekForm
     End Sub
 
     ''' <summary>Checks the code typed in idx (sCodeCol of sTable, plus sCon): the box then shows the name and
-    ''' the id is returned; an unknown code clears the box and keeps the focus there; an empty box gives 0.</summary>
+    ''' the id is returned; an unknown code clears the box and keeps the focus there; an empty box gives 0.
+    ''' The refocus sets bPressQuickKey, as the query dialogs' PGetOrClearCondition does: Mono raises the Leave
+    ''' of the box being moved to inside it, which is then skipped.</summary>
     Private Function PIdxLeave(ByVal idx As TextBox, ByVal iOld As Integer, ByVal sTable As String, ByVal sCon As String, _
             Optional ByVal sCodeCol As String = "JClassCode", Optional ByVal sNameCol As String = "JClassName", Optional ByVal sIDCol As String = "JID") As Integer
+        If bPressQuickKey Then Return iOld
         If PChkIdxText(idx.Text) Then
             oIDName = PCodetoIDName(" Where " & sCodeCol & " = '" & Replace(Trim(idx.Text), "'", "''") & "'" & sCon, sTable, sNameCol, sIDCol)
             If oIDName.iID = 0 Then
-                idx.Focus()
+                bPressQuickKey = True : idx.Focus() : bPressQuickKey = False
                 idx.Text = ""
             Else
                 idx.Text = oIDName.sName
@@ -79,6 +82,7 @@ Partial Public Class BasicDataSeekForm
     End Sub
     Private Sub idxJClassCode_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles idxJClassCode.Leave
         Dim sCode As String = Trim(idxJClassCode.Text)
+        If bPressQuickKey Then Exit Sub
         If PChkIdxText(sCode) Then sClassCode = sCode
         If PIdxLeave(idxJClassCode, 1, "TBasicSort", " and JFunctionID = 30600") = 0 Then sClassCode = ""
     End Sub

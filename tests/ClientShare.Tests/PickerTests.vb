@@ -103,6 +103,23 @@ Public Class PickerTests
     End Sub
 
     <Test>
+    Public Sub SeekWrongCodeLeavesTheNextBoxAsItWas()
+        Dim f As New BasicDataSeekForm With {.iOperationID = 30400}
+        f.Show()
+        C(f, "idxJDeptID").Text = "01" : Raise(C(f, "idxJDeptID"), "OnLeave")
+        ' a wrong area code, then on to the department box, as a user does
+        C(f, "idxJAreaID").Focus()
+        C(f, "idxJAreaID").Text = "nosuch"
+        Dim s = BatchTests.Answered(Sub()
+                                        C(f, "idxJDeptID").Focus()
+                                        Application.DoEvents()
+                                    End Sub)
+        Assert.AreEqual("总部", C(f, "idxJDeptID").Text, s)
+        Click(f, "btnPSure")
+        StringAssert.Contains("where JDeptID = 1)", f.sVSelectCondition)
+    End Sub
+
+    <Test>
     Public Sub SeekWithoutConditionsKeepsTheClientListsScope()
         X("delete from TSupClient where JID between 97021 and 97023", "delete from TSupplyDept where JSupplyID between 97021 and 97023",
           "insert into TSupClient (JID,JSupClientCode,JSupClientName,JFunctionID,JPropertiesID) values (97021,'PKS1','本店客户',30700,0),(97022,'PKS2','本店货运',30700,1),(97023,'PKS3','外店客户',30700,0)",
