@@ -26,11 +26,11 @@ Public Class GoodsTests
         Return f.Controls.Find(sName, True)(0)
     End Function
 
-    ''' <summary>Runs a on the next modal window while it is shown.</summary>
+    ''' <summary>Runs a on the next modal window while it is shown (the innermost, when one shows another).</summary>
     Friend Shared Sub OnModal(ByVal a As Action(Of Form))
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                               Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
                                If d IsNot Nothing Then t.Stop() : a(d)
                            End Sub
         t.Start()
@@ -124,6 +124,55 @@ Public Class GoodsTests
             Next
         Finally
             SystemShare.SystemPara.iVerID = 0
+        End Try
+    End Sub
+
+    ''' <summary>The goods list as the start opens it, filtered to the codes starting with sCode.</summary>
+    Private Shared Function OpenListed(ByVal sCode As String) As ClientShare.GoodsBrowseForm
+        Dim f As New ClientShare.GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1}
+        f.Show()
+        C(f, "txtJGoodsCode").Text = sCode
+        Run(f, "btnSeek_Click")
+        Return f
+    End Function
+
+    Private Shared Sub Press(ByVal f As Form, ByVal sTag As String)
+        Run(f, "tlbUISupport_ButtonClick", f, New ToolBarButtonClickEventArgs(CType(C(f, "tlbUISupport"), ToolBar).Buttons.Cast(Of ToolBarButton).First(Function(b) CStr(b.Tag) = sTag)))
+    End Sub
+
+    <Test>
+    Public Sub ToolbarDeleteRemovesTheCurrentGoods()
+        X("insert into TGoods (JID,JGoodsCode,JGoodsName) values (975,'GX01','删除甲'),(976,'GX02','删除乙')")
+        Try
+            Using f = OpenListed("GX0")
+                Dim g As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoodsBrowse")
+                g.Row = g.Rows.Count - 1
+                Press(f, "PDelete")
+                Assert.AreEqual("GX01", String.Join(",", f.listDataset.Tables(0).Select().Select(Function(r) r("JGoodsCode"))))
+                Assert.AreEqual(0, cd.PRunSelectCmd("select JID from TGoods where JID=976", True).Tables(0).Rows.Count)
+            End Using
+        Finally
+            X("delete from TGoods where JGoodsCode like 'GX%'")
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub ToolbarChangeClassMovesTheListedGoods()
+        X("insert into TGoods (JID,JGoodsCode,JGoodsName,JClassID) values (977,'GX11','转类甲',972),(978,'GX12','转类乙',972)")
+        Try
+            Using f = OpenListed("GX1")
+                OnModal(Sub(d)
+                            C(d, "txtClassName").Text = "T2"
+                            Run(d, "txtClassName_Leave")
+                            OnModal(Sub(m) m.DialogResult = DialogResult.OK)
+                            Run(d, "btnOK_Click")
+                        End Sub)
+                Press(f, "ChangeClass")
+                Assert.AreEqual("饮料,饮料", String.Join(",", f.listDataset.Tables(0).Select().Select(Function(r) r("JClassName"))))
+                Assert.AreEqual("973", cd.PRunSelectCmd("select group_concat(distinct JClassID) from TGoods where JGoodsCode like 'GX1%'", True).Tables(0).Rows(0)(0).ToString)
+            End Using
+        Finally
+            X("delete from TGoods where JGoodsCode like 'GX%'")
         End Try
     End Sub
 
