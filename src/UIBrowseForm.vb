@@ -16,14 +16,19 @@ Public Class UIBrowseForm
         Me.pnlUIBrowse.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlUIBrowse.Name = "pnlUIBrowse"
         ' The derived designers lay out their anchored controls in a panel of this size (and leave the
-        ' size out where theirs is the same); it is docked on the form's first layout.
+        ' size out where theirs is the same); it is docked on the form's first layout, behind the
+        ' toolbar, over the whole window (a designer that wants it below the toolbar brings it to front).
         Me.pnlUIBrowse.Size = New System.Drawing.Size(744, 477)
         Me.Controls.Add(Me.pnlUIBrowse)
-        Me.pnlUIBrowse.BringToFront()
         Me.ResumeLayout(False)
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        ' A designer that sets the panel's size before placing its controls anchors them against that
+        ' size; one laid out for a taller panel reaches past its bottom and is brought back inside.
+        For Each oCtl As Control In pnlUIBrowse.Controls
+            If (oCtl.Anchor And AnchorStyles.Bottom) <> 0 AndAlso oCtl.Bottom > pnlUIBrowse.ClientSize.Height Then oCtl.Height = pnlUIBrowse.ClientSize.Height - oCtl.Top
+        Next
         PHookGrids(Me)
         MyBase.OnLoad(e)
     End Sub

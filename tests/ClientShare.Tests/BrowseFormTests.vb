@@ -270,6 +270,14 @@ Public Class BrowseFormTests
     End Sub
 
     <Test>
+    Public Sub GoodsListShowsItsToolbarInFrontOfItsPanel()
+        Dim f = Open(New GoodsBrowseForm With {.iFunctionID = 30600, .iChooseID = 2, .iDoubleClickID = 1})
+        Dim b = CType(C(f, "tlbUISupport"), ToolBar)
+        Assert.AreSame(b, f.GetChildAtPoint(New Point(b.Width \ 2, b.Height \ 2)))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub EmptyClientListTakesAClick()
         SeedPartners()
         Dim f = Open(New SupClientBrowseForm With {.iFunctionID = 30700})
