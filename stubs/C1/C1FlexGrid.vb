@@ -711,6 +711,15 @@ Namespace C1.Win.C1FlexGrid
             RaiseEvent AfterSelChange(Me, New RangeEventArgs(oOld, oNew))
         End Sub
 
+        ''' <summary>Mono moves the current cell to the next row before a row goes, then shifts the rows under it
+        ''' unreported and leaves its list's position on the next item, where its data's AcceptChanges puts the
+        ''' current cell: the row that ends current is kept in the list and reported.</summary>
+        Protected Overrides Sub OnRowsRemoved(ByVal e As DataGridViewRowsRemovedEventArgs)
+            MyBase.OnRowsRemoved(e)
+            If CurrentCell IsNot Nothing AndAlso DataSource IsNot Nothing Then BindingContext(DataSource, DataMember).Position = CurrentCell.RowIndex
+            OnCurrentCellChanged(e)
+        End Sub
+
         Protected Overrides Sub OnScroll(ByVal e As ScrollEventArgs)
             If e.ScrollOrientation = ScrollOrientation.HorizontalScroll Then PScrollColumns(e.NewValue)
             MyBase.OnScroll(e)

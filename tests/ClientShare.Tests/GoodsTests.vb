@@ -166,4 +166,21 @@ Public Class GoodsTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub InfoShowsTheRowClickedAfterADelete()
+        Using f As New ClientShare.GoodsInfo
+            f.Show()
+            Dim t As TextBox = C(f, "txtGoodsCode"), g As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoodsSelected")
+            For Each sCode In {"GT01", "GT02", "GT03"}
+                t.Text = sCode
+                Run(f, "btnSeek_Click")
+            Next
+            g.Row = 1
+            g.Focus()
+            g.PreProcessControlMessage(Message.Create(g.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
+            g.Row = 2
+            Assert.AreEqual(12, CDec(C(f, "txtJStockQty").Text), "GT03's stock")
+        End Using
+    End Sub
+
 End Class

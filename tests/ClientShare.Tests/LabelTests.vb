@@ -56,6 +56,20 @@ Public Class LabelTests
     End Sub
 
     <Test>
+    Public Sub TagPrintMovesTheRowMarkedCurrent()
+        Using f As New ClientShare.TagPrint
+            f.Show()
+            C(f, "txtJGoodsName").Text = "标签"
+            Run(f, "btnSeek_Click")
+            Dim g1 As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoods1")
+            g1.Row = 1
+            Run(f, "btnAddRow_Click")
+            Run(f, "btnAddRow_Click")
+            Assert.AreEqual("GL02", String.Join(",", Enumerable.Range(1, g1.Rows.Count - 1).Select(Function(i) g1(i, "JGoodsCode"))))
+        End Using
+    End Sub
+
+    <Test>
     Public Sub PreviewPrintsTheLabelsOnTheChosenPrinter()
         Using f As New ClientShare.TagPrint
             f.Show()
