@@ -56,7 +56,12 @@ Public Class PosHostForm
 
         '当日报表: 零售统计, 交班清款, 营业员日报, 收款统计
         Dim sDay As String = CDate(rBill("JBillDate")).ToString("yyyy-MM-dd"), sNext As String = CDate(rBill("JBillDate")).AddDays(1).ToString("yyyy-MM-dd")
-        Dim sOfDay As String = " from TPosBill b join (select * from tposcollectgrid union all select * from tposcollectgridhist) c on c.JBillID = b.JID join TPosSettlement s on s.JID = c.JSettlementID where b.JBillDate >= '" & sDay & "' and b.JBillDate < '" & sNext & "'"
+        ' what each payment line kept: the change handed back (paid less the bill) comes off the bill's last cash line (JMarkID 0)
+        Dim sCollect As String = "(select * from tposcollectgrid union all select * from tposcollectgridhist)"
+        Dim sKept As String = "(select c.JID, c.JBillID, c.JSettlementID, c.JAmt - case when c.JID = k.JCashID then k.JChange else 0 end as JAmt from " & sCollect & " c join (select x.JBillID," &
+            " max(case when xs.JMarkID = 0 then x.JID end) as JCashID, sum(x.JAmt) - max(xb.JBillAmt) as JChange from " & sCollect & " x join TPosSettlement xs on xs.JID = x.JSettlementID" &
+            " join TPosBill xb on xb.JID = x.JBillID group by x.JBillID) k on k.JBillID = c.JBillID)"
+        Dim sOfDay As String = " from TPosBill b join " & sKept & " c on c.JBillID = b.JID join TPosSettlement s on s.JID = c.JSettlementID where b.JBillDate >= '" & sDay & "' and b.JBillDate < '" & sNext & "'"
         oPos.PPrintSaleReport(cd.PRunSelectCmd("select t.JGoodsCode, t.JGoodsName, t.JUnit, t.JModel, t.JBarCode, count(*) as JLines, sum(g.JGridQty) as JGridQty, avg(g.JGridPrice) as JGridPrice," &
             " sum(g.JPointSalePrice * g.JGridQty) as JPreAmt, sum(g.JPointSalePrice * g.JGridQty - g.JGridAmt) as JDiscAmt, sum(g.JGridAmt) as JGridAmt from TPosGrid g join TGoods t on t.JID = g.JGoodsID" &
             " join TPosBill b on b.JID = g.JBillID where b.JBillDate >= '" & sDay & "' and b.JBillDate < '" & sNext & "' group by t.JGoodsCode, t.JGoodsName, t.JUnit, t.JModel, t.JBarCode").Tables(0), "日期:" & sDay)
