@@ -2,7 +2,7 @@
 # Starts the program: MariaDB (loaded from db/ when the database is new), CUPS with its PDF printer, the local mail server,
 # the build, then ClientStart.exe on the current display (use `xvfb-run -a bash start.sh` without one).
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
+export MONO_IOMAP=all FONTCONFIG_FILE=$PWD/ClientStart/fonts.conf
 bash db/server.sh || exit 1
 bash printer.sh || exit 1
 bash mail.sh || exit 1
