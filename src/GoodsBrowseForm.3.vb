@@ -230,12 +230,7 @@ Partial Public Class GoodsBrowseForm
         ' The query adds a JIsSelected column set to 0 on every row. PServicePSure's batch path
         ' picks rows where it has been set to 1.
         listDataset = objClientData.PSelectByFields(sVTableName, " JIsSelected=0,* ", sVSelectCondition, True)
-        If Not listDataset Is Nothing Then
-            Me.oGoodsBrowDataView = New DataView(listDataset.Tables(0), Nothing, Nothing, DataViewRowState.CurrentRows)
-            Me.flgGoodsBrowse.SetDataBinding(listDataset, sVTableName)
-            PColByBodyCol()
-            Me.lblTotal.Text = "共 " & Me.oGoodsBrowDataView.Count & " 条记录"
-        End If
+        PShowList()
 
         ' The boxes are cleared only after the query is built, so the next search starts empty.
         txtJGoodsCode.Text = ""

@@ -67,6 +67,11 @@ Partial Public Class GoodsBrowseForm
             sVSelectCondition = sVSelectCondition & "  and (JShareUse=0 or JID in( select JGoodsID from TDeptGoods  where JDeptID =" & Me.iJVID & "))"
         End If
         listDataset = objClientData.PSelectByFields(sVTableName, " JIsSelected=0,* ", sVSelectCondition & " order by JGoodsCode", True)
+        PShowList()
+    End Sub
+
+    ''' <summary>查询所得的 listDataset 绑定到列表，按 TBodyCol 设列，显示记录数。</summary>
+    Private Sub PShowList()
         If Not listDataset Is Nothing Then
             Me.oGoodsBrowDataView = New DataView(listDataset.Tables(0), Nothing, Nothing, DataViewRowState.CurrentRows)
             Me.flgGoodsBrowse.SetDataBinding(listDataset, sVTableName)

@@ -91,12 +91,7 @@ Partial Public Class GoodsBrowseForm
                     ' 按同一组货品重新取列表，显示新的分类；仓库的库存列表仍只列该仓库。
                     If iStockID > 0 Then sAlterCondition = sAlterCondition & " and JStockID = " & iStockID
                     listDataset = objClientData.PSelectByFields(sVTableName, " JIsSelected=0,* ", sAlterCondition & " order by JGoodsCode", True)
-                    If Not listDataset Is Nothing Then
-                        Me.oGoodsBrowDataView = New DataView(listDataset.Tables(0), Nothing, Nothing, DataViewRowState.CurrentRows)
-                        Me.flgGoodsBrowse.SetDataBinding(listDataset, sVTableName)
-                        PColByBodyCol()
-                        Me.lblTotal.Text = "共 " & Me.oGoodsBrowDataView.Count & " 条记录"
-                    End If
+                    PShowList()
                 End If
             Case "PExit"
                 Me.Close()
