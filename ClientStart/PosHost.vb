@@ -62,7 +62,7 @@ Public Class PosHostForm
             " max(case when xs.JMarkID = 0 then x.JID end) as JCashID, sum(x.JAmt) - max(xb.JBillAmt) as JChange from " & sCollect & " x join TPosSettlement xs on xs.JID = x.JSettlementID" &
             " join TPosBill xb on xb.JID = x.JBillID group by x.JBillID) k on k.JBillID = c.JBillID)"
         Dim sOfDay As String = " from TPosBill b join " & sKept & " c on c.JBillID = b.JID join TPosSettlement s on s.JID = c.JSettlementID where b.JBillDate >= '" & sDay & "' and b.JBillDate < '" & sNext & "'"
-        oPos.PPrintSaleReport(cd.PRunSelectCmd("select t.JGoodsCode, t.JGoodsName, t.JUnit, t.JModel, t.JBarCode, count(*) as JLines, sum(g.JGridQty) as JGridQty, avg(g.JGridPrice) as JGridPrice," &
+        oPos.PPrintSaleReport(cd.PRunSelectCmd("select t.JGoodsCode, t.JGoodsName, t.JUnit, t.JModel, t.JBarCode, count(*) as JLines, sum(g.JGridQty) as JGridQty, sum(g.JGridPrice * g.JGridQty) / sum(g.JGridQty) as JGridPrice," &
             " sum(g.JPointSalePrice * g.JGridQty) as JPreAmt, sum(g.JPointSalePrice * g.JGridQty - g.JGridAmt) as JDiscAmt, sum(g.JGridAmt) as JGridAmt from TPosGrid g join TGoods t on t.JID = g.JGoodsID" &
             " join TPosBill b on b.JID = g.JBillID where b.JBillDate >= '" & sDay & "' and b.JBillDate < '" & sNext & "' group by t.JGoodsCode, t.JGoodsName, t.JUnit, t.JModel, t.JBarCode").Tables(0), "日期:" & sDay)
         oPos.PPrnReliefsReport(cd.PRunSelectCmd("select s.JClassName, sum(c.JAmt) as JBillAmt" & sOfDay & " group by s.JClassName").Tables(0), sDay, ClientPara.sUserCode)

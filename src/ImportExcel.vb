@@ -39,6 +39,7 @@ Public Class ImportExcel
         Dim pnlFile As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 64}
         pnlFile.Controls.AddRange(New Control() {New Label With {.Text = "Excel文件：", .AutoSize = True}, txtFile, btnBrowse, _
             New Label With {.Text = "工作表：", .AutoSize = True}, cmbSheet, New Label With {.Text = "工作区域：", .AutoSize = True}, txtRange, btnRead})
+        pnlFile.SetFlowBreak(btnBrowse, True)
         Dim pnlBottom As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
         pnlBottom.Controls.AddRange(New Control() {btnPCancel, btnPOK})
         Controls.Add(tlpField) : Controls.Add(pnlOption) : Controls.Add(pnlFile) : Controls.Add(pnlBottom)
@@ -69,6 +70,7 @@ Public Class ImportExcel
     Private Sub ImportExcel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim sFields(,) As String = PFieldList()
         ReDim cmbField(sFields.GetLength(0) - 1)
+        tlpField.RowCount = cmbField.Length + 1         '末行空着，占去余下的高度
         For i As Integer = 0 To cmbField.Length - 1
             tlpField.Controls.Add(New Label With {.Text = sFields(i, 1) & "：", .AutoSize = True, .Anchor = AnchorStyles.Right}, 0, i)
             cmbField(i) = New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 200}

@@ -33,6 +33,8 @@ Public Class QueryMsg
     End Sub
 
     Private Sub QueryMsg_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim r As Rectangle = Screen.FromControl(Me).WorkingArea     '居中于小窗口时不出屏幕
+        Location = New Point(Math.Max(r.Left, Math.Min(Left, r.Right - Width)), Math.Max(r.Top, Math.Min(Top, r.Bottom - Height)))
         PQuery()
     End Sub
 

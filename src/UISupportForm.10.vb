@@ -71,6 +71,28 @@ Partial Public Class UISupportForm
         Return 1
     End Function
 
+    ''' <summary>
+    ''' 工具栏不取键盘焦点（如 Windows 的工具栏）：点按钮后的 Enter、空格仍归窗体上有焦点的控件，
+    ''' 不会再运行鼠标下的按钮。
+    ''' </summary>
+    Private Sub tlbUISupport_HandleCreated(ByVal sender As Object, ByVal e As System.EventArgs) Handles tlbUISupport.HandleCreated
+        GetType(Control).GetMethod("SetStyle", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(sender, New Object() {ControlStyles.Selectable, False})
+    End Sub
+
+    Private Sub UISupportForm_FitUpDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        PFitUpDownText(Me)
+    End Sub
+
+    ''' <summary>
+    ''' Mono 的数字框（NumericUpDown）里，文本框停靠时占满整个控件，上下按钮压在它的右端，
+    ''' 右对齐的数字被按钮盖住：文本框移到最前，停靠时只占按钮左边。
+    ''' </summary>
+    Private Sub PFitUpDownText(ByVal oParent As Control)
+        For Each oCtl As Control In oParent.Controls
+            If TypeOf oCtl Is UpDownBase Then oCtl.Controls.OfType(Of TextBox)().First().BringToFront() Else PFitUpDownText(oCtl)
+        Next
+    End Sub
+
     ''' <summary>数据集有第一张表且表中有行。</summary>
     Protected Function PDSHasRows(ByVal oDataSet As DataSet) As Boolean
         Return Not oDataSet Is Nothing AndAlso oDataSet.Tables.Count > 0 AndAlso oDataSet.Tables(0).Rows.Count > 0

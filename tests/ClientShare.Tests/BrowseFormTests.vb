@@ -157,6 +157,28 @@ Public Class BrowseFormTests
     End Sub
 
     <Test>
+    Public Sub EnterAfterAToolbarClickRunsNoButton()
+        SeedPartners()
+        Dim f = Open(New SupClientBrowseForm With {.iFunctionID = 30700})
+        SelectClass(f, 0)
+        Dim g = CType(C(f, "dtgSupCientBrowse"), DataGrid)
+        Pick(g, "JID", 88001)
+        g.Select()
+        Run(g, "OnClick", EventArgs.Empty)
+        Dim b = CType(C(f, "tlbUISupport"), ToolBar)
+        Dim r = b.Buttons.Cast(Of ToolBarButton).First(Function(x) CStr(x.Tag) = "PDelete").Rectangle
+        For Each iMsg In {&H200, &H201, &H202}
+            Run(b, "WndProc", Message.Create(b.Handle, iMsg, New IntPtr(If(iMsg = &H201, 1, 0)), New IntPtr((r.X + 5) Or (r.Y + 5) << 16)))
+        Next
+        Assert.AreEqual("88002", Listed(f), "the click deletes the current row")
+        Dim Focused As Func(Of Control, Control) = Function(c) If(c.Focused, c, c.Controls.Cast(Of Control).Select(Function(x) Focused(x)).FirstOrDefault(Function(x) x IsNot Nothing))
+        Dim k = Focused(f)
+        k.PreProcessControlMessage(Message.Create(k.Handle, &H100, New IntPtr(Keys.Return), IntPtr.Zero))
+        Assert.AreEqual(88002, V("SELECT JID FROM TSupClient WHERE JID = 88002"), "Enter deletes nothing more")
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub SuppliersFreightAndPickModeThroughTheFilterPanel()
         SeedPartners()
         For Each a In {({30800, 88004}), ({30701, 88005})}
