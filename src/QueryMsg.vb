@@ -33,9 +33,13 @@ Public Class QueryMsg
     End Sub
 
     Private Sub QueryMsg_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim r As Rectangle = Screen.FromControl(Me).WorkingArea     '居中于小窗口时不出屏幕
-        Location = New Point(Math.Max(r.Left, Math.Min(Left, r.Right - Width)), Math.Max(r.Top, Math.Min(Top, r.Bottom - Height)))
         PQuery()
+    End Sub
+
+    ''' <summary>居中于比它小的窗口时，Mono 让它伸出屏幕外：移回屏幕内。</summary>
+    Private Sub QueryMsg_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+        Dim r As Rectangle = Screen.FromControl(Me).WorkingArea
+        Location = New Point(Math.Max(r.Left, Math.Min(Left, r.Right - Width)), Math.Max(r.Top, Math.Min(Top, r.Bottom - Height)))
     End Sub
 
     Private Sub btnQuery_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnQuery.Click
