@@ -199,7 +199,7 @@ Public Class GoodsTests
     End Sub
 
     <Test>
-    Public Sub InfoDeleteTakesTheChosenRowOutOfTheSelection()
+    Public Sub InfoDeleteTakesTheChosenRowOutOfTheSelectionThenShowsTheRowClicked()
         Using f As New ClientShare.GoodsInfo
             f.Show()
             Dim t As TextBox = C(f, "txtGoodsCode"), g As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoodsSelected")
@@ -212,21 +212,7 @@ Public Class GoodsTests
             g.PreProcessControlMessage(Message.Create(g.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
             Assert.AreEqual("GT02,GT03", String.Join(",", Enumerable.Range(1, g.Rows.Count - 1).Select(Function(i) g(i, "JGoodsCode"))))
             Assert.AreEqual(0, CType(g.DataSource, DataSet).Tables(0).Select("JGoodsCode = 'GT01'").Length, "GT01 can be chosen again")
-        End Using
-    End Sub
-
-    <Test>
-    Public Sub InfoShowsTheRowClickedAfterADelete()
-        Using f As New ClientShare.GoodsInfo
-            f.Show()
-            Dim t As TextBox = C(f, "txtGoodsCode"), g As C1.Win.C1FlexGrid.C1FlexGrid = C(f, "flgGoodsSelected")
-            For Each sCode In {"GT01", "GT02", "GT03"}
-                t.Text = sCode
-                Run(f, "btnSeek_Click")
-            Next
-            g.Row = 1
-            g.Focus()
-            g.PreProcessControlMessage(Message.Create(g.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
+            ' the row clicked after the delete shows its own goods
             g.Row = 2
             Assert.AreEqual(12, CDec(C(f, "txtJStockQty").Text), "GT03's stock")
         End Using
