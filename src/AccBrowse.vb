@@ -40,7 +40,7 @@ Public Class AccBrowse
         Dim iPageIndex As Integer = 0
         Dim iRow As DataRow
         Me.objDataSet2 = Me.objClientData.PSelectByOrderFields("TAccountClass", " * ", "", " order by JClassCode")
-        If Me.objDataSet2 Is Nothing Or Me.objDataSet2.Tables(0).Rows.Count < 1 Then
+        If Me.objDataSet2 Is Nothing OrElse Me.objDataSet2.Tables(0).Rows.Count < 1 Then
             Exit Sub
         End If
         For Each iRow In Me.objDataSet2.Tables(0).Rows
