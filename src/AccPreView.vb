@@ -435,7 +435,7 @@ Public Class AccPreView
                         sCreditSubDetail = ""
                         sCreditRepDetail = ""
                         sCreditDepDetail = ""
-                        iRetangleWidth = oBodyRow("JColumnWidth") / 7
+                        iRetangleWidth = oBodyRow("JColumnWidth") / 8
                         If oPrintRow("JID") IsNot System.DBNull.Value Then
                             oAccAuxiliatyRows = oAuxiliatyDS.Tables(0).Select("JAccountID=" & oPrintRow("JID"))
 
@@ -526,7 +526,7 @@ Public Class AccPreView
                                   ixLocation * iChangeSize, _
                                   iyLocation * iChangeSize, _
                                   bIsDrawRectangle)
-                        ixLocation = ixLocation + iRetangleWidth
+                        ixLocation = ixLocation + oBodyRow("JColumnWidth") - 7 * iRetangleWidth
                     Case Else
                         If oPrintRow.Table.Columns.Contains(oBodyRow("JFieldName")) Then
                             oPrint.PDrawStringCenter(e, oPrintRow.Item(oBodyRow("JFieldName")), _
@@ -668,6 +668,7 @@ Public Class AccPreView
             If PGetPrintDS() = False Then
                 Exit Sub
             End If
+            PDeleteNullRow()
             iPrintPageNum = 1 '初始化打印页数
             iMaxPageNum = iPageCount '重新计算最大页码
         End If
@@ -744,7 +745,7 @@ judge:
                 Exit Sub
             End If
 
-            iGridRowNum = (iPrintPageNum - 1) * iJBodyRows
+            iGridRowNum = (iPrintPageNum - 1) * iAccPage * iJBodyRows
         End If
 
         For iAccBillLoop = iFirstPage To iAccPage '默认按页数2页打印，也可以拖动窗体选择相应页数
