@@ -141,10 +141,11 @@ Public Class Argoxprint
                 A_Print_Out(1, 1, Int(iCopyCount), 1) '<--- 列印标签
             End If
 
-            A_ClosePrn() '<--- 关闭打印
         Catch ex As Exception
 
             MsgBox(ex.Message)
+        Finally
+            A_ClosePrn() '<--- 关闭打印
         End Try
     End Sub
 
@@ -197,7 +198,7 @@ Public Class Argoxprint
 
         If oPrnParaDS Is Nothing = True Then Exit Sub
         If oPrnParaDS.Tables.Count = 0 Then Exit Sub
-        If oPrnParaDS.Tables(0).Rows.Count = 0 Then Exit Sub
+        If oPrnParaDS.Tables(0).Rows.Count < 3 Then Exit Sub
 
         ' Always takes the third row of the first table, so the settings file needs at least
         ' three rows there.
