@@ -93,16 +93,16 @@ Public Class BasicDataListForm
 
                         listDS = listDataset.Tables(0).Select("JID = " & intID)
 
+                        oNode = Nothing
                         If listDS.Length >= 1 Then
                             listRow = listDS(0)
+
+                            sNodeText = "[" & listRow.Item("JClassCode") & "]" & listRow.Item("JClassName")
+
+                            ' Finds the parent by its "[code]name" text. If several nodes share that
+                            ' text, the last one scanned wins.
+                            ScanNodes(oTNode)
                         End If
-
-                        sNodeText = "[" & listRow.Item("JClassCode") & "]" & listRow.Item("JClassName")
-
-                        oNode = Nothing
-                        ' Finds the parent by its "[code]name" text. If several nodes share that
-                        ' text, the last one scanned wins.
-                        ScanNodes(oTNode)
 
                         If Not oNode Is Nothing Then
                             oNode.Nodes.Add("[" & oRow.Item("JClassCode") & "]" & oRow.Item("JClassName"))
@@ -171,8 +171,8 @@ Public Class BasicDataListForm
                     oReturnRow = listDS(0)
                     Me.Close()
                 Else
-                    ' Only a row that no other row names as its parent can be picked here.
-                    If listDataset.Tables(0).Select("JParentID = " & listDS(0).Item("JID")).Length <= 0 Then
+                    ' Only a row that no other row names as its parent, or the no-classification entry, can be picked here.
+                    If (bBarCodePrintForm AndAlso listDS(0).Item("JID") = 0) OrElse listDataset.Tables(0).Select("JParentID = " & listDS(0).Item("JID")).Length <= 0 Then
                         oReturnRow = listDS(0)
                         Me.Close()
                     End If
