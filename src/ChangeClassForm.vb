@@ -38,7 +38,7 @@ Public Class ChangeClassForm
                 Me.bFormRet = False
             End If
         Catch exp As Exception
-            exp.ToString()
+            System.Windows.Forms.MessageBox.Show(exp.Message)
         End Try
 
     End Sub
@@ -61,7 +61,7 @@ Public Class ChangeClassForm
                 System.Windows.Forms.SendKeys.Send("{TAB}")
             End If
         Catch exp As Exception
-            exp.ToString()
+            System.Windows.Forms.MessageBox.Show(exp.Message)
         End Try
 
     End Sub
@@ -86,7 +86,7 @@ Public Class ChangeClassForm
 
             Me.sTextTemp = Me.txtClassName.Text
         Catch exp As Exception
-            exp.ToString()
+            System.Windows.Forms.MessageBox.Show(exp.Message)
         End Try
     End Sub
 
