@@ -35,8 +35,8 @@ Partial Public Class ClientData
     End Sub
 
     ''' <summary>Clears member cards' integral: sCondition(2) the card filter (" and JID=n"), (1) a bill-date
-    ''' filter (" WHERE ...": only cards with no POS bill in it), (3) "0" keeps the balance (unset, as
-    ''' ClearCardIntegral sends it, clears it: its form's required option), (4) "1" the accumulated integral; iDeptID 0 all branches.</summary>
+    ''' filter (" WHERE ...": only cards with no POS bill in it), (3) "1" clears the balance, "0"
+    ''' keeps it, (4) "1" the accumulated integral; iDeptID 0 all branches.</summary>
     Public Function PClearCardIntegral(ByVal sCondition() As String, ByVal iDeptID As Integer, ByVal iUserID As Integer) As Boolean
         Dim oSet As New List(Of String)
         If sCondition(3) <> "0" Then oSet.Add("JEndQty=0")

@@ -14,11 +14,11 @@ Public Class ClearCardIntegral
     '窗体加载
     Private Sub ClearCardIntegral_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' If today's day number does not exist in the working month (the 31st against a
-            ' 30-day month), this constructor throws, and the empty Catch skips the remaining
-            ' lines, so the pickers keep their defaults and the range pickers stay enabled.
-            dtpJClearDate.Value = New Date(ClientPara.iCurYear, ClientPara.iCurMonth, Now.Day)
-            dtpJEndDate.Value = New Date(ClientPara.iCurYear, ClientPara.iCurMonth, Now.Day)
+            ' Today's day number is capped at the last day of the working month (the 31st
+            ' becomes the 30th in a 30-day month), so the constructor accepts it and the
+            ' remaining lines run, leaving the range pickers disabled.
+            dtpJClearDate.Value = New Date(ClientPara.iCurYear, ClientPara.iCurMonth, Math.Min(Now.Day, DateTime.DaysInMonth(ClientPara.iCurYear, ClientPara.iCurMonth)))
+            dtpJEndDate.Value = New Date(ClientPara.iCurYear, ClientPara.iCurMonth, Math.Min(Now.Day, DateTime.DaysInMonth(ClientPara.iCurYear, ClientPara.iCurMonth)))
             ' The activity window defaults to the two years ending on the working date.
             dtpJBeginDate.Value = dtpJEndDate.Value.AddYears(-2)
             ' The range pickers stay disabled until chkTip is ticked.
@@ -103,8 +103,9 @@ Public Class ClearCardIntegral
                 iJID(1) = 0
             End If
             ' Always the last day of the clear date's month, e.g. a February clear date in a
-            ' leap year gives day 29; "hh" is the 12-hour clock.
-            sCondition(5) = Format(dtpJClearDate.Value, "yyyy-MM-" & DateTime.DaysInMonth(dtpJClearDate.Value.Year, dtpJClearDate.Value.Month) & " hh:mm:ss")
+            ' leap year gives day 29; "HH" is the 24-hour clock.
+            sCondition(5) = Format(dtpJClearDate.Value, "yyyy-MM-" & DateTime.DaysInMonth(dtpJClearDate.Value.Year, dtpJClearDate.Value.Month) & " HH:mm:ss")
+            If Not PGetCondition() Then Exit Sub
             If Not objMsg.PMsgAskIDFromXmlBybtn2(60802) Then Exit Sub       '如果否的话，退出
             ' Branch is passed apart from sCondition, with 0 meaning all branches; slot 2
             ' holds the card filter.
@@ -117,6 +118,7 @@ Public Class ClearCardIntegral
             End If
 
         Catch ex As Exception
+            objMsg.PMsgIDFromXml(6081)
         End Try
     End Sub
     '取消
