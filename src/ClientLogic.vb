@@ -10,7 +10,7 @@ Public Class ClientLogic
         Dim ds As DataSet
         Dim sName As String, sCondition = " Where JID = " & iVID
         ds = mydata.PSelect(sVTableName, sCondition, True)
-        If ds Is Nothing Or ds.Tables(0).Rows.Count = 0 Then
+        If ds Is Nothing OrElse ds.Tables(0).Rows.Count = 0 Then
             sName = ""
         Else
             sName = ds.Tables(0).Rows(0).Item(sVNameCol)
@@ -504,7 +504,9 @@ Public Class ClientLogic
                 Next
             Case "DataGrid"
                 ' Only the first table style is relabelled.
-                Dim Grid As DataGrid = col, dg As DataGridTableStyle = Grid.TableStyles.Item(0), i As DataGridColumnStyle
+                Dim Grid As DataGrid = col, dg As DataGridTableStyle, i As DataGridColumnStyle
+                If Grid.TableStyles.Count = 0 Then Exit Select
+                dg = Grid.TableStyles.Item(0)
                 For Each i In dg.GridColumnStyles
                     Dim tt As Boolean = True
                     Select Case tt
