@@ -15,7 +15,7 @@ Public Class ConstructionBrowForm
                 PGetMainData(sVSelectCondition)
                 PGetDetailData()
                 gbcJGridQty.Format = sQtyDecBit
-                If SystemPara.iVerID / 10 = 9 Then
+                If SystemPara.iVerID \ 10 = 9 Then
                     gbcJModel.HeaderText = "配件"
                 Else
                     gbcJModel.HeaderText = "规格"
@@ -94,6 +94,7 @@ Public Class ConstructionBrowForm
                         PGetMainData(sVSelectCondition)
                         PGetDetailData()
                     End If
+                    oBasicDataSeekForm.Dispose()
                 Else
                     objMsg.PMsgIDFromXml(60091) 'You have no query power!!!"
                 End If
@@ -122,13 +123,14 @@ Public Class ConstructionBrowForm
                         s = "SELECT DISTINCT JGroup  FROM TGoodsRelation " & sCon
                     End If
                     objDataSet = objClientData.PRunSelectCmd(s, False)
-                    objDataSet.Tables(0).TableName = sVTableName
+                    If objDataSet IsNot Nothing Then objDataSet.Tables(0).TableName = sVTableName
                     Me.dtgMainBrowse.TableStyles(0).MappingName = "TGoodsRelation"
             End Select
             If objDataSet Is Nothing Then Exit Sub '返回空表或空时返回               
             oStrucView = New DataView(objDataSet.Tables(0), vbNullString, vbNullString, DataViewRowState.CurrentRows)
             dtgMainBrowse.SetDataBinding(objDataSet, sVTableName)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -81,9 +81,7 @@ Partial Public Class PromoSaleBrowseForm
         bFisrtEnter = True
         Dim e1 = New ToolBarButtonClickEventArgs(tbbPSeek)
         Call tlbUISupport_ButtonClick(Me, e1)
-        ' The / operator divides as floating point, so this equals 9 only when iVerID is
-        ' exactly 90; 95 gives 9.5 and keeps the "规格" header.
-        If Not SystemShare.SystemPara.iVerID / 10 = 9 Then
+        If Not SystemShare.SystemPara.iVerID \ 10 = 9 Then
             JModel.HeaderText = "规格"
         Else
             JModel.HeaderText = "配件"
