@@ -60,6 +60,7 @@ Public Class ControlFix
                 Exit For
             End If
         Next
+        If iCheck >= oContainer.Controls.Count Then Return String.Empty
         Return oContainer.Controls.Item(iCheck).Name
     End Function
 End Class
