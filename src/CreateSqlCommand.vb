@@ -55,6 +55,13 @@ Public Class CreateSqlCommand
         Next iLoop2
         PGetAllFieldsWithTableName = sAllFields
     End Function
+    Private Function PToDate(ByVal iDate As Integer) As Date
+        PToDate = New Date(iDate \ 10000, (iDate \ 100) Mod 100, iDate Mod 100)
+    End Function
+    Private Function PAddDays(ByVal iDate As Integer, ByVal iDays As Integer) As Integer
+        Dim dDate As Date = PToDate(iDate).AddDays(iDays)
+        PAddDays = dDate.Year * 10000 + dDate.Month * 100 + dDate.Day
+    End Function
     Private Function PGetAllFieldsWithTableNameByDate(ByVal sPrimaryFields As String, ByVal sFollowFields As String, _
                                                       ByVal iFirstDate As Integer, ByVal iLastDate As Integer) As String
         Dim iLoop1 As Integer
@@ -77,9 +84,9 @@ Public Class CreateSqlCommand
         aFields = Split(sFollowFields, ",", -1, CompareMethod.Text)
         iUBound = UBound(aFields)
 
-        iDateBalance = iLastDate - iFirstDate + 1
+        iDateBalance = CInt(DateDiff(DateInterval.Day, PToDate(iFirstDate), PToDate(iLastDate))) + 1
         For iLoop2 = 0 To iDateBalance - 1
-            iDate = iFirstDate + iLoop2
+            iDate = PAddDays(iFirstDate, iLoop2)
             For iLoop1 = 0 To iUBound
                 If aFields(iLoop1) Like "*Qty" Then
                     sAllFields = sAllFields & " , " & "JQty" & iDate & " = isnull(VGroupBy" & iDate & "." & "JQty" & iDate & ",0) "
@@ -212,9 +219,9 @@ Public Class CreateSqlCommand
         sAllFields = PGetAllFieldsWithTableNameByDate(sPrimaryFields, sFollowFields, iFirstDate, iLastDate)
         sGroupByTableName = PGetGroupByTableNameByDate(sTableName, sPrimaryFields, sPartCondition, iFirstDate, iLastDate)
         sLeftJoinTables = " select " & sAllFields & " from " & sGroupByTableName
-        iDateBalance = iLastDate - iFirstDate + 1
+        iDateBalance = CInt(DateDiff(DateInterval.Day, PToDate(iFirstDate), PToDate(iLastDate))) + 1
         For iLoop1 = 0 To iDateBalance - 1
-            iCurrentDate = iFirstDate + iLoop1
+            iCurrentDate = PAddDays(iFirstDate, iLoop1)
             sLeftJoinTable = PGetGroupByDataTableNameByDate(sTableName, sFollowFields, sPartCondition, iCurrentDate)
             sLeftJoinTables = sLeftJoinTables & " left outer join " & sLeftJoinTable & " on " & "VGroupByTable." & sIDFieldName & " = " & "VGroupBy" & iCurrentDate & "." & sIDFieldName
         Next iLoop1
@@ -317,7 +324,7 @@ Public Class CreateSqlCommand
                               "TPreCollect.JBankID, JDebAmt=TPreCollect.JPreCollectAmt, JCreAmt=0.0 " & _
                               "from TPreCollect " & _
                               "left outer join TOrderBill on TOrderBill.JID=TPreCollect.JBillID and TOrderBill.JBillType=TPreCollect.JBillType " & _
-                               Replace(sBillCondition, "JBankID", "TPreCollect.JBankID") & " and TOrderBill.JUseID <> 0 and TPreCollect.JBankID >0 "
+                               Replace(sBillCondition, "JBankID", "TPreCollect.JBankID") & " and TOrderBill.JUseID > = 0 and TPreCollect.JBankID >0 "
         '预付单
         '进货扩展业务流
         sSqlText = sSqlText & "insert " & sTableName & "_A select " & _
@@ -387,6 +394,16 @@ Public Class CreateSqlCommand
                               "when JOperationType in (2,4) then JBillAmt end " & _
                               "into " & sTableName & "_A " & _
                               "from TBankIOBill  " & sCondition & " and JUseID > = 0 and JOperationType in (1,3,2,4) "
+        sSqlText = sSqlText & "insert " & sTableName & "_A select " & _
+                              "JBillDate=replace(CONVERT(char(12),JBillDate, 102),'.','-')," & _
+                              "JBankID=JCollectBankID, " & _
+                              "JDebAmt=JBillAmt,JCreAmt=0.0 from TBankTransBill " & _
+                              " where JBillDate >='" & sBeginOfMonth & "' and JBillDate < '" & sBeginDay & "' and JUseID > = 0 and JBillType in (1506) and JCollectBankID > 0 "
+        sSqlText = sSqlText & "insert " & sTableName & "_A select " & _
+                              "JBillDate=replace(CONVERT(char(12),JBillDate, 102),'.','-')," & _
+                              "JBankID=JPayBankID, " & _
+                              "JDebAmt=0.0,JCreAmt=JBillAmt from TBankTransBill " & _
+                              " where JBillDate >='" & sBeginOfMonth & "' and JBillDate < '" & sBeginDay & "' and JUseID > = 0 and JBillType in (1506) and JPayBankID > 0 "
         '银行账户收支单(和票据业务流 ) -> 货币资金日报表
         sSqlText = sSqlText & "insert " & sTableName & "_A select " & _
                               "JBillDate=replace(CONVERT(char(12),JBillDate, 102),'.','-')," & _
