@@ -80,6 +80,7 @@ Public Class DBGridForm
         Dim iRow As Integer = tdbgSeleData.Row
         Dim sID As String
         Dim rows() As DataRow
+        If iRow < 0 OrElse iRow >= tdbgSeleData.RowCount Then Exit Sub
         sID = CStr(tdbgSeleData.Item(iRow, "JID"))
 
         If Not sID Is Nothing AndAlso Not sID Is DBNull.Value AndAlso sID <> String.Empty AndAlso oSeleChooseDS.Tables.Count > 0 AndAlso oSeleChooseDS.Tables(0).Rows.Count > 0 Then
