@@ -84,6 +84,7 @@ Public Class BankBrowseForm
                 End If
             Case "PSeek"      '查询
                 If objClientData.PChkPower(iFunctionID, 35060) Then
+                    If oTSReportQueryConditionForm IsNot Nothing Then oTSReportQueryConditionForm.Dispose()
                     oTSReportQueryConditionForm = New TSReportQueryConditionForm
                     oTSReportQueryConditionForm.iReportJID = 30710
                     oTSReportQueryConditionForm.ShowDialog()

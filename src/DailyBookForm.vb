@@ -72,6 +72,7 @@ Public Class DailyBookForm
 
                     End If
                 End If
+                tsfQueryForm.Dispose()
             Case "PExit"
                 Me.Close()
         End Select

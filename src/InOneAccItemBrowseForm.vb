@@ -144,6 +144,7 @@ Public Class InOneAccItemBrowseForm
 
       Case "PSeek" '模糊查询
         If UISupportForm.objClientData.PChkPower(iFunctionID, 35060) Then
+          If oBillQueryConditionForm IsNot Nothing Then oBillQueryConditionForm.Dispose()
           oBillQueryConditionForm = New TSBillQueryConditionForm()
           oBillQueryConditionForm.iBillFunctionID = iFunctionID
           oBillQueryConditionForm.ShowDialog()
