@@ -30,8 +30,8 @@ Imports System.ComponentModel
     Public oBenchDT1, oBenchDT2, oBenchDT3 As DataTable
     ''' <summary>
     ''' iSubRow is the row read by PPrintTableGetPrintStr and is set back to 0 after each table.
-    ''' iHasPrint holds the last rebate period type whose heading was printed and is cleared only in
-    ''' OnClosed.
+    ''' iHasPrint holds the last rebate period type whose heading was printed and is cleared when a
+    ''' run ends and in OnClosed.
     ''' </summary>
     Private iRow, iSubRow, iSubItem, iHasPrint As Integer
     Public sSupplierID, sClientID, sContractCodeID, sSignAddressID, sSignTimeID As String
@@ -247,7 +247,7 @@ Imports System.ComponentModel
                                 ' When rebate terms are supplied, they are printed instead of the
                                 ' oPrintDTs tables.
                                 If Not oReturnGrid Is Nothing Then
-                                    For iRowIndex = 0 To oReturnGrid.Rows.Count - 1
+                                    For iRowIndex = iRow To oReturnGrid.Rows.Count - 1
                                         If PPrintReturnFirstPart(e, oReturnGrid.Rows(iRowIndex)) = -1 Then
                                             GoTo EndPage
                                         End If
@@ -283,6 +283,7 @@ Imports System.ComponentModel
                                                     End If
                                                 End If
                                         End Select
+                                        iRow = iRowIndex + 1
                                     Next
 
                                 Else
@@ -337,6 +338,8 @@ EndPage:
                     ' -1 turns the frame off until PPrintGoodsRecord records a new top.
                     iBodyTopY = -1
                     iBodyBottomY = -1
+                    iRow = 0
+                    iHasPrint = 0
                     bEndPrint = False
                     e.HasMorePages = False
                 End If
@@ -475,12 +478,13 @@ EndPage:
 
             If oPrintDTs.Length < 1 Then Return 0
             Dim oSubPrintDT As oPrintDT
-            For iPrintTable = 0 To oPrintDTs.Length - 1
+            For iPrintTable = iRow To oPrintDTs.Length - 1
                 Try
                     oSubPrintDT = oPrintDTs(iPrintTable)
                     If PPrintTable(e, oSubPrintDT) = -1 Then
                         Return -1
                     Else
+                        iRow = iPrintTable + 1
                         iSubRow = 0
                         iSubItem = 0
                     End If
@@ -495,7 +499,6 @@ EndPage:
             ex.ToString()
             Return 0
         End Try
-        iRow = 0
         iSubRow = 0
         iSubItem = 0
         Return 0
@@ -512,16 +515,16 @@ EndPage:
                 If IsDate(oSubPrintDT.oGrid.Rows(iSubRow)(iCol)) = True Then
                     sCurPrintStr = Format(oSubPrintDT.oGrid.Rows(iSubRow)(iCol), "yyyy-MM-dd")
                 Else
-                    sCurPrintStr = oSubPrintDT.oGrid.Rows(iSubRow)(iCol)
+                    sCurPrintStr = IIf(IsDBNull(oSubPrintDT.oGrid.Rows(iSubRow)(iCol)), "", oSubPrintDT.oGrid.Rows(iSubRow)(iCol))
                 End If
             Case "Decimal"
                 If IsNumeric(oSubPrintDT.oGrid.Rows(iSubRow)(iCol)) = True Then
                     sCurPrintStr = Format(oSubPrintDT.oGrid.Rows(iSubRow)(iCol), "##,##0.00")
                 Else
-                    sCurPrintStr = oSubPrintDT.oGrid.Rows(iSubRow)(iCol)
+                    sCurPrintStr = IIf(IsDBNull(oSubPrintDT.oGrid.Rows(iSubRow)(iCol)), "", oSubPrintDT.oGrid.Rows(iSubRow)(iCol))
                 End If
             Case "String"
-                sCurPrintStr = oSubPrintDT.oGrid.Rows(iSubRow)(iCol)
+                sCurPrintStr = IIf(IsDBNull(oSubPrintDT.oGrid.Rows(iSubRow)(iCol)), "", oSubPrintDT.oGrid.Rows(iSubRow)(iCol))
         End Select
 
     End Sub
@@ -590,7 +593,8 @@ EndPage:
                 iX = iPageLeft  '设置当前的位置为本页的起始左边
 
             End If
-            For iPrintLine = 0 To oSubPrintDT.oGrid.Rows.Count - 1
+            For iPrintLine = iSubRow To oSubPrintDT.oGrid.Rows.Count - 1
+                iSubRow = iPrintLine
                 If PToPrintMoreLine() = False Then
                     Return -1
                 End If
@@ -759,7 +763,7 @@ EndPage:
                     Exit For
                 End If
                 For Each oBodyRow In oBodyDataSet.Tables(0).Rows
-                    sCellText = oGoodsDT.Rows(iRowIndex).Item(oBodyRow.Item("JFieldName"))
+                    sCellText = IIf(IsDBNull(oGoodsDT.Rows(iRowIndex).Item(oBodyRow.Item("JFieldName"))), "", oGoodsDT.Rows(iRowIndex).Item(oBodyRow.Item("JFieldName")))
                     iRetangleWidth = oBodyRow.Item("JColumnWidth") * iPointPerMm
                     oPrint.PDrawStringLeft(e, sCellText, fBodyFont, iRetangleWidth, dJBodyRowHeight, ixLocation, iyLocation, bIsDrawRectangle, True)
                     ixLocation = ixLocation + iRetangleWidth
@@ -1041,6 +1045,8 @@ EndPage:
         PIniXLocation()
         If iPrintedSubTotalRow(10) <> -1 Then
             iBodyTopY = iY '求得边框的起始位置
+        Else
+            iBodyTopY = -1
         End If
         ' A single-pass loop, left by Exit While. The header row is 5 taller than a text line.
         While iPrintedSubTotalRow(10) <> -1
@@ -1227,12 +1233,15 @@ SetBodyBottom:
         Else
             iBox = iClientRowCount * fBodyFont.Height
         End If
-        If iY + iBox + 10 > 1109 Then
-            Return -1 '换页
-        End If
-        If iBox > 1109 Then
+        ' A block that does not fit below the logo on an empty page is never printed.
+        Dim iTopY As Integer = iPageTop
+        If Not imgHeader Is Nothing Then iTopY = iTopY + imgHeader.PhysicalDimension.Height + iYPlace
+        If iTopY + iBox + 40 > iPageTop + iPrintHeight OrElse iTopY + iBox + 10 > 1109 Then
             MsgBox("约尾超长，将不打印！")
             Return 0
+        End If
+        If iY + iBox + 10 > 1109 Then
+            Return -1 '换页
         End If
         ' The box is drawn 40 below the previous content: 20 here and 20 in the draw calls. The
         ' check keeps its bottom inside the page.
@@ -1771,5 +1780,6 @@ SetBodyBottom:
         iSubRow = 0
         iSubItem = 0
         iHasPrint = 0
+        MyBase.OnClosed(e)
     End Sub
 End Class
