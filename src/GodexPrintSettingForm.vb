@@ -72,19 +72,19 @@ Public Class GodexPrintSettingForm
     Private Sub PReadXml()
 
         Try
-            oGodexPrintDs = New DataSet
+            Dim oNewDs As New DataSet
             ' A failed read shows the exception and returns before any field or oDataRow is
             ' changed.
-            oGodexPrintDs.ReadXml(sXMLPath)
+            oNewDs.ReadXml(sXMLPath)
+            oGodexPrintDs = oNewDs
         Catch ex As Exception
             MsgBox(ex.ToString)
             Return
         End Try
         If oGodexPrintDs Is Nothing Then Return
-        ' With no rows, oDataRow is not reassigned.
-        If oGodexPrintDs.Tables(0).Rows.Count = 0 Then Return
+        ' Without all three printer rows (0, 1 and 2), oDataRow is not reassigned.
+        If oGodexPrintDs.Tables(0).Rows.Count < 3 Then Return
         If cmbchooseprint.SelectedIndex = 0 Then
-            ' Rows 0, 1 and 2 must all exist, or choosing Godex or Argox fails on the missing row.
             Me.oDataRow = oGodexPrintDs.Tables(0).Rows(0)
             nudX.Text = oDataRow("JX").ToString
             nudY.Text = oDataRow("JY").ToString
@@ -270,7 +270,7 @@ Public Class GodexPrintSettingForm
     Private Sub cmbchooseprint_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbchooseprint.SelectedIndexChanged
 
         Call PChoosePrint()
-        Call PReadXml()
         Call PLight()
+        Call PReadXml()
     End Sub
 End Class
