@@ -519,8 +519,8 @@ Partial Public Class GoodsBrowseForm
 
                                                     If oBillEditForm.objRow.Table.Columns.Contains("JBillType") Then
                                                         If PJugdeFun(oBillEditForm.objRow("JBillType")) Then
-                                                            oBillEditForm.objRow2("JExchangeRate") = oBillEditForm.dExchangeRate
-                                                            oBillEditForm.objRow2("JFCurrencyPrice") = oBillEditForm.objRow2("JGridPrice") / oBillEditForm.objRow2("JExchangeRate")
+                                                            oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JExchangeRate") = oBillEditForm.dExchangeRate
+                                                            oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JFCurrencyPrice") = oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JGridPrice") / oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JExchangeRate")
                                                         End If
                                                     End If
 
@@ -536,7 +536,7 @@ Partial Public Class GoodsBrowseForm
 
 
                                                     If oBillEditForm.oGridDV.table.columns.contains("JDiscedPrice") Then
-                                                        oBillEditForm.objRow2("JDiscedPrice") = Format(oBillEditForm.objRow2("JDiscRate"), sAmtFormating)
+                                                        oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JDiscedPrice") = Format(oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JDiscRate"), sAmtFormating)
 
                                                     End If
 
@@ -597,10 +597,10 @@ Partial Public Class GoodsBrowseForm
 
 
         Catch ex As Exception
-
+            objMsg.PMsgString(ex.Message)
         End Try
 
-        ' Also reached after any exception, since the Catch discards it. The form stays open
+        ' Also reached after any exception, since the Catch only shows its message. The form stays open
         ' only when bSelectDisply is set.
         If Not bSelectDisply Then
             Me.Close()

@@ -271,8 +271,8 @@ Partial Public Class GoodsBrowseForm
 
                                     ElseIf oBillEditForm.ioperationid = 35020 Then '不录入条形码 btncaizhiinfor_name
                                         objClientLogic.PGoodsRowToRowBarCode(oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row, row, 0)
-                                        objSystemLogic.PRowValueToBatchCode(Int(SystemPara.iVerID / 10), oBillEditForm.objRow2, row)
-                                        objSystemLogic.PRowValueToCostPointPrice(oBillEditForm.objRow2, row)
+                                        objSystemLogic.PRowValueToBatchCode(Int(SystemPara.iVerID / 10), oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row, row)
+                                        objSystemLogic.PRowValueToCostPointPrice(oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row, row)
                                         If Int(SystemPara.iVerID / 10) = 6 AndAlso iGoodsID > 0 Then
                                             ' Version 6 only. If the grid row now holds different
                                             ' goods, the colour and size detail of the old goods
@@ -285,18 +285,18 @@ Partial Public Class GoodsBrowseForm
                                         If oBillEditForm.iFunctionid = 1403 And Int(SystemPara.iVerID / 10) <> 6 Then
                                             PMultiUnit(oBillEditForm.oGridDV.item(oBillEditForm.irownumber).row)
                                         End If
-                                        UISupportForm.objClientData.PGetInOutBillPriceForClient(oBillEditForm.objRow.Table.DataSet, oBillEditForm.objRow2, oBillEditForm.bUsePromoSale)
+                                        UISupportForm.objClientData.PGetInOutBillPriceForClient(oBillEditForm.objRow.Table.DataSet, oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row, oBillEditForm.bUsePromoSale)
                                         If CType(oBillEditForm.objRow, DataRow).Table.Columns.Contains("JBillType") Then
                                             If PJugdeFun(oBillEditForm.objRow("JBillType")) Then
-                                                oBillEditForm.objRow2("JExchangeRate") = oBillEditForm.dExchangeRate
-                                                oBillEditForm.objRow2("JFCurrencyPrice") = oBillEditForm.objRow2("JGridPrice") / oBillEditForm.objRow2("JExchangeRate")
+                                                oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JExchangeRate") = oBillEditForm.dExchangeRate
+                                                oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JFCurrencyPrice") = oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JGridPrice") / oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JExchangeRate")
                                             End If
                                         End If
                                         If oBillEditForm.ogriddv.table.columns.contains("JDiscedPrice") Then
-                                            oBillEditForm.objRow2("JDiscedPrice") = Format(oBillEditForm.objRow2("JDiscRate"), sAmtFormating)
+                                            oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JDiscedPrice") = Format(oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JDiscRate"), sAmtFormating)
                                         End If
                                         If bNeedTax = True AndAlso (oBillEditForm.iFunctionID = 1301 Or oBillEditForm.iFunctionID = 1302) Then
-                                            oBillEditForm.objRow2("JTaxRate") = ClientPara.dTaxRate
+                                            oBillEditForm.oGridDV.item(oBillEditForm.irownumber).Row("JTaxRate") = ClientPara.dTaxRate
                                         End If
 
                                         ' A new blank row is appended only when the row just
