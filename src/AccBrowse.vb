@@ -452,7 +452,8 @@ Public Class AccBrowse
         Me.lblMessage.Text = "编码规则：" & Me.sLevelMessage
     End Sub
     ''' <summary>
-    ''' Returns False in every case, so the key still gets its normal handling.
+    ''' Enter and Escape return False, so the key still gets its normal handling; other keys go to
+    ''' the base form.
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         Select Case keyData
@@ -467,6 +468,8 @@ Public Class AccBrowse
 
             Case Keys.Escape
                 Me.Close()
+            Case Else
+                Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
     End Function
     '录入科目预置

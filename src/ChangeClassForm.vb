@@ -101,6 +101,8 @@ Public Class ChangeClassForm
             Case Keys.Escape
                 Me.Close()
                 Return True
+            Case Else
+                Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
     End Function
 

@@ -38,6 +38,8 @@ Public Class ClearCardIntegral
         Select Case keyData
             Case Keys.Enter '回车
                 SendKeys.Send("{tab}")
+            Case Else
+                Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
 
     End Function

@@ -198,6 +198,8 @@ Partial Public Class GoodsBrowseForm
             Case Keys.Escape
                 Me.Close()
                 Return True '避免出铃  
+            Case Else
+                Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
     End Function
     Private Sub btnSeek_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSeek.Click
@@ -374,7 +376,7 @@ Partial Public Class GoodsBrowseForm
     Private Sub mnuImportDressCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImportDressCode.Click
         Try
             Dim sID As String = ""
-            Dim form As New ImportExcel
+            Using form As New ImportExcel
             form.ShowInTaskbar = False
             form.iFunctionID = 30900
             form.iDressCode = 1
@@ -392,7 +394,7 @@ Partial Public Class GoodsBrowseForm
                 For Each row As DataRow In form.oGoodDataSet.Tables(0).Rows
                     Dim Newrow As DataRow = oAuxRelationDs.Tables(0).NewRow
                     Dim goodRows() As DataRow
-                    goodRows = oGoodsDs.Tables(0).Select("JGoodsCode='" & row("JGoodsCode") & "'")
+                    goodRows = oGoodsDs.Tables(0).Select("JGoodsCode='" & Replace(row("JGoodsCode").ToString, "'", "''") & "'")
                     Dim arrayAuxID1 As DataRow()  '放置找出的片数
                     Dim arrayAuxID2 As DataRow()  '放置找出的花色
                     If form.oGoodDataSet.Tables(0).Columns.Contains("JAuxAttCode1") Then
@@ -435,7 +437,7 @@ Partial Public Class GoodsBrowseForm
                 If objClientData.PUpdate(oAuxRelationDs) Then
                     ' Every ID was appended with a leading comma, so the first character is
                     ' dropped.
-                    sID = sID.Substring(1)
+                    If sID <> "" Then sID = sID.Substring(1)
                     Dim iPrecise As Integer
                     ' Code types 0 to 3 map to the same value. Any other type leaves iPrecise at
                     ' 0.
@@ -449,7 +451,7 @@ Partial Public Class GoodsBrowseForm
                         Case 3
                             iPrecise = 3
                     End Select
-                    objClientData.PRunSelectCmd("Update Tgoods set juseauxid=" & iPrecise & " where JID IN (" & sID & ")", True)
+                    If sID <> "" Then objClientData.PRunSelectCmd("Update Tgoods set juseauxid=" & iPrecise & " where JID IN (" & sID & ")", True)
                     If sFailedCode = "" Then
                         objMsg.PMsgIDFromXml(60461)
                     Else
@@ -461,6 +463,7 @@ Partial Public Class GoodsBrowseForm
                     objMsg.PMsgString("导入失败")
                 End If
             End If
+            End Using
         Catch ex As Exception
             objMsg.PMsgString("导入失败")
         End Try

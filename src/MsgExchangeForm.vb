@@ -47,6 +47,8 @@ Public Class MsgExchangeForm
                 End If
             Case Keys.Escape
                 PInvokeMethod(Me, "btnPClose_Click")
+            Case Else
+                Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
     End Function
 

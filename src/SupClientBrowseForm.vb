@@ -937,6 +937,8 @@ LoadDone:
                 End If
             Case Keys.Escape
                 Me.Close()
+            Case Else
+                Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
     End Function
 End Class

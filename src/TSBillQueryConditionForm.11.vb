@@ -300,6 +300,8 @@ Partial Public Class TSBillQueryConditionForm
                 '不执行
                 bIsCarryOut = False
                 Me.Close()
+            Case Else
+                Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
     End Function
     Private Sub btnJBillType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJBillType.Click

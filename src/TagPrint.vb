@@ -1005,15 +1005,15 @@ Partial Public Class TagPrint
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
         Select Case keyData
             Case Keys.Enter
-                ' Enter in the scan box runs the lookup and is consumed. Other keys return False
-                ' without calling the base ProcessCmdKey.
+                ' Enter in the scan box runs the lookup and is consumed; other keys go to the base
+                ' form.
                 If Me.ActiveControl.Name = "txtBarCode1" Then
                     PGetGoodsByBarCode1()
                     Return True
                 End If
 
             Case Else
-
+                Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
     End Function
 
