@@ -16,6 +16,7 @@ Partial Public Class GoodsBrowseForm
         Dim objCdsReturn As DataSet, strSql As String, sEndDate As String, sCon As String
         Dim bNeedCalRow As Boolean = True
         Dim iGoodsID As Integer
+        Dim bRowFailed As Boolean = False
 
         If Me.listDataset Is Nothing Then Exit Sub
         If Me.listDataset.Tables(0).Rows.Count < 1 Then Exit Sub
@@ -330,7 +331,8 @@ Partial Public Class GoodsBrowseForm
                     Close()
                 End If
             Catch ex As Exception
-
+                bRowFailed = True
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
         Next
 
@@ -338,6 +340,9 @@ Partial Public Class GoodsBrowseForm
         If bNeedCalRow Then
             PSetGridRowDefaultTaxRate(oBillEditForm.objRow, oBillEditForm.objRow2)
         End If
+
+        ' The window stays open if any row failed with an error, so the rest can be retried.
+        If bRowFailed Then Exit Sub
 
         ' The window closes even when every ticked row was reported as a duplicate.
         Me.Close()
