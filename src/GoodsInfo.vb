@@ -139,6 +139,7 @@ Public Class GoodsInfo
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
         listDataset.Tables(0).Rows.Clear()
         listDatasetCopy.Tables(0).Rows.Clear()
+        iCurFlgRow = 0
 
         txtJStockQty.Text = Format(0, sQtyDecBit)
         Me.ptbGoods.Image = Me.ptbGoods.ErrorImage
@@ -226,7 +227,11 @@ Public Class GoodsInfo
                 Me.ptbGoods.SizeMode = PictureBoxSizeMode.CenterImage
             Else
                 oPhoto = oRows(0).Item("JPhoto")
+                Dim oOldImage As Image = Me.ptbGoods.Image
                 Me.ptbGoods.Image = PAutoIMGSize(oPhoto)
+                If oOldImage IsNot Nothing AndAlso oOldImage IsNot Me.ptbGoods.ErrorImage Then
+                    oOldImage.Dispose()
+                End If
             End If
         End If
 
@@ -236,7 +241,9 @@ Public Class GoodsInfo
         Dim mstream As New MemoryStream()
 
         mstream.Write(arrPhoto, 0, arrPhoto.Length)
-        Dim img As Image = Image.FromStream(mstream)
+        Dim imgSource As Image = Image.FromStream(mstream)
+        Dim img As Image = New Bitmap(imgSource)
+        imgSource.Dispose()
         Dim nFactor As Decimal
         Dim x As Decimal
         Dim y As Decimal
@@ -292,6 +299,8 @@ Public Class GoodsInfo
                 PDeleteGridRow(flgGoodsSoure)
             ElseIf Me.flgGoodsSelected.Focused Then
                 PDeleteGridRow(flgGoodsSelected)
+                iCurFlgRow = 0
+                flgGoodsSelected_AfterSelChange(Nothing, Nothing)
                 ' Stock is refreshed for whichever row is current after the removal.
                 cmbStock_SelectedIndexChanged(Nothing, Nothing)
                 ' Fewer than 2 rows means only the header row is left.
