@@ -62,6 +62,7 @@ Public Class GroupMail
         Try
             oMailMessage.From = New MailAddress(oSenderDataRow("JEmail"), "Hello")
             oMailMessage.Priority = MailPriority.High
+            If client IsNot Nothing Then client.Dispose()
             client = New SmtpClient(oSenderDataRow("JSmtpServer"), oSenderDataRow("JSmtpPort"))
             client.Credentials = New System.Net.NetworkCredential(CStr(oSenderDataRow("JEmail")), CStr(oSenderDataRow("JPassWord")))
             client.EnableSsl = True
@@ -75,7 +76,7 @@ Public Class GroupMail
         oMailMessage.IsBodyHtml = True
         oMailMessage.BodyEncoding = System.Text.Encoding.UTF8
         oMailMessage.Body = sBody
-        oMailMessage.SubjectEncoding = System.Text.Encoding.BigEndianUnicode
+        oMailMessage.SubjectEncoding = System.Text.Encoding.UTF8
         oMailMessage.Subject = sSubject
         oMailMessage.Priority = MailPriority.High
     End Sub
@@ -119,6 +120,7 @@ Public Class GroupMail
             End Try
         Next
         ' A new message means the next PSendEmail call must set sender, body and attachment again.
+        oMailMessage.Dispose()
         oMailMessage = New MailMessage()
     End Sub
 End Class
