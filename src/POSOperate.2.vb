@@ -127,7 +127,7 @@ Partial Public Class POSOperate
                                     Case "日期"
                                         sSub = MyBillDT.Rows(0).Item("JBillDate").ToString
                                     Case "备注"
-                                        sSub = MyBillDT.Rows(0).Item("JMemo")
+                                        sSub = MyBillDT.Rows(0).Item("JMemo").ToString
                                     Case "税额小计"
                                         sSub = PGetTaxAmt(MyGridDT, Mid(sTemp, 1, iStart))
                                         bTaxLine = True
@@ -216,7 +216,7 @@ Partial Public Class POSOperate
                                     sSub = Mid(sTemp, 1, iStart) & sSub
                                 End If
                             Else
-                                sSub = sTemp
+                                sSub = Mid(sTemp, 1, iEnd + 1)
                             End If
                         Else
                             sSub = sTemp
