@@ -171,7 +171,7 @@ Partial Public Class POSOperate
                                 ' value was.
                                 iSpaceNum = PGetStringLen(sBufStr & Mid(sBufStr2, 1, iBegin))
                             Else
-                                sItemName = sBufStr2
+                                sItemName = Mid(sBufStr2, 1, iEnd + 1)
                             End If
                         Else
                             ' With no "{" or no "}", the remaining text is copied as it stands and
@@ -235,6 +235,7 @@ Partial Public Class POSOperate
             Else
                 sBufStr2 = String.Copy(sBufRead)
                 sBufStr = Nothing
+                sBufRead = Nothing
                 Do While sBufStr2.Length > 0
                     sItemName = Nothing
                     iBegin = sBufStr2.IndexOf("{") '查找格式化文件中是否出现“{”符号
@@ -284,7 +285,11 @@ Partial Public Class POSOperate
                                 Case "规格", "配件"
                                     sItemName = oRow("JModel")
                                 Case "物料属性"
-                                    sItemName = oRow("JGoodsAttribute")
+                                    If oRow("JGoodsAttribute") Is System.DBNull.Value Then
+                                        sItemName = ""
+                                    Else
+                                        sItemName = oRow("JGoodsAttribute")
+                                    End If
                                 Case "产地"
                                     sItemName = oRow("JPlace")
                                 Case "单位"
@@ -327,17 +332,17 @@ Partial Public Class POSOperate
                             End Select
                             iSpaceNum = PGetStringLen(sBufStr & Mid(sBufStr2, 1, iBegin))
                         Else
-                            sItemName = sBufStr2
+                            sItemName = Mid(sBufStr2, 1, iEnd + 1)
                         End If
                     Else
                         sItemName = sBufStr2
                     End If
 
                     If iSpaceNum = -1 Then
-                        sOneNewRow = sOneNewRow & sItemName
+                        sBufRead = sBufRead & sItemName
                     Else
-                        sOneNewRow = objSystemLogic.PCutStrByCharLen(sOneNewRow & Mid(sBufStr2, 1, iBegin), iSpaceNum)
-                        sOneNewRow = sOneNewRow & sItemName
+                        sBufRead = objSystemLogic.PCutStrByCharLen(sBufRead & Mid(sBufStr2, 1, iBegin), iSpaceNum)
+                        sBufRead = sBufRead & sItemName
                     End If
                     If iBegin >= 0 Then
                         If sBufStr2.Length > iEnd And iEnd >= 0 Then
@@ -352,7 +357,7 @@ Partial Public Class POSOperate
                 Loop
                 ' Template lines are joined with no line break, and after each template line the
                 ' whole joined text is cut to iPrnLen characters, not each line on its own.
-                sOneNewRow = Left(sOneNewRow, iPrnLen)
+                sOneNewRow = Left(sOneNewRow & sBufRead, iPrnLen)
             End If
         Loop
         sr.Close()
