@@ -129,7 +129,7 @@ Partial Public Class POSOperate
                                     sCurrentStr = PGetValueFromPosDataDS("VPosClient", "JID", "JSupClientCode", MyBillDT.Rows(0).Item("JSupClientID"))
 
                                 Case "客户姓名"
-                                    sCurrentStr = PGetValueFromPosDataDS("VPosClient", "JID", "JSupClientName", MyBillDT.Rows(0).Item("JClientID"))
+                                    sCurrentStr = PGetValueFromPosDataDS("VPosClient", "JID", "JSupClientName", MyBillDT.Rows(0).Item("JSupClientID"))
 
                                 Case "收款员"
                                     sCurrentStr = ClientDataManage.ClientPara.sUserCode
@@ -157,7 +157,7 @@ Partial Public Class POSOperate
                                     sCurrentStr = MyBillDT.Rows(0).Item("JBillDate").ToString
 
                                 Case "备注"
-                                    sCurrentStr = MyBillDT.Rows(0).Item("JMemo")
+                                    sCurrentStr = MyBillDT.Rows(0).Item("JMemo").ToString
 
                                 Case "税额小计"
                                     sCurrentStr = PGetTaxAmt(MyGridDT, Mid(sSourStr, 1, iLineBegin))
@@ -273,7 +273,7 @@ Partial Public Class POSOperate
                             ' prefix, and the token itself disappears.
                             sCurrentStr = Mid(sSourStr, 1, iLineBegin) + sCurrentStr
                         Else
-                            sCurrentStr = sSourStr
+                            sCurrentStr = Mid(sSourStr, 1, iLineEnd + 1)
                         End If
                     Else
                         '无"["
@@ -436,7 +436,7 @@ AppendText:
                                     sCurrentStr = MyBillDT.Rows(0).Item("JBillDate").ToString
 
                                 Case "备注"
-                                    sCurrentStr = MyBillDT.Rows(0).Item("JMemo")
+                                    sCurrentStr = MyBillDT.Rows(0).Item("JMemo").ToString
 
                                 Case "团购号"
                                     If MyBillDT.Rows.Count > 0 Then
@@ -468,7 +468,7 @@ AppendText:
                             End Select
                             sCurrentStr = Mid(sSourStr, 1, iLineBegin) + sCurrentStr
                         Else
-                            sCurrentStr = sSourStr
+                            sCurrentStr = Mid(sSourStr, 1, iLineEnd + 1)
                         End If
                     Else
                         '无"["
