@@ -65,6 +65,7 @@ SetPaperSource:
     End Sub
 
     Private Sub btnPOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPOk.Click
+        If cboPaperSize.SelectedIndex < 0 Then objMsg.PMsgIDFromXml(60121) : cboPaperSize.Focus() : Exit Sub
         PIsValidMargin()
         If bIsValidMargin Then
             ' The combo items were added in the same order as PaperSizes, so SelectedIndex maps
@@ -95,8 +96,8 @@ SetPaperSource:
     End Sub
 
     Private Sub cboPaperSize_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboPaperSize.Leave
-        ' This keeps focus on the combo while the chosen size has no positive width and height.
-        If Not (oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Height > 0 And oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Width > 0) Then
+        ' This keeps focus on the combo while no size is chosen or it has no positive width and height.
+        If cboPaperSize.SelectedIndex < 0 OrElse Not (oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Height > 0 And oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Width > 0) Then
             objMsg.PMsgIDFromXml(60121)
             cboPaperSize.Focus()
         End If
@@ -150,11 +151,14 @@ SetPaperSource:
     End Sub
 
     Private Sub PGetView()
+        If cboPaperSize.SelectedIndex < 0 Then Exit Sub
         iViewWidth = oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Width
         iViewHeight = oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Height
 
         Dim bm As New Bitmap(itb.Size.Width, itb.Size.Height)
+        Dim oOldImage As Image = itb.Image
         itb.Image = bm
+        If oOldImage IsNot Nothing Then oOldImage.Dispose()
         Dim g As Graphics = Graphics.FromImage(bm)
         Dim iBoxVerticalMargin, iBoxHorizontalMargin As Integer
         Dim iDeepShadow As Integer = 8
@@ -177,7 +181,10 @@ SetPaperSource:
             ElseIf iViewWidth < iViewHeight And rdbLandscape.Checked = True Then
                 iViewWidth = bm.Size.Width - iDeepShadow
                 iViewHeight = oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Width * iViewWidth / oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Height
-                Call PGetLandscapeView()
+                iMarginLeftView = CInt(txtMarginLeft.Text) / 210 * 827 * iViewWidth / oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Height
+                iMarginRightView = CInt(txtMarginRight.Text) / 210 * 827 * iViewWidth / oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Height
+                iMarginTopView = CInt(txtMarginTop.Text) / 210 * 827 * iViewWidth / oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Height
+                iMarginBottomView = CInt(txtMarginBottom.Text) / 210 * 827 * iViewWidth / oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Height
             ElseIf iViewWidth >= iViewHeight And rdbPortrait.Checked = True Then
                 iViewWidth = bm.Size.Width - iDeepShadow
                 iViewHeight = oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Height * iViewWidth / oPrintDocument.PrinterSettings.PaperSizes(cboPaperSize.SelectedIndex).Width
@@ -193,8 +200,8 @@ SetPaperSource:
             iBoxHorizontalMargin = Int((bm.Size.Width - iDeepShadow - iViewWidth) / 2)
             iBoxVerticalMargin = Int((bm.Size.Height - iDeepShadowV - iViewHeight) / 2)
 
-            g.FillRectangle(New SolidBrush(Color.Gray), iBoxHorizontalMargin + iDeepShadow, iBoxVerticalMargin + iDeepShadowV, iViewWidth, iViewHeight)
-            g.FillRectangle(New SolidBrush(Color.White), iBoxHorizontalMargin, iBoxVerticalMargin, iViewWidth, iViewHeight)
+            g.FillRectangle(Brushes.Gray, iBoxHorizontalMargin + iDeepShadow, iBoxVerticalMargin + iDeepShadowV, iViewWidth, iViewHeight)
+            g.FillRectangle(Brushes.White, iBoxHorizontalMargin, iBoxVerticalMargin, iViewWidth, iViewHeight)
 
 
             ' This can show the margin message each time the preview is redrawn, such as when a
@@ -214,9 +221,11 @@ SetPaperSource:
                 For i As Integer = 0 To (iViewHeight - iMarginTopView - iMarginBottomView) / 4 - 1
                     g.DrawString(Strings.Left(strTemp, Int(iWidth * (i Mod 4) / 4)), oFont, Brushes.Black, iBoxHorizontalMargin + iMarginLeftView, iBoxVerticalMargin + iMarginTopView + (4 - oFont.Height) + i * 4)
                 Next
+                oFont.Dispose()
                 bIsValidMargin = False
             End If
         End If
+        g.Dispose()
     End Sub
 
     Private Sub PGetPortraitView()
