@@ -15,7 +15,7 @@ Partial Public Class PrintPreview
     ''' <param name="e"></param>
     Private Sub PDrawingPreCollectAmt(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim sPrintString As String = Nothing
-        Dim fFont As New System.Drawing.Font("宋体", 10, System.Drawing.GraphicsUnit.Point)
+        Using fFont As New System.Drawing.Font("宋体", 10, System.Drawing.GraphicsUnit.Point)
         Dim ixLocation As Int32, iyLocation As Int32, ixPos As Int32
         Dim oRows() As DataRow
 
@@ -75,6 +75,7 @@ Partial Public Class PrintPreview
             iyLocation = oRows(0)("JyLocation") * iChangeSize
             Me.oPrint.PDrawStringLeft(e, sPrintString, fFont, 0, 0, ixLocation, iyLocation, False)
         End If
+        End Using
     End Sub
 
 
@@ -298,7 +299,7 @@ Partial Public Class PrintPreview
         Dim ixPos As Int32 = ixFromLocation
 
         For iColumn = 0 To Me.oBodyDataSet.Tables(0).Rows.Count - 1
-            ' Once the running position reaches ixToLocation, later rows skip the width step.
+            ' Once the running position reaches ixToLocation, later rows are not counted.
             If ixFromLocation < ixToLocation Then
                 ' Records the width of the columns already placed before adding this one, so an
                 ' overflowing column leaves the sum at the last fitting column.
@@ -314,6 +315,9 @@ Partial Public Class PrintPreview
                     iPrintColumnCount = iColumn
                     Exit For
                 End If
+            Else
+                iPrintColumnCount = iColumn
+                Exit For
             End If
             iPrintColumnCount = iColumn + 1
         Next

@@ -480,6 +480,7 @@ qqq:
                 e.HasMorePages = False
             End If
         End If
+        fontTitle.Dispose() : fontDate.Dispose() : fontData.Dispose() : fontFoot.Dispose()
     End Sub
 #End Region
 

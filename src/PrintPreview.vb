@@ -312,7 +312,7 @@ Partial Public Class PrintPreview
     ''' page, the total in figures and words. With iPageBoundMethod 1 only the pages of the range print.
     ''' </summary>
     Private Sub oPrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles oPrintDocument.PrintPage
-        Dim fFont As New Font("宋体", 10, GraphicsUnit.Point)
+        Dim fFont As New Font("宋体", 10, GraphicsUnit.Point), fTitleFont As New Font("宋体", 15, GraphicsUnit.Point)
         Dim iCol, iWidth, iSumColumns, iSumWidth As Integer
         If iCurrentPage = 0 Then
             PGetBillPrintPara()
@@ -372,7 +372,7 @@ Partial Public Class PrintPreview
                     sText = oRow("JCustomName") & iCurrentPage & "/" & iTotalPages
             End Select
             If oRow("JSystemName") = "商标" OrElse oRow("JSystemName") = "图标" Then Continue For
-            oPrint.PDrawStringLeft(e, sText, If(oRow("JNameNumber") = 0, New Font("宋体", 15, GraphicsUnit.Point), fFont), 0, 0, oRow("JxLocation") * iChangeSize, iyTop)
+            oPrint.PDrawStringLeft(e, sText, If(oRow("JNameNumber") = 0, fTitleFont, fFont), 0, 0, oRow("JxLocation") * iChangeSize, iyTop)
         Next
         PDrawingPreCollectAmt(e)
 
@@ -381,6 +381,7 @@ Partial Public Class PrintPreview
         e.HasMorePages = iCurrentPage < iLastPage
         '下一次打印从头开始
         If Not e.HasMorePages Then iCurrentPage = 0
+        fTitleFont.Dispose() : fFont.Dispose()
     End Sub
 
     ''' <summary>
