@@ -135,7 +135,7 @@ Public Class BankBrowseForm
             Dim evMe As New System.Windows.Forms.ToolBarButtonClickEventArgs(Me.tbbPModify)
             Call Me.tlbUISupport_ButtonClick(Me, evMe)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub

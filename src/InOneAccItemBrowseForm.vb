@@ -193,7 +193,7 @@ Public Class InOneAccItemBrowseForm
   End Sub
 
   ''' <summary>
-  ''' Double-click runs the modify action, and any error from it is ignored.
+  ''' Double-click runs the modify action, and any error from it is shown in a message.
   ''' </summary>
   Private Sub dtgInOneAccItemBrowse_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtgInOneAccItemBrowse.DoubleClick
 
@@ -202,6 +202,7 @@ Public Class InOneAccItemBrowseForm
       Dim oToolBarButtonClickEventArgs As New System.Windows.Forms.ToolBarButtonClickEventArgs(Me.tbbPModify)
       tlbUISupport_ButtonClick(Me, oToolBarButtonClickEventArgs)
     Catch ex As Exception
+      MessageBox.Show(ex.Message)
     End Try
 
   End Sub

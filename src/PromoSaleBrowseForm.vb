@@ -354,6 +354,7 @@ Partial Public Class PromoSaleBrowseForm
                 '查找
                 If objClientData.PChkPower(iFunctionID, 35060) Then
                     ' 检索条件窗口使用TSReportQueryConditionForm 窗体
+                    If Me.oTSReportQueryConditionForm IsNot Nothing Then Me.oTSReportQueryConditionForm.Dispose()
                     Me.oTSReportQueryConditionForm = New TSReportQueryConditionForm()
                     Me.oTSReportQueryConditionForm.iReportJID = Me.iFunctionID
                     Me.oTSReportQueryConditionForm.Text = "促销计划查询"
@@ -457,7 +458,7 @@ Partial Public Class PromoSaleBrowseForm
             Dim e1 As New ToolBarButtonClickEventArgs(tbbPModify)
             Call tlbUISupport_ButtonClick(Me, e1)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
