@@ -202,7 +202,7 @@ Partial Public Class RowColumn
                         ' For JBalanceAmt, nSum is replaced rather than added to, so the total row
                         ' shows the last non-null balance. Balances 100, 80, 95 give 95.
                         If oDataSet.Tables(0).Columns(i).ColumnName = "JBalanceAmt" Then
-                            nRowSum = Format(oDataSet.Tables(0).Rows(k).Item(i), sQtyFormat)
+                            nRowSum = Format(oDataSet.Tables(0).Rows(k).Item(i), sAmtFormat)
                             nBalanceAmt = nRowSum
                             nSum = nBalanceAmt
                         Else
