@@ -67,9 +67,9 @@ Partial Public Class RowColumn
             ' other Amt columns and JDepreciation go through.
             If (increasea Like "*Amt*" Or increasea = "JDepreciation") And Not (increasea = "JNetAmt" Or increasea = "JFixAssetEndAmt" Or increasea = "JDeprecEndAmt" Or increasea = "JFixNetAmt") Then
                 oDataSet.Tables(0).Rows(iRowNumber).Item(iColNumber) = PSingleMonthColumnSubSum(oDataSet, sDateColName, increasea, iCurrentYM, sAmtFormat)
-            ElseIf increasea Like "*End" Or increasea = "JNetAmt" Then
-                ' Closing balances (names ending in End, and JNetAmt) are copied from the
-                ' month's last record, not summed.
+            ElseIf increasea Like "*End" Or increasea = "JNetAmt" Or increasea = "JFixAssetEndAmt" Or increasea = "JDeprecEndAmt" Or increasea = "JFixNetAmt" Then
+                ' Closing balances (names ending in End, and the net and end amounts kept
+                ' out of the sum above) are copied from the month's last record, not summed.
                 oDataSet.Tables(0).Rows(iRowNumber).Item(iColNumber) = oDataSet.Tables(0).Rows(iRowNumber - 1).Item(iColNumber)
             End If
         Next
