@@ -12,7 +12,7 @@ Partial Public Class RowColumn
 NextGroup:
         ' Tables with fewer than two rows skip the loop and are left unchanged.
         For i = iStartRow To oDataTable.Rows.Count - 2
-            If oDataTable.Rows(i + 1)(sColName) <> oDataTable.Rows(i)(sColName) Then
+            If IIf(IsDBNull(oDataTable.Rows(i + 1)(sColName)), "", oDataTable.Rows(i + 1)(sColName)) <> IIf(IsDBNull(oDataTable.Rows(i)(sColName)), "", oDataTable.Rows(i)(sColName)) Then
                 iEndRow = i
                 oNewRow = oDataTable.NewRow
                 oDataTable.Rows.InsertAt(oNewRow, iEndRow + 1)
@@ -58,7 +58,7 @@ NextGroup:
 NextGroup:
         For i = iStartRow To oDataTable.Rows.Count - 2
             ' A null key in the next row compares as an empty string.
-            If IIf(IsDBNull(oDataTable.Rows(i + 1)(sColName)), "", oDataTable.Rows(i + 1)(sColName)) <> oDataTable.Rows(i)(sColName) Then
+            If IIf(IsDBNull(oDataTable.Rows(i + 1)(sColName)), "", oDataTable.Rows(i + 1)(sColName)) <> IIf(IsDBNull(oDataTable.Rows(i)(sColName)), "", oDataTable.Rows(i)(sColName)) Then
                 iEndRow = i
                 oNewRow = oDataTable.NewRow
                 oDataTable.Rows.InsertAt(oNewRow, iEndRow + 1)
