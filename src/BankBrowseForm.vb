@@ -21,7 +21,6 @@ Public Class BankBrowseForm
         sVSelectCondition = " Where JDeptID in (Select JDeptID from VUserDeptFunc Where JUserID =" & iUserID & ")" 'Where条件部分
         sFields = " JID,JDeptID,JBankType,JBankTypeName,JDeptCode,JDeptName,JBankCode,JBankName,JSimpName,JAccID,JClassName,JIsUsed "
         PGetListBrowse()
-        bFisrtEnter = True
 
     End Sub
     Private Sub PGetListBrowse()

@@ -165,15 +165,16 @@ Public Class SupClientBrowseForm
 
         ' Outside picker mode the search dialog opens at once, through a simulated PSeek click.
         If iChooseID <> 1 And iChooseID <> 2 And iChooseID <> 3 Then
+            bFisrtEnter = True
             oButtonArgs = New System.Windows.Forms.ToolBarButtonClickEventArgs(tbbPSeek)
             tlbUISupport_ButtonClick(Me, oButtonArgs)
 
         End If
         PSetTree()
 LoadDone:
-        ' While this is True, the next PSeek made without the 35060 right exits without a message.
-        ' The flag is then cleared.
-        bFisrtEnter = True
+        ' The flag is True only for the opening search, which exits without a message when the
+        ' 35060 right is missing. It is cleared here so later PSeek clicks show the warning.
+        bFisrtEnter = False
 
         ' Callers read oReturnRow after the form closes. It stays Nothing unless a row is
         ' double-clicked in picker mode.
@@ -261,7 +262,7 @@ LoadDone:
                 End If
             Case 1413
                 ' This report ignores the selected category.
-                sVSelectCondition = " Where JID in (Select JSupplyID from tsupplydept where jdeptid = " & iTempID & ") and JFunctionID = " & iFuncID & " or JPropertiesID = 1"
+                sVSelectCondition = " Where JID in (Select JSupplyID from tsupplydept where jdeptid = " & iTempID & ") and (JFunctionID = " & iFuncID & " or JPropertiesID = 1)"
             Case Else
                 If iClassID = 0 Then
                     If iTempID > 0 Then
@@ -447,6 +448,7 @@ LoadDone:
                     ' still Nothing.
                     If iChooseID = 1 Then Me.Close()
                 End If
+                oBasicDataSeekForm.Dispose()
             ' Changes the category of every row currently listed, not just the selected one.
             Case "PEmail"
                 Dim oChangeClassForm As ChangeClassForm
@@ -500,12 +502,13 @@ LoadDone:
                         iRowCount = -1
                     End If
 
-                    ' -1 marks an empty list. Any exception in this branch is swallowed without a
+                    ' -1 marks an empty list. Any exception in this branch is shown in a
                     ' message.
                     If iRowCount = -1 Then
                         MessageBox.Show("没有数据可修改！")
                     End If
                 Catch ex As System.Exception
+                    MsgBox(ex.ToString, MsgBoxStyle.Information, "提示")
                 End Try
             Case "PSeleAll"
                 Try
@@ -589,7 +592,7 @@ LoadDone:
 
     ''' <summary>
     ''' Mode 0 opens the record for editing. Mode 1 hands the row back through oReturnRow and
-    ''' closes. Any error is swallowed.
+    ''' closes. Any error is shown in a message.
     ''' </summary>
     Private Sub dtgSupCientBrowse_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtgSupCientBrowse.DoubleClick
         Try
@@ -620,6 +623,7 @@ LoadDone:
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.ToString, MsgBoxStyle.Information, "提示")
         End Try
 
     End Sub

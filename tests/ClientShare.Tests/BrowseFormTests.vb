@@ -173,7 +173,10 @@ Public Class BrowseFormTests
         Assert.AreEqual("88002", Listed(f), "the click deletes the current row")
         Dim Focused As Func(Of Control, Control) = Function(c) If(c.Focused, c, c.Controls.Cast(Of Control).Select(Function(x) Focused(x)).FirstOrDefault(Function(x) x IsNot Nothing))
         Dim k = Focused(f)
+        ' Enter on the list opens the edit form, which only the program that loads this library hands in
+        Dim o As New OnModal
         k.PreProcessControlMessage(Message.Create(k.Handle, &H100, New IntPtr(Keys.Return), IntPtr.Zero))
+        o.Stop()
         Assert.AreEqual(88002, V("SELECT JID FROM TSupClient WHERE JID = 88002"), "Enter deletes nothing more")
         f.Close()
     End Sub
