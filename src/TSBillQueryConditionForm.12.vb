@@ -188,6 +188,7 @@ Partial Public Class TSBillQueryConditionForm
                 iJID(4) = 0
                 idxJSupClientID.Text = ""
             Case Else
+                PRestoreStaffPanel()
                 Select Case cmbJSupClientType.Text  '客户类型
 
                     Case "机构"
@@ -250,6 +251,12 @@ Partial Public Class TSBillQueryConditionForm
 
                                 ' For staff, the handler panel takes the client panel's place. The
                                 ' staff choice is then made through the handler field.
+                                If Not bStaffPanelMoved Then
+                                    ptHandlePanelLocation = pnlJHandleID.Location
+                                    bHandlePanelVisible = pnlJHandleID.Visible
+                                    sHandleLabelText = lblJHandleID.Text
+                                    bStaffPanelMoved = True
+                                End If
                                 pnlJSupClientID.Visible = False
                                 lblJHandleID.Text = "职　　员："
 
@@ -271,6 +278,22 @@ Partial Public Class TSBillQueryConditionForm
                 idxJSupClientID.Text = ""
         End Select
 
+    End Sub
+
+    Private bStaffPanelMoved As Boolean = False
+    Private ptHandlePanelLocation As System.Drawing.Point
+    Private bHandlePanelVisible As Boolean
+    Private sHandleLabelText As String = ""
+
+    ' 恢复职员方式下移动的经手人面板和客户面板
+    Private Sub PRestoreStaffPanel()
+        If bStaffPanelMoved Then
+            pnlJHandleID.Location = ptHandlePanelLocation
+            pnlJHandleID.Visible = bHandlePanelVisible
+            lblJHandleID.Text = sHandleLabelText
+            pnlJSupClientID.Visible = True
+            bStaffPanelMoved = False
+        End If
     End Sub
 
     ' 调整客户类型下拉框 
@@ -753,7 +776,7 @@ Partial Public Class TSBillQueryConditionForm
                     dtpJBillDateTime1.Focus()
                 End If
             Case 61804  '员工对应提成情况
-                If dtpJBillDate1.Text <= dtpJBillDate2.Text Then
+                If dtpJBillDate1.Value.Date <= dtpJBillDate2.Value.Date Then
                     '只能查询当前会计月份的数据
                     If CType(dtpJBillDate2.Text, Date).Year * 100 + CType(dtpJBillDate2.Text, Date).Month <= ClientDataManage.ClientPara.iCurYear * 100 + ClientDataManage.ClientPara.iCurMonth Then
                         PComQueryDate = True
