@@ -352,7 +352,7 @@ Partial Public Class TSBillQueryConditionForm
                 oIDName = PCodetoIDName(sVSelectCondition, "TMemberCard", "JEmpCode", "JID")
                 PGetOrClearCondition(txtJCardCode, 16)
             Else
-                If Trim(Me.txtJCardCode.Text) = "" Then iJID(11) = 0
+                If Trim(Me.txtJCardCode.Text) = "" Then iJID(16) = 0
             End If
         Else
             If Trim(Me.txtJCardCode.Text) <> "" Then
@@ -360,7 +360,7 @@ Partial Public Class TSBillQueryConditionForm
                 ' No leading %, so this is a prefix match: 88 finds 8801 but not 1288.
                 sSelectCondition(68) = " and JCardCode like '" + Trim(Me.txtJCardCode.Text).Replace("'", "''") + "%' "
             Else
-                iJID(11) = 0
+                iJID(68) = 0
             End If
         End If
 
