@@ -137,6 +137,9 @@ Partial Public Class TSBillQueryConditionForm
                 ' Both choices set iJID(99)=1. Only the fragment tells unbooked from booked.
                 iJID(99) = 1
                 sSelectCondition(99) = " and JAccJID >0"
+            Case Else
+                iJID(99) = 0
+                sSelectCondition(99) = ""
         End Select
     End Sub
 
