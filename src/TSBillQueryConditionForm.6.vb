@@ -1282,7 +1282,7 @@ Partial Public Class TSBillQueryConditionForm
                 PSingleDisplay(Me.pnlJSettlementID, False)
                 PSingleDisplay(Me.pnlJSheetNumber, True)
                 PSingleDisplay(Me.pnlInCludeCanBill, False)
-                PSingleDisplay(Me.pnlJBuildState, True)
+                PSingleDisplay(Me.pnlJBuildState, True) : cmbJBuildState.SelectedIndex = 0
             Case 150200 '收款单
                 Me.Text = "收款单查询"
                 Call PClientDisplay()
