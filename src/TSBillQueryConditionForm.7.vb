@@ -186,7 +186,10 @@ Partial Public Class TSBillQueryConditionForm
                 SendKeys.Send("{TAB}")
             End If
         Catch ex As Exception
-            ex.ToString()
+            iJID(iJIDNumber) = 0
+            sSelectCondition(iJIDNumber) = ""
+            oidxControl.Text = ""
+            MessageBox.Show(ex.Message)
         End Try
 
 
