@@ -95,7 +95,7 @@ Partial Public Class TSBillQueryConditionForm
                 ' If any POS bill exists in or after the current period, daily clearing is offered
                 ' first. It needs the power check, and declining cancels the whole action. After
                 ' the point-clearing question, the filter is still built and the form closes.
-                Dim ods As DataSet = objClientData.PSelectByFields("TPosBill", "top 1 JID", " where  year(jbilldate)*1000 +month(jbilldate)*100>=" & ClientPara.iCurYear * 1000 + ClientPara.iCurMonth * 100, True)
+                Dim ods As DataSet = objClientData.PSelectByFields("TPosBill", "top 1 JID", " where  year(jbilldate)*100 +month(jbilldate)>=" & ClientPara.iCurYear * 100 + ClientPara.iCurMonth, True)
                 If Not ods Is Nothing Then
                     If ods.Tables(0).Rows.Count > 0 Then
                         If objMsg.PMsgAskForYesOrNo(60801, "") Then
@@ -132,9 +132,9 @@ Partial Public Class TSBillQueryConditionForm
             If cmbJCardType.SelectedIndex = 0 Then
                 ' The upper bound is the day after the end date, so entries with a time later on
                 ' the end date still fall inside the range.
-                sSelectCondition(0) = " where JInputDate > = '" & Format(dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and JInputDate < = '" & Format(dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "'"
+                sSelectCondition(0) = " where JInputDate > = '" & Format(dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and JInputDate < '" & Format(dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "'"
             ElseIf cmbJCardType.SelectedIndex = 1 Then
-                sSelectCondition(0) = " where JSendOutDate > = '" & Format(dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and JSendOutDate < = '" & Format(dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "'"
+                sSelectCondition(0) = " where JSendOutDate > = '" & Format(dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and JSendOutDate < '" & Format(dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "'"
             End If
         ElseIf iBillFunctionID = 1300 Then
             ' This gives year*100+month, for example March 2024 gives 202403. Only bills from the
@@ -430,7 +430,7 @@ Partial Public Class TSBillQueryConditionForm
             iJID(4) = 0
             idxJSupClientID.Text = ""
             Select Case iBillFunctionID
-                Case 61204, 61219, 61227, 61315, 61325, 1201
+                Case 61204, 61219, 61227, 61315, 61325, 1201, 61210
                     ' Doubling single quotes keeps the typed code inside the SQL literal.
                     sVSelectCondition = " Where JClassCode = '" & Replace(Trim(idxJSupClientClassID.Text), "'", "''") & _
                                         "' and JFunctionID = " & 30400
