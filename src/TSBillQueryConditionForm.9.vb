@@ -282,7 +282,7 @@ A:              PSupClientChooseForm()
                 Select Case iBillFunctionID
                     ' Bills 20018 and 20046 keep their dependent fields on an empty department,
                     ' just like the bills in the first list.
-                    Case 1106, 1206, 1507, 61211, 1508, 61105, 61518, 61519, 61213, 61212, 61214, 61215, 61311, 61220, 61221
+                    Case 1106, 1206, 1507, 61211, 1508, 61105, 61518, 61519, 61520, 61521, 61213, 61212, 61214, 61215, 61311, 61220, 61221
                     Case 20018, 20046
                     Case Else
                         PClearChildByDept()
