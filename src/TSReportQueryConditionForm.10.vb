@@ -604,12 +604,15 @@ Partial Public Class TSReportQueryConditionForm
     End Sub
 
     Private Sub txtJStockQty_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtJStockQty.Leave
-        ' A valid nonzero entry such as 5 gives " and JStockQty < 5". A valid 0 leaves the slot
-        ' and condition as they were. Invalid text clears both.
+        ' A valid nonzero entry such as 5 gives " and JStockQty < 5". A valid 0 clears the slot
+        ' and condition. Invalid text clears both.
         If oTextLimit.PAskForDecimal(txtJStockQty, 1) Then
             If CDec(txtJStockQty.Text) <> 0 Then
                 iJID(JFieldCode.cOnHandQuantity) = JFieldCode.cOnHandQuantity
                 sSelectCondition(JFieldCode.cOnHandQuantity) = " and JStockQty < " & CDec(txtJStockQty.Text)
+            Else
+                iJID(JFieldCode.cOnHandQuantity) = 0
+                sSelectCondition(JFieldCode.cOnHandQuantity) = ""
             End If
         Else
             iJID(JFieldCode.cOnHandQuantity) = 0
