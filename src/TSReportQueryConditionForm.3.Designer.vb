@@ -917,7 +917,7 @@ Partial Class TSReportQueryConditionForm
         Me.txtJMonth1.Font = New System.Drawing.Font("宋体", 9.0!)
         Me.txtJMonth1.ImeMode = System.Windows.Forms.ImeMode.Close
         Me.txtJMonth1.Location = New System.Drawing.Point(135, 0)
-        Me.txtJMonth1.MaxLength = 12
+        Me.txtJMonth1.MaxLength = 2
         Me.txtJMonth1.Name = "txtJMonth1"
         Me.txtJMonth1.Size = New System.Drawing.Size(25, 21)
         Me.txtJMonth1.TabIndex = 3
@@ -1573,6 +1573,7 @@ Partial Class TSReportQueryConditionForm
         '
         Me.pnlJCompetitionNumber.Controls.Add(Me.txtJCompetitionNumber)
         Me.pnlJCompetitionNumber.Controls.Add(Me.lblJCompetitionNumber)
+        Me.pnlJCompetitionNumber.Controls.Add(Me.Label3)
         Me.pnlJCompetitionNumber.Location = New System.Drawing.Point(5, 412)
         Me.pnlJCompetitionNumber.Name = "pnlJCompetitionNumber"
         Me.pnlJCompetitionNumber.Size = New System.Drawing.Size(180, 28)
