@@ -138,8 +138,10 @@ Partial Public Class TSReportQueryConditionForm
                 Case 61206
                     sSelectCondition(0) = Me.PGetDateCondition() & "  and JBillType in (1201,1199,1402,1209) "
                 Case 61506, 61516
+                    Dim sCon25 As String = ""
                     If iJID(25) <> 0 And iReportJID = 61516 Then
                         sSelectCondition(0) = sSelectCondition(25)
+                        sCon25 = sSelectCondition(25)
                         iJID(25) = 0
                     End If
                     Dim sDeptCon As String = ""
@@ -150,9 +152,9 @@ Partial Public Class TSReportQueryConditionForm
                         Select Case cmbSettState.SelectedIndex
                             Case 0
                             Case 1
-                                sSelectCondition(0) = " and ((JID in(select JID from VPSClrBalance where JClrbalance<>0 and JBillType in(1199,1201,1207,1402,1209) and  (JUseID >= 0 or JUseID%10=-5) " & sDeptCon & " ) and JUseID=0) or (JUseID  in (select JID from VPSClrBalance where JClrbalance<>0 and JBillType in(1199,1201,1207,1402,1209) and  (JUseID >= 0 or JUseID%10=-5) " & sDeptCon & " ) and JUseID <> 0))"
+                                sSelectCondition(0) = sCon25 & " and ((JID in(select JID from VPSClrBalance where JClrbalance<>0 and JBillType in(1199,1201,1207,1402,1209) and  (JUseID >= 0 or JUseID%10=-5) " & sDeptCon & " ) and JUseID=0) or (JUseID  in (select JID from VPSClrBalance where JClrbalance<>0 and JBillType in(1199,1201,1207,1402,1209) and  (JUseID >= 0 or JUseID%10=-5) " & sDeptCon & " ) and JUseID <> 0))"
                             Case 2
-                                sSelectCondition(0) = " and(( JID in(select JID from VPSClrBalance where JClrbalance=0 and JBillType in(1199,1201,1207,1402,1209) and  (JUseID >= 0 or JUseID%10=-5) " & sDeptCon & " ) and JUseID=0 ) or (JUseID  in (select JID from VPSClrBalance where JClrbalance=0 and JBillType in(1199,1201,1207,1402,1209) and  (JUseID >= 0 or JUseID%10=-5) " & sDeptCon & " ) and JUseID <> 0))"
+                                sSelectCondition(0) = sCon25 & " and(( JID in(select JID from VPSClrBalance where JClrbalance=0 and JBillType in(1199,1201,1207,1402,1209) and  (JUseID >= 0 or JUseID%10=-5) " & sDeptCon & " ) and JUseID=0 ) or (JUseID  in (select JID from VPSClrBalance where JClrbalance=0 and JBillType in(1199,1201,1207,1402,1209) and  (JUseID >= 0 or JUseID%10=-5) " & sDeptCon & " ) and JUseID <> 0))"
                             Case Else
                         End Select
                     Else
@@ -200,7 +202,7 @@ Partial Public Class TSReportQueryConditionForm
                     End If
                     iJID(0) = CInt(Trim(Me.txtJYear1.Text)) * 100 + CInt(Trim(Me.txtJMonth1.Text))
                 Case 80010
-                    sSelectCondition(0) = " where JLoginTime > = '" & Format(Me.dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and JLogoutTime < = '" & Format(Me.dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "'"
+                    sSelectCondition(0) = " where JLoginTime > = '" & Format(Me.dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and JLogoutTime < '" & Format(Me.dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "'"
                     If iJID(JFieldCode.cJDeptID) <> 0 Then sSelectCondition(0) &= sSelectCondition(JFieldCode.cJDeptID)
                     If iJID(JFieldCode.cJInputrID) <> 0 Then sSelectCondition(0) &= sSelectCondition(JFieldCode.cJInputrID)
                 Case 61703, 61701
@@ -212,6 +214,7 @@ Partial Public Class TSReportQueryConditionForm
                             For Each drow As DataRow In dsPosGroup.Tables(0).Rows
                                 strChildDeptID = strChildDeptID & "," & drow("JDeptID")
                             Next
+                            If strChildDeptID = "" Then strChildDeptID = ",NULL"
                             strChildDeptID = strChildDeptID.Substring(1)
                             sSelectCondition(1) = " and JDeptID in (" & strChildDeptID & ")"
                             iJID(1) = 1
@@ -226,6 +229,7 @@ Partial Public Class TSReportQueryConditionForm
                             For Each drow As DataRow In dsPosGroup.Tables(0).Rows
                                 strChildDeptID = strChildDeptID & "," & drow("JDeptID")
                             Next
+                            If strChildDeptID = "" Then strChildDeptID = ",NULL"
                             strChildDeptID = strChildDeptID.Substring(1)
                             sSelectCondition(1) = " and JDeptID in (" & strChildDeptID & ")"
                             iJID(1) = 1
@@ -361,8 +365,8 @@ Partial Public Class TSReportQueryConditionForm
                     sSelectCondition(0) = Me.PGetDateCondition()
                     sOpenSelectCondition = Me.PGetDateCondition()
                 Case 61980
-                    sSelectCondition(0) = " where (JBillDate between '" & Format(Me.dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and '" & Format(Me.dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "')"
-                    sOpenSelectCondition = " where JBillDate between '" & Format(Me.dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and '" & Format(Me.dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "')"
+                    sSelectCondition(0) = " where (JBillDate > = '" & Format(Me.dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and JBillDate < '" & Format(Me.dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "')"
+                    sOpenSelectCondition = " where (JBillDate > = '" & Format(Me.dtpJBillDate1.Value.Date, "yyyy-MM-dd") & "' and JBillDate < '" & Format(Me.dtpJBillDate2.Value.Date.AddDays(1), "yyyy-MM-dd") & "')"
                 Case 61982
                     If cmbMemberStatus.SelectedItem <> "" And cmbMemberStatus.SelectedItem <> "全部" Then
                         iJID(72) = 1
@@ -650,8 +654,8 @@ Partial Public Class TSReportQueryConditionForm
             End If
             Select Case iReportJID
                 Case 61902, 61903
-                    Dim dPriceExtent1 As Decimal = CDec(Trim(txtPriceExtent1.Text))
-                    Dim dPriceExtent2 As Decimal = CDec(Trim(txtPriceExtent2.Text))
+                    Dim dPriceExtent1 As Decimal = If(Trim(txtPriceExtent1.Text) = "", 0D, CDec(Trim(txtPriceExtent1.Text)))
+                    Dim dPriceExtent2 As Decimal = If(Trim(txtPriceExtent2.Text) = "", 0D, CDec(Trim(txtPriceExtent2.Text)))
                     If dPriceExtent1 > 0 Or dPriceExtent2 > 0 Then
                         iJID(34) = 34
                         sSelectCondition(34) = " and JPointSalePrice between " & dPriceExtent1.ToString(System.Globalization.CultureInfo.InvariantCulture) & " and " & dPriceExtent2.ToString(System.Globalization.CultureInfo.InvariantCulture)
