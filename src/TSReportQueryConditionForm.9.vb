@@ -58,7 +58,6 @@ Partial Public Class TSReportQueryConditionForm
                 pnlJFixAssetID.TabIndex = 4
                 pnlJUseDept.TabIndex = 5
                 pnlJDepreciationMethod.TabIndex = 6
-                pnlJUseDept.TabIndex = 7
                 pnlJUseStateID.TabIndex = 8
                 txtJYear1.Text = iCurrentYear.ToString()
                 txtJYear2.Text = iCurrentYear.ToString()
@@ -591,13 +590,13 @@ Partial Public Class TSReportQueryConditionForm
                 PSingleDisplay(rdbJSeasonID, True)
 
             Case 61315, 62301   '退货联系单
+                lblJSupClientID.Text = "供 应 商："
                 If iReportJID = 61315 Then
                     PSingleDisplay(pnlDeptScope, True)
                     PSingleDisplay(pnlClientScope, True)
                     PSingleDisplay(pnlJSupClientClassID, True)
                     lblJSupClientID.Text = "客    户："
                 End If
-                lblJSupClientID.Text = "供 应 商："
                 PSingleDisplay(pnlJBillDate1, True)
                 PSingleDisplay(pnlJBillDate2, True)
                 PSingleDisplay(pnlJDeptID, True)
