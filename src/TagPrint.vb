@@ -425,7 +425,7 @@ Partial Public Class TagPrint
         '1为打印或预览 2为设计
         If txtLoadPath.Text <> "" Then
             Try
-                ' An empty path does nothing; a missing file only shows message 60667.
+                ' An empty path does nothing; a missing file shows message 60667.
                 sReportFilePath = txtLoadPath.Text
 
                 If Not File.Exists(sReportFilePath) Then
@@ -491,6 +491,11 @@ Partial Public Class TagPrint
                     oFrxReport.Design(False)
                 End If
 
+            Catch exc As Exception
+                ' Any error in loading, binding, previewing or designing is shown in full in a
+                ' message box.
+                MsgBox(exc.ToString)
+            Finally
                 '当设置了数据，还原单据拆分的数组
                 If Not objTmpDS Is Nothing AndAlso objTmpDS.Tables.Count > 0 Then
                     ' btnPrint expanded the selection into one row per label. The copy taken
@@ -502,13 +507,10 @@ Partial Public Class TagPrint
                     If oSelectedDS.Tables(0).Columns.Contains("JPrintQty") Then
                         flgGoods2.Cols("JPrintQty").Move(12)
                     End If
-                    PSetFlgColName(listDataset, flgGoods2)
+                    PSetFlgColName(oSelectedDS, flgGoods2)
+                    objTmpDS = Nothing
 
                 End If
-            Catch exc As Exception
-                ' Any error in loading, binding, previewing or designing is shown in full in a
-                ' message box.
-                MsgBox(exc.ToString)
             End Try
         End If
     End Sub
@@ -571,7 +573,7 @@ Partial Public Class TagPrint
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         '单据拆行
-        If iFunctionID=0 Then
+        If iFunctionID=0 AndAlso txtLoadPath.Text <> "" Then
             ' Each row with a print quantity becomes that many identical rows: "3" gives 3 rows,
             ' "-2" gives 2, and "0" gives none. Rows with an empty or null quantity are left out,
             ' and a non-numeric quantity makes CInt throw. objTmpDS keeps the unexpanded rows for
@@ -586,7 +588,7 @@ Partial Public Class TagPrint
                         orowNew = oSelectedDS.Tables(0).NewRow
                         orowNew.ItemArray = orow.ItemArray
                         ' The printed row uses the goods code when it has no barcode.
-                        If orowNew("JBarCode") = "" Then
+                        If orowNew.IsNull("JBarCode") OrElse orowNew("JBarCode") = "" Then
                             orowNew("JBarCode") = orowNew("JGoodsCode")
                         End If
                         oSelectedDS.Tables(0).Rows.Add(orowNew)
@@ -666,23 +668,26 @@ Partial Public Class TagPrint
                     fnTmp = Application.StartupPath & "\" & sFileNames(iIndex)
 
                     oFileStream = New System.IO.FileStream(fnTmp, IO.FileMode.Create)
-                    txtWriter = New System.IO.BinaryWriter(oFileStream)
-                    txtWriter.Write(bTmp)
+                    Try
+                        txtWriter = New System.IO.BinaryWriter(oFileStream)
+                        txtWriter.Write(bTmp)
 
-                    txtWriter.Close()
-                    oFileStream.Close()
+                        txtWriter.Close()
+                    Finally
+                        oFileStream.Close()
+                    End Try
                     If sFileNames(iIndex) = "FastReport3.dll" Then
                         ' FastReport3.dll is registered silently with regsvr32 once it is written.
                         System.Diagnostics.Process.Start("regsvr32.exe", " /s """ & fnTmp & """")
                     End If
                 End If
             Next
-            ' Shown even when some files were skipped. Any exception stops the loop without a
-            ' message.
+            ' Shown even when some files were skipped. Any exception stops the loop and is shown
+            ' in a message box.
             objMsg.PMsgIDFromXml(60670)
 
         Catch exc As Exception
-
+            MsgBox(exc.ToString)
         End Try
     End Sub
 
@@ -763,8 +768,8 @@ Partial Public Class TagPrint
             If SystemPara.iVerID = ED_Ver.Ver_Garment AndAlso listDataset.Tables(0).Rows.Count > 0 Then
                 ' Builds "0,<jid>,<jid>..." over the same view and condition, e.g. "0,12,15". The
                 ' leading 0 keeps the list non-empty without a leading comma. @jid is
-                ' varchar(8000), so a longer list is cut off at 8000 characters.
-                Dim oTmp As DataSet = objClientData.PRunSelectCmd(" declare @jid varchar(8000) set @jid='0' " _
+                ' varchar(max), so a long list is kept whole.
+                Dim oTmp As DataSet = objClientData.PRunSelectCmd(" declare @jid varchar(max) set @jid='0' " _
                                                                   & "select @jid=@jid + ','+ convert(varchar(5000),jid) from " & String.Format(sVTableName, cmbPriceType.SelectedValue) _
                                                                   & " " & sVSelectCondition _
                     & " select @jid ", True)
@@ -1023,6 +1028,7 @@ Partial Public Class TagPrint
             ' Garment codes are looked up as aux codes. The goods is expanded to its colour/size
             ' rows, and only rows whose JAuxCode equals the scanned code are kept.
             If SystemPara.iVerID = ED_Ver.Ver_Garment Then
+                oTmpDS = Nothing
                 Dim oGoodsAttDS As DataSet = objClientData.PSelectGoodsByAttCode(sSeekBarCode1)
                 If Not oGoodsAttDS Is Nothing AndAlso oGoodsAttDS.Tables(0).Rows.Count > 0 Then
                     Dim oDRTmp As DataRow = oGoodsAttDS.Tables(0).Rows(0)
@@ -1071,7 +1077,9 @@ Partial Public Class TagPrint
         If Not oSelectedDS Is Nothing AndAlso oSelectedDS.Tables(0).Rows.Count > 0 Then
             For Each oRow As DataRow In oSelectedDS.Tables(0).Rows
                 ' Overwrites every selected row's quantity, including values typed into the grid.
-                oRow("JPrintQty") = nudGoodsCount.Value
+                If oRow.RowState <> DataRowState.Deleted Then
+                    oRow("JPrintQty") = nudGoodsCount.Value
+                End If
             Next
         End If
     End Sub
