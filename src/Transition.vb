@@ -182,7 +182,9 @@ Public Class Transition
         End If
         ' These replacements depend on their order. 100000 becomes 壹拾万零元零角零分, then 壹拾万元零零角零分, then
         ' 壹拾万元零整, and finally 壹拾万元整.
-        temp = temp.Replace("零元", "元零")
+        If Not (temp.StartsWith("零元") OrElse temp.StartsWith("负零元")) Then
+            temp = temp.Replace("零元", "元零")
+        End If
         temp = temp.Replace("零角零分", "整")
         temp = temp.Replace("零整", "整")
         temp = temp.Replace("零分", "整")
