@@ -106,8 +106,8 @@ Public Class TreeRelation
             If (IsDBNull(drs(0).Item("JParentID")) = True) OrElse (drs(0).Item("JParentID") = 0) Then
                 sAccID = PGetChildIDbyLevel(oDataTable, 0, iLevel1, iLevel2, 1, iAccID)
             Else
-                iLevel = iLevel1
-                ' The result is iLevel1 plus the number of the account's ancestors.
+                iLevel = 1
+                ' The result is 1 plus the number of nodes from the account up to the top.
                 PGetAccLevel(oDataTable, iAccID, iLevel)
                 iLevel = iLevel - 1 '选中科目的级数
                 If iLevel1 <= iLevel AndAlso iLevel2 >= iLevel Then '该科目的级数在查询范围内，显示该科目指定级数内科目
