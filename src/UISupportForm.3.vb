@@ -47,9 +47,9 @@ Partial Public Class UISupportForm
                 Case "idx"
                     sColName = Mid(sControlName, 4)
                     ' A nonzero ID is turned into a display name. CIdxList.XML maps each idx
-                    ' control name to the table and field holding that name. A zero ID clears the
-                    ' text.
-                    If Not MyDataset.Tables(0).Rows(0)(sColName) = 0 Then
+                    ' control name to the table and field holding that name. A missing column, a
+                    ' null ID or a zero ID clears the text.
+                    If MyDataset.Tables(0).Columns.Contains(sColName) AndAlso (Not IsDBNull(MyDataset.Tables(0).Rows(0)(sColName))) AndAlso Not MyDataset.Tables(0).Rows(0)(sColName) = 0 Then
                         Dim drSelect As DataRow()
                         Dim sTempTab, sTFieldName As String
                         Dim sDs As DataSet
@@ -88,9 +88,9 @@ Partial Public Class UISupportForm
                 Case "idp"
                     sColName = Mid(sControlName, 4)
                     If MyDataset.Tables(0).Columns.Contains(sColName) Then
-                        ' A zero parent ID shows blank. Otherwise the name comes from listDataset,
-                        ' which must already be loaded.
-                        If MyDataset.Tables(0).Rows(0)(sColName) = 0 Then
+                        ' A zero or null parent ID shows blank. Otherwise the name comes from
+                        ' listDataset, which must already be loaded.
+                        If IsDBNull(MyDataset.Tables(0).Rows(0)(sColName)) OrElse MyDataset.Tables(0).Rows(0)(sColName) = 0 Then
                             objComtrol.Text = ""
                         Else
                             objComtrol.Text = PGetParentName(listDataset, MyDataset.Tables(0).Rows(0)(sColName))
@@ -178,10 +178,12 @@ Partial Public Class UISupportForm
                 Case "chk"
                     sColName = Mid(sControlName, 4)
                     objComtrol.DataBindings.Clear()
+                    If MyDataset.Tables(0).Columns.Contains(sColName) = False Then Continue For
                     objComtrol.DataBindings.Add(New Binding("Checked", MyDataset.Tables(0), sColName))
                 Case "rdb"
                     sColName = Mid(sControlName, 4)
                     objComtrol.DataBindings.Clear()
+                    If MyDataset.Tables(0).Columns.Contains(sColName) = False Then Continue For
                     objComtrol.DataBindings.Add(New Binding("Checked", MyDataset.Tables(0), sColName))
                 Case "idx"
                     sColName = Mid(sControlName, 4)
@@ -221,7 +223,7 @@ Partial Public Class UISupportForm
                 Case "idp"
                     sColName = Mid(sControlName, 4)
                     If MyDataset.Tables(0).Columns.Contains(sColName) Then
-                        If MyDataset.Tables(0).Rows(0)(sColName) = 0 Then
+                        If IsDBNull(MyDataset.Tables(0).Rows(0)(sColName)) OrElse MyDataset.Tables(0).Rows(0)(sColName) = 0 Then
                             objComtrol.Text = ""
                         Else
                             objComtrol.Text = PGetParentName(listDataset, MyDataset.Tables(0).Rows(0)(sColName))
@@ -231,10 +233,12 @@ Partial Public Class UISupportForm
                 Case "lst"
                     sColName = Mid(sControlName, 4)
                     objComtrol.DataBindings.Clear()
+                    If MyDataset.Tables(0).Columns.Contains(sColName) = False Then Continue For
                     objComtrol.DataBindings.Add(New Binding("ValueMember", MyDataset.Tables(0), sColName))
                 Case "dtp"
                     sColName = Mid(sControlName, 4)
                     objComtrol.DataBindings.Clear()
+                    If MyDataset.Tables(0).Columns.Contains(sColName) = False Then Continue For
                     ' Formatting is enabled so a null date can pass through the binding's
                     ' formatting step.
                     objComtrol.DataBindings.Add(New Binding("Value", MyDataset.Tables(0), sColName, True))
@@ -366,7 +370,7 @@ Partial Public Class UISupportForm
         iCount = myDataView.Count
         If iCount > 0 Then
             iRowID = myDataGrid.CurrentRowIndex
-            If iRowID >= 0 Then
+            If iRowID >= 0 AndAlso iRowID < iCount Then
                 If iRowID < iCount Then
                     ' Reads the grid cell under the column style named sColID, then finds the
                     ' table row holding that value. A duplicate value yields the first such row,
@@ -399,7 +403,7 @@ Partial Public Class UISupportForm
     Protected Function PGetIdpControlName(ByRef sControlText As String, ByVal myDataset As DataSet) As IDName
         Dim matchbool As Boolean = False
         Dim tmpObj As IDName
-        Dim dr As DataRow() = myDataset.Tables(0).Select("JClassCode = '" & Trim(sControlText) & "'")
+        Dim dr As DataRow() = myDataset.Tables(0).Select("JClassCode = '" & Trim(sControlText).Replace("'", "''") & "'")
 
         If dr.Length > 0 Then matchbool = True
         If matchbool = True Then
@@ -421,7 +425,7 @@ Partial Public Class UISupportForm
         Dim tmpObj As IDName
         ' sTempCondition is appended right after the code clause, so it must begin with its own
         ' connector such as "and".
-        Dim dr As DataRow() = myDataset.Tables(0).Select("JClassCode = '" & Trim(sControlText) & "' " & _
+        Dim dr As DataRow() = myDataset.Tables(0).Select("JClassCode = '" & Trim(sControlText).Replace("'", "''") & "' " & _
                                                     sTempCondition)
         If dr.Length > 0 Then matchbool = True
         If matchbool = True Then
