@@ -323,8 +323,11 @@ Continue1:
                                         & " LEFT OUTER JOIN TUser tu on tu.jid=tsg.JUserID WHERE JBillType=" & objMDRow("JBillType") & " AND tsg.Jlevel=" & tLevel
                         Dim objDS As DataSet = objClientData.PRunSelectCmd(sSelect, True)
                         ' Picks the next-level user whose JID equals the value in the blocking
-                        ' column. It throws if no such user row exists.
-                        objMsg.PMsgString("本单据需要逐级反审核，需要以下操作员处理：" & objDS.Tables(0).Select("JID=" & objMDRow(tChkName))(0).Item("JUserName"))
+                        ' column, sign ignored. The name is left empty if no such user row exists.
+                        Dim oUserRows() As DataRow = objDS.Tables(0).Select("JID=" & Math.Abs(CInt(objMDRow(tChkName))))
+                        Dim sUserName As String = ""
+                        If oUserRows.Length > 0 Then sUserName = oUserRows(0).Item("JUserName").ToString()
+                        objMsg.PMsgString("本单据需要逐级反审核，需要以下操作员处理：" & sUserName)
                         GoTo ErrHandler
                     End If
                 End If
