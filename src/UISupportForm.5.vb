@@ -283,10 +283,22 @@ Partial Public Class UISupportForm
                                         If oGoodsStockRows.Length > 0 Then
                                             dMyStockQty = oGoodsStockRows(0)(sMyStockQty)
 
-                                            ' As above, the row's quantity is added back first,
-                                            ' so only a negative stored quantity makes the test
-                                            ' fail.
-                                            dMyStockQty = dMyGridQty + dMyStockQty
+                                            ' The bill's saved quantity for the goods, made
+                                            ' positive, is added back first, as in the branch
+                                            ' below.
+                                            Dim oSavedQtyDS As DataSet
+                                            Dim dMySavedQty As Decimal = 0
+                                            If sGridQtyCol = "JStrucQty" Then
+                                                sMyAuxGridQty = "select JID,JGoodsID,JGridQty=sum(JStrucQty) from " & sVTableName & " where JID =" & objRow("JID") & " and JGoodsID =" & oMyGridDV(iRow)("JGoodsID") & " group by JID,JGoodsID "
+                                            Else
+                                                sMyAuxGridQty = "select JBillID,JGoodsID,JGridQty=sum(JGridQty) from " & sVTableName2 & " where JBillID =" & objRow("JID") & " and JGoodsID =" & oMyGridDV(iRow)("JGoodsID") & " group by JBillID,JGoodsID"
+                                            End If
+                                            oSavedQtyDS = objClientData.PRunSelectCmd(sMyAuxGridQty, True)
+                                            If oSavedQtyDS IsNot Nothing AndAlso oSavedQtyDS.Tables(0).Rows.Count > 0 Then
+                                                dMySavedQty = oSavedQtyDS.Tables(0).Rows(0)("JGridQty")
+                                                If dMySavedQty < 0 Then dMySavedQty = -dMySavedQty
+                                            End If
+                                            dMyStockQty = dMySavedQty + dMyStockQty
 
                                             If dMyGridQty > dMyStockQty Then
                                                 If oMyGridDV.Table.Columns.Contains("JGoodsCode") Then
