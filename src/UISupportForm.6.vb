@@ -41,10 +41,10 @@ Partial Public Class UISupportForm
             If Not irow("JID") = -1 Then
 
                 If irow("JUseID") = -1 Or irow("JUseID") = -2 Then '不为0才为销售产生单据
-                    ' The bill type here is read from the first row of the table, not from the
-                    ' clicked row. Types 1301 to 1303 get message 60097 and all others get 60096;
+                    ' The bill type here is read from the clicked row.
+                    ' Types 1301 to 1303 get message 60097 and all others get 60096;
                     ' nothing is cancelled.
-                    Select Case Convert.ToInt32(irow.Table.Rows(0)("JBillType")) '信用卡充值  信用卡刷卡1312 20100513 取消预定补款取消订单
+                    Select Case Convert.ToInt32(irow("JBillType")) '信用卡充值  信用卡刷卡1312 20100513 取消预定补款取消订单
                         Case 1301, 1302, 1303
                             objMsg.PMsgIDFromXml(60097)
                         Case Else
@@ -183,7 +183,9 @@ Chk_End:
                             ' TPayCollectGrid.
                             irowSeleCount1 = objClientData.PSelect("TStockIOBill", " Where JRelationID =" & iBillID, True)
                             irowSeleCount2 = objClientData.PSelect("TPayCollectGrid", " Where JUseID =" & iBillID, True)
-                            If irowSeleCount.Tables(0).Rows.Count > 0 Or irowSeleCount1.Tables(0).Rows.Count > 0 Or irowSeleCount2.Tables(0).Rows.Count > 0 Then
+                            If irowSeleCount Is Nothing OrElse irowSeleCount1 Is Nothing OrElse irowSeleCount2 Is Nothing Then
+                                bRecCancel = False
+                            ElseIf irowSeleCount.Tables(0).Rows.Count > 0 Or irowSeleCount1.Tables(0).Rows.Count > 0 Or irowSeleCount2.Tables(0).Rows.Count > 0 Then
                                 objMsg.PMsgIDFromXml(60094)
                                 bRecCancel = False
                             Else
@@ -191,7 +193,9 @@ Chk_End:
                             End If
                         Case 1199, 1299   '预收预付取消标志
                             irowSeleCount2 = objClientData.PSelect("TPayCollectGrid", " Where JUseID =" & iBillID, True)
-                            If irowSeleCount.Tables(0).Rows.Count > 0 Or irowSeleCount2.Tables(0).Rows.Count > 0 Then
+                            If irowSeleCount Is Nothing OrElse irowSeleCount2 Is Nothing Then
+                                bRecCancel = False
+                            ElseIf irowSeleCount.Tables(0).Rows.Count > 0 Or irowSeleCount2.Tables(0).Rows.Count > 0 Then
                                 objMsg.PMsgIDFromXml(60094)
                                 bRecCancel = False
                             Else
@@ -320,6 +324,8 @@ Chk_End:
             End If
             myDataGrid.TableStyles(0).GridColumnStyles(i).HeaderText = sColumnCaption
         Next i
+        sf.Dispose()
+        myGraphics.Dispose()
     End Sub
 
     Protected Overridable Sub tlbUISupport_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbUISupport.ButtonClick
