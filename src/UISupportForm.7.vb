@@ -489,8 +489,11 @@ Partial Public Class UISupportForm
 
             oDS = objClientData.PSelectByFields("TGoods", " JPhoto ", sWhere, True)
             ' The form gets a copy, so later changes on either side do not affect the other.
-            oShowForm.objDs = oDS.Copy
+            If oDS IsNot Nothing Then
+                oShowForm.objDs = oDS.Copy
+            End If
             oShowForm.ShowDialog()
+            oShowForm.Dispose()
         End If
 
     End Sub
