@@ -264,6 +264,7 @@ Partial Public Class UISupportForm
         myGodexPrintSetting.iMyVerID = iMyVerID
 
         myGodexPrintSetting.ShowDialog()
+        myGodexPrintSetting.Dispose()
     End Sub
 
     ''' <summary>
@@ -296,7 +297,7 @@ Partial Public Class UISupportForm
     Public Function PImportGoodsByExcel(ByVal oBillRow As DataRow, ByRef myGridRow As DataRow, ByRef oGridDS As DataSet, ByRef oProdDS As DataSet, ByVal iFuncID As Integer, ByVal bNegative As Boolean, ByVal bImportProdCode As Boolean) As Boolean
         Dim bRetValue As Boolean
         Dim sRetValue As String = Nothing
-        Dim oExcel As ImportExcel
+        Dim oExcel As ImportExcel = Nothing
         Dim oExcelDS As DataSet = Nothing
         Dim sColumnsName() As String '2012-6-6 增加,导入时,根据导入时实际载入的栏位判断是否增加行,避免数值5判断不对
         Dim bQtyAdd As Boolean, bIsCover As Boolean, bDeftJunit As Boolean, bAutoGoods As Boolean
@@ -352,6 +353,9 @@ Partial Public Class UISupportForm
             If oStatusShow IsNot Nothing Then
                 oStatusShow.Close()
             End If
+            If oExcel IsNot Nothing Then
+                oExcel.Dispose()
+            End If
             Cursor.Current = Cursors.Default
         End Try
     End Function
@@ -365,14 +369,14 @@ Partial Public Class UISupportForm
         ' The double negative means this runs only when the sheet has a JProductCode column.
         If ClientDataManage.ClientPara.bStartProduct AndAlso Not (oExcelDT.Columns.Contains("JProductCode") = False) Then  '生产模式下
             For Each oPDR In oGridDT.Rows
-                oExcelDR_Set = oExcelDT.Select("JGoodsCode ='" & oPDR("JGoodsCode") & "'")
+                oExcelDR_Set = oExcelDT.Select("JGoodsCode ='" & (oPDR("JGoodsCode") & "").Replace("'", "''") & "'")
                 If oExcelDR_Set.Length > 0 Then
                     For iRow = 0 To oExcelDR_Set.Length - 1
                         If oExcelDR_Set(iRow)("JProductCode") Is DBNull.Value Then Continue For
                         If Len(oExcelDR_Set(iRow)("JProductCode")) = 0 Then Continue For
                         ' A code is added only if this goods ID does not already hold it, so codes
                         ' repeated in the sheet or already on the bill are not duplicated.
-                        oProdDR_Set = oProductCodeDT.Select("JGoodsID =" & oPDR("JGoodsID") & " and JProductCode ='" & oExcelDR_Set(iRow)("JProductCode") & "'") '查不到
+                        oProdDR_Set = oProductCodeDT.Select("JGoodsID =" & oPDR("JGoodsID") & " and JProductCode ='" & CStr(oExcelDR_Set(iRow)("JProductCode")).Replace("'", "''") & "'") '查不到
                         If oProdDR_Set.Length = 0 Then
                             oPCDr = oProductCodeDT.NewRow
                             objSystemLogic.PClearRows(oPCDr, 0)
@@ -447,6 +451,7 @@ Partial Public Class UISupportForm
             oRows = oAccountDataTable.Select("JParentID=" & iAccID.ToString)
             For Each oDR As DataRow In oRows
                 oDR("JAccName") = Space(iRetractionSpace) & oDR("JAccName")
+                oChildArry.Clear()
                 oChildArry.Add(oDR("JID"))
                 PAccountBalance(oAccountDataTable, oChildArry, sSumField, iRetractionSpace + 2, iLevelID + 1, iOperaID)
             Next
