@@ -334,7 +334,7 @@ Partial Public Class UISupportForm
                 If dsBalance.Tables(0).Rows.Count > 0 Then
                     If oBillRow("JBillType") = 1507 Or oBillRow("JBillType") = 1106 Then
                         '借借 如果底数是正数的话 那么客户的就是负数
-                        sDispTxt = -Format(dsBalance.Tables(0).Rows(0).Item("JEndAmt"), sAmtFormating)
+                        sDispTxt = Format(-CDec(dsBalance.Tables(0).Rows(0).Item("JEndAmt")), sAmtFormating)
                     Else
                         '借贷
                         sDispTxt = Format(dsBalance.Tables(0).Rows(0).Item("JEndAmt"), sAmtFormating)
@@ -357,6 +357,7 @@ Partial Public Class UISupportForm
                                 ' 500, stored 100, typed 150 gives 550.
                                 sDispTxt = sDispTxt - oBillRow.Item("JBillAmt") '先减本单 客户的底数
                                 sDispTxt = sDispTxt + decBillAmt    '再加上比较文本补偿金额 真实的客户底数 = 单据补偿金额 + 其他补偿金额
+                                sDispTxt = Format(CDec(sDispTxt), sAmtFormating)
                             End If
                         End If
 
@@ -368,7 +369,7 @@ Partial Public Class UISupportForm
                     sDispTxt = "0.00"
                 End If
                 '同时将此值放入JPreBalanceAmt字段中
-                If oBillRow("JBillType") = 1507 Or oBillRow("JBillType") = 1108 Or oBillRow("JBillType") = 1501 Or oBillRow("JBillType") = 1502 Then
+                If oBillRow("JBillType") = 1507 Or oBillRow("JBillType") = 1508 Or oBillRow("JBillType") = 1501 Or oBillRow("JBillType") = 1502 Then
                     ' The balance is written back only when the bill table has JPreBalanceAmt.
                     If oBillRow.Table.Columns.Contains("JPreBalanceAmt") Then
                         oBillRow("JPreBalanceAmt") = CDec(sDispTxt)
