@@ -56,7 +56,7 @@ Public Class frmGroupSend
             Dim sMycmd As String
 
             sMycmd = "select JID,JAccCode,JAccName,JDCID,JParentID from TAccount where  TAccount.JParentID>0" & _
-                " and (TAccount.JDeptID in (select JID from TUserDeptFunc where JUserID=1 ) or TAccount.JDeptID=0) "
+                " and (TAccount.JDeptID in (select JID from TUserDeptFunc where JUserID=" & iUserID & " ) or TAccount.JDeptID=0) "
 
             oBasicSortDS = objClientData.PRunSelectCmd(sMycmd, True)
         End If
