@@ -86,7 +86,9 @@ Public Class frmPrintSetup
             If IsNumeric(Trim(arrSplit(0))) = True And IsNumeric(Trim(arrSplit(1))) = True Then
                 decBeginNum = CDec(Trim(arrSplit(0)))
                 decEndNum = CDec(Trim(arrSplit(1)))
-                If Int(decBeginNum) = decBeginNum And Int(decEndNum) = decEndNum Then
+                If Int(decBeginNum) = decBeginNum And Int(decEndNum) = decEndNum _
+                    AndAlso decBeginNum >= Integer.MinValue AndAlso decBeginNum <= Integer.MaxValue _
+                    AndAlso decEndNum >= Integer.MinValue AndAlso decEndNum <= Integer.MaxValue Then
                     ' Reversed input is swapped, e.g. "6-3" gives pages 3 to 6.
                     If decBeginNum < decEndNum Then
                         iBeginPageNum = CInt(decBeginNum)
@@ -104,7 +106,8 @@ Public Class frmPrintSetup
         ElseIf arrSplit.Length = 1 Then '一端有数值
             If IsNumeric(Trim(arrSplit(0))) = True Then
                 decBeginNum = CDec(Trim(arrSplit(0)))
-                If Int(decBeginNum) = decBeginNum Then
+                If Int(decBeginNum) = decBeginNum _
+                    AndAlso decBeginNum >= Integer.MinValue AndAlso decBeginNum <= Integer.MaxValue Then
                     iBeginPageNum = CInt(decBeginNum)
                     iEndPageNum = CInt(decBeginNum)
                 Else
