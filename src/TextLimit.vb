@@ -50,7 +50,8 @@ Public Class TextLimit
                 Exit Sub
             Else
                 ' Text that is not a decimal makes Convert.ToDecimal throw and lands in the Catch.
-                ' Values at or below zero are rejected below.
+                ' Negative values are rejected below; a zero such as the "0.0" written back on
+                ' failure passes.
                 If Convert.ToDecimal(txtControl.Text) Then
                     If CDec(Trim(txtControl.Text)) <= 0 Then
                         objmsg.PMsgIDFromXml(60126)
