@@ -89,6 +89,14 @@ Public Class BatchTests
         Assert.AreEqual("50.0000 80.0000,30.0000 40.0000", V("select concat(JEndQty,' ',JYearQty) from TMemberCard where JEmpCode like 'BC%' order by JEmpCode"))
         StringAssert.Contains("清零成功", Answered(Sub() PickerTests.Click(f, "btnSure"), DialogResult.Yes))
         Assert.AreEqual("0.0000 80.0000,30.0000 40.0000", V("select concat(JEndQty,' ',JYearQty) from TMemberCard where JEmpCode like 'BC%' order by JEmpCode"))
+        ' only the ticked kind of points is cleared
+        f = New ClearCardIntegral
+        f.Show()
+        Fill(f, "txtJCardCode", "BC2")
+        CType(PickerTests.C(f, "chkJEndQty"), CheckBox).Checked = False
+        CType(PickerTests.C(f, "chkJYearQty"), CheckBox).Checked = True
+        StringAssert.Contains("清零成功", Answered(Sub() PickerTests.Click(f, "btnSure"), DialogResult.Yes))
+        Assert.AreEqual("0.0000 80.0000,30.0000 0.0000", V("select concat(JEndQty,' ',JYearQty) from TMemberCard where JEmpCode like 'BC%' order by JEmpCode"))
     End Sub
 
     <Test>

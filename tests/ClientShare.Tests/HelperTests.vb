@@ -24,6 +24,7 @@ Public Class HelperTests
         Dim b = cd.PRunSelectCmd("select max(JID) from TBank", True).Tables(0).Rows(0)(0)
         X("insert into TBankAcc (JBankID,JYear,JMonth,JOpenAmt) values (" & b & ",2031,1,1000)",
           "insert into TBankIOBill (JBillDate,JDeptID,JBankID,JOperationType,JBillAmt) values ('2031-01-05'," & iDept & "," & b & ",1,100)",
+          "insert into TBankTransBill (JBillDate,JDeptID,JBillType,JCollectBankID,JBillAmt) values ('2031-01-09',1,1506," & b & ",40)",
           "insert into TIncomeExpensesBill (JBillDate,JDeptID,JBillType,JBankID,JBillAmt) values ('2031-01-05'," & iDept & ",1503," & b & ",30)",
           "insert into TStockAccHist (JYear,JMonth,JDeptID,JOpenAmt,JCurrentInAmt,JCurrentOutAmt,JStockAmt) values (2031,1," & iDept & ",50,500,300,250)")
     End Sub
@@ -67,6 +68,12 @@ Public Class HelperTests
         ds = New DataSet : ds.Tables.Add(dtEmpty)
         rc.PColumnSum(ds, "JName", "0.00", "0.00")
         Assert.AreEqual({"合计", 0D}, dtEmpty.Rows(0).ItemArray)
+        ' Empty group keys make groups of their own; only PSubSumByColumn2 closes the last group.
+        For Each bSecond In {False, True}
+            Dim dtNull = T("JName:s,JQty", {DBNull.Value, 1D}, {"A", 2D}, {DBNull.Value, 3D}, {DBNull.Value, 4D})
+            If bSecond Then rc.PSubSumByColumn2(dtNull, "JName") Else rc.PSubSumByColumn(dtNull, "JName")
+            Assert.AreEqual(If(bSecond, {1D, 2D, 7D}, {1D, 2D}), dtNull.Select("JName = '小计'").Select(Function(r) r("JQty")).ToArray())
+        Next
     End Sub
 
     <Test>
@@ -96,6 +103,8 @@ Public Class HelperTests
         s = New ClientShare.CreateSqlCommand().PGetGroupByTableByDateSqlText("VSaleAnalyse", "JGoodsID,JGoodsCode", "JGoodsID,JSaleQty", " and JDeptID=" & iDept, 20310105, 20310106)
         dt = cd.PRunSelectCmd(s, True).Tables(0)
         Assert.AreEqual({3D, 0D, 0D, 1D}, {dt.Rows(0)("JQty20310105"), dt.Rows(0)("JQty20310106"), dt.Rows(1)("JQty20310105"), dt.Rows(1)("JQty20310106")})
+        s = New ClientShare.CreateSqlCommand().PGetGroupByTableByDateSqlText("VSaleAnalyse", "JGoodsID,JGoodsCode", "JGoodsID,JSaleQty", " and JDeptID=" & iDept, 20301231, 20310101)
+        Assert.AreEqual({"JGoodsID", "JGoodsCode", "JQty20301231", "JQty20310101"}, cd.PRunSelectCmd(s, True).Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
     End Sub
 
     <Test>
@@ -104,7 +113,7 @@ Public Class HelperTests
         Dim dt = cd.PRunSelectCmd(o.PGetFundDailyReport_Current("TmpHelperFund", " where JBillDate between '2031-01-01' and '2031-01-31'", " where JID=" & iDept), True).Tables(0)
         Assert.AreEqual({"2031-01-05", 100D, 30D}, {dt.Rows(0)("JBillDate"), dt.Rows(0)("JCurrentInAmt"), dt.Rows(0)("JCurrentOutAmt")})
         dt = cd.PRunSelectCmd(o.PGetFundDailyReport_Open("TmpHelperFund", "2031-01-10", "2031-01-31", " where JID=" & iDept), True).Tables(0)
-        Assert.AreEqual(1070D, dt.Rows(0)("JOpenAmt"))
+        Assert.AreEqual(1110D, dt.Rows(0)("JOpenAmt"))
         dt = cd.PRunSelectCmd(o.PGetDeptManageAnalyseSqlText("TmpHelperStock", " where JYear*100+JMonth between 203101 and 203101", " where TDepartment.JID=" & iDept, 203101), True).Tables(0)
         Assert.AreEqual({37D, 13D, 50D, 250D, 500D}, {dt.Rows(0)("JSaleAmt"), dt.Rows(0)("JGPAmt"), dt.Rows(0)("JOpenAmt"), dt.Rows(0)("JStockAmt"), dt.Rows(0)("JStockInAmt")})
         Assert.AreEqual(0, cd.PRunSelectCmd("select count(*) from information_schema.TABLES where TABLE_SCHEMA=database() and TABLE_NAME like 'tmphelper%'", True).Tables(0).Rows(0)(0))
@@ -184,6 +193,8 @@ Public Class HelperTests
         Assert.AreEqual("壹拾万元整", o.PTransDecimalToChn(100000D))
         Assert.AreEqual("壹拾贰元零伍分", o.PTransDecimalToChn(12.05D))
         Assert.AreEqual("负壹仟零叁元叁角整", o.PTransDecimalToChn(-1003.3D))
+        Assert.AreEqual("零元整", o.PTransDecimalToChn(0D))
+        Assert.AreEqual("零元伍角整", o.PTransDecimalToChn(0.5D))
     End Sub
 
     <Test>
@@ -208,6 +219,7 @@ Public Class HelperTests
         Assert.AreEqual("1,2,4", o.PTreeID(dt, 1, 1))
         Assert.AreEqual("1,2,3,4", o.PTreeID(dt, 1, 2))
         Assert.AreEqual("3,4", o.PTreeID(dt, 1, 3))
+        Assert.AreEqual("2,3", o.PGetAccIDbyLevel(dt, 2, 2, 3))
     End Sub
 
     <Test>

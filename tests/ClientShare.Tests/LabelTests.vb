@@ -52,6 +52,11 @@ Public Class LabelTests
             Run(f, "btnPrint_Click")
             Assert.AreEqual("GL02=3 GL01=4.5 GL01=4.5 GL01=50 GL01=50 GL02=3 GL01=4.5 GL01=4.5 GL01=50 GL01=50 ", sLabels)
             Assert.AreEqual(3, g2.Rows.Count - 1)
+            ' a missing template leaves the list as it was, one row a goods
+            o = New ModalAnswer
+            C(f, "txtLoadPath").Text = "/nonexistent/LabelStyle2.frx"
+            Run(f, "btnPrint_Click")
+            Assert.AreEqual(3, g2.Rows.Count - 1)
         End Using
     End Sub
 

@@ -92,6 +92,14 @@ Public Class PosTests
             Assert.AreEqual("流水号:1" & vbCrLf & "应收:17.40" & vbCrLf, o.PSetPrintTextByCustom(dtGrid, dtBill, dtCollect, "1", 20D, "", 2.6D))
             Assert.AreEqual("流水号:1" & vbCrLf & "应收:" & vbCrLf, o.PSetPrintTextByHeader(dtBill, "1", ""))
             Assert.IsNull(o.PSetPrintTextByFooter(dtGrid, dtBill, dtCollect, 20D))
+            '"]" before the first "[" is plain text
+            ClientPara.sCustomPrnTxt1 = "注]营业员:[营业员]"
+            Assert.AreEqual("注]营业员:Y01张三" & vbCrLf, o.PSetPrintTextByCustom(dtGrid, dtBill, dtCollect, "1", 20D, "", 2.6D))
+            'a bill without a memo
+            Dim dtNoMemo = dtBill.Copy
+            dtNoMemo.Columns("JMemo").AllowDBNull = True : dtNoMemo.Rows(0)("JMemo") = DBNull.Value
+            ClientPara.sCustomPrnTxt1 = "M[备注]"
+            Assert.AreEqual({"M" & vbCrLf, "M" & vbCrLf}, {o.PSetPrintTextByCustom(dtGrid, dtNoMemo, dtCollect, "1", 20D, "", 2.6D), o.PSetPrintTextByHeader(dtNoMemo, "1", "")})
         Finally
             ClientPara.sCustomPrnTxt1 = sOld : dtGrid.Rows(1)("JSaveCardID") = 0
         End Try

@@ -264,6 +264,16 @@ Public Class PrintTests
         For Each sText In {"记账凭证", "日期：2024-05-01", "凭证号：0012-1/1", "附件张数：2", "银行存款-工行(华东钢铁)", "收货款", "150.00", "合计(大写) 壹佰伍拾元整", "制单：张三"}
             StringAssert.Contains(sText, s(0))
         Next
+        ' a page range starts after the vouchers of the pages before it (two of five rows a page)
+        g.Rows.Clear()
+        For i = 1 To 15
+            g.Rows.Add(1, 9702, "行" & i.ToString("00"), "工行", "", i, 0D)
+        Next
+        p = New AccPreView With {.oPrintDS = ds, .iFunctionID = 1701, .iOperationID = 35010, .iPageBoundMethod = 1, .iBeginPageNum = 2, .iEndPageNum = 2}
+        s = Pdf(p.oPrintDocument)
+        Assert.AreEqual(1, s.Length)
+        StringAssert.Contains("行11", s(0))
+        StringAssert.DoesNotContain("行06", s(0))
     End Sub
 
     <Test>
@@ -286,6 +296,17 @@ Public Class PrintTests
         Dim s As String() = Pdf(p.oPrintDocument)
         Assert.AreEqual(1, s.Length)
         For Each sText In {"采购合同", "合同编号：", "华东钢铁", "第一条", "钢材", "水泥", "500.00", "伍佰元整", "第二条", "甲方盖章"}
+            StringAssert.Contains(sText, s(0))
+        Next
+        ' each row of a table under the articles prints its own values
+        Dim t As New DataTable
+        t.Columns.Add("JName")
+        For Each sName In {"R001", "R002", "R003"}
+            t.Rows.Add(sName)
+        Next
+        p.oPrintDTs(0) = New FlowPrintPreview.oPrintDT With {.oGrid = t, .ioGridType = 1, .sPrintColNames = {"JName"}, .iColWidth = New ArrayList From {100}}
+        s = Pdf(p.oPrintDocument)
+        For Each sText In {"R001", "R002", "R003"}
             StringAssert.Contains(sText, s(0))
         Next
     End Sub

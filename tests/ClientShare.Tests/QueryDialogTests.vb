@@ -64,6 +64,9 @@ Public Class QueryDialogTests
         Fill(f, "idxJDeptID", "01")
         Fill(f, "idxJSupClientID", "QS951")
         Fill(f, "idxJGoodsID2", "QG951")
+        ' a card code typed, then cleared, leaves no card condition
+        Fill(f, "txtJCardCode", "88")
+        Fill(f, "txtJCardCode", "")
         Ok(f)
         Assert.IsTrue(f.bIsCarryOut)
         Assert.AreEqual("P1", Bills("TStockIOBill", f), f.sSelectCondition(0))
