@@ -1,5 +1,5 @@
 /* Stands in for the Windows print spooler (winspool.drv) entry points that POSOperate declares
-   for RAW printing (POSOperate.7.vb; called in POSOperate.4.vb PDevicePrint): OpenPrinterW,
+   for RAW printing (POSOperate.SpoolerAndPortIO.vb; called in POSOperate.PrintDispatchAndDevices.vb PDevicePrint): OpenPrinterW,
    StartDocPrinterW, WritePrinter, EndDocPrinter, ClosePrinter. OpenPrinterW opens only a printer
    that CUPS knows, as the spooler opens only an installed one. Nothing reaches a printer: each
    call is recorded, with its arguments and the bytes written, as one line in the file named by
