@@ -1,4 +1,4 @@
--- The browse forms (issue 8, first part): partners, banks, accounting items, structures, promotions.
+-- The browse forms: partners, banks, accounting items, structures, promotions.
 
 -- partners: JFunctionID 30800 supplier, 30700 client (JPropertiesID 1 freight company), 30750 potential client;
 -- categories in TBasicSort (JFunctionID 30500 suppliers, 30400 clients, 30300 areas); TSupplyDept: the departments using one

@@ -1,4 +1,4 @@
--- Printing (issue 14): page setups, the accounts' auxiliary marks and the layouts the previews draw.
+-- Printing: page setups, the accounts' auxiliary marks and the layouts the previews draw.
 
 -- Page setup of a report (PageSetupForm), margins in tenths of a millimetre.
 CREATE TABLE IF NOT EXISTS TPageSetup (
