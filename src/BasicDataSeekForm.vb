@@ -63,7 +63,7 @@ Partial Public Class BasicDataSeekForm
     Private Function PClassListPick(ByVal idx As TextBox, ByVal iOld As Integer) As Integer
         oBasicDataListForm = New BasicDataListForm
         oBasicDataListForm.iAllowChinldClass = 1
-        oRecRow = PUseBrowseForm(oBasicDataListForm, 30600, 0)
+        oRecRow = PUseBrowseForm(oBasicDataListForm, FunctionConst.SortFnID, 0)
         If oRecRow IsNot Nothing AndAlso idx Is idxJClassCode Then sClassCode = oRecRow("JClassCode")
         Return PPicked(idx, iOld)
     End Function
@@ -84,7 +84,7 @@ Partial Public Class BasicDataSeekForm
         Dim sCode As String = Trim(idxJClassCode.Text)
         If bPressQuickKey Then Exit Sub
         If PChkIdxText(sCode) Then sClassCode = sCode
-        If PIdxLeave(idxJClassCode, 1, "TBasicSort", " and JFunctionID = 30600") = 0 Then sClassCode = ""
+        If PIdxLeave(idxJClassCode, 1, "TBasicSort", " and JFunctionID = " & FunctionConst.SortFnID) = 0 Then sClassCode = ""
     End Sub
     Private Sub idxJClassID_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles idxJClassID.Leave
         iSeekClassID = PIdxLeave(idxJClassID, iSeekClassID, "TBasicSort", " and JFunctionID = " & iOperationID)
@@ -100,7 +100,7 @@ Partial Public Class BasicDataSeekForm
         sDeptName = idxJDeptID.Text
     End Sub
     Private Sub idxJGoodsClassID_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles idxJGoodsClassID.Leave
-        iGoodsClassID = PIdxLeave(idxJGoodsClassID, iGoodsClassID, "TBasicSort", " and JFunctionID = 30600")
+        iGoodsClassID = PIdxLeave(idxJGoodsClassID, iGoodsClassID, "TBasicSort", " and JFunctionID = " & FunctionConst.SortFnID)
     End Sub
     Private Sub idxJSeasonID_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles idxJSeasonID.Leave
         iSeasonID = PIdxLeave(idxJSeasonID, iSeasonID, "TClothingSeason", "")

@@ -103,11 +103,11 @@ Public Class ChooseForm
                 sSql = "select JID,JEmpCode,JEmpName from TEmployee where JNoUse = 0 and JID in (select JEmployeeID from TEmployeeDept where JDeptID = " & iSeleDeptID & ")"
             Case 30635      '会员卡
                 sSql = "select JID,JEmpCode,JEmpName,JMobileNumber from TMemberCard where JNoUse = 0" & If(iSeleDeptID <> 0, " and JDeptID = " & iSeleDeptID, "")
-            Case 80104, 80103, 80100    '操作员：全部、开单人（身份6、7）、非7身份
-                sSql = "select JID,JUserCode,JUserName from TUser where JNoUse = 0" & If(iChooseID = 80103, " and JIdentityID in (6,7)", If(iChooseID = 80100, " and JIdentityID <> 7", ""))
-            Case 80101, 80102           '某类型（iTempID）部门或某部门（iTempID）的操作员
+            Case 80104, FunctionCode.UserInputer, FunctionCode.UserWithoutTySpStock    '操作员：全部、开单人（身份6、7）、非7身份
+                sSql = "select JID,JUserCode,JUserName from TUser where JNoUse = 0" & If(iChooseID = FunctionCode.UserInputer, " and JIdentityID in (6,7)", If(iChooseID = FunctionCode.UserWithoutTySpStock, " and JIdentityID <> 7", ""))
+            Case FunctionCode.UserWithoutDept, FunctionCode.UserWithDept           '某类型（iTempID）部门或某部门（iTempID）的操作员
                 sSql = "select distinct JUserID as JID,JUserCode,JUserName from VUserDeptFunc where JNoUse = 0" & _
-                    If(iChooseID = 80102, " and JDeptID = " & iTempID, If(iTempID >= 0, " and JDeptType = " & iTempID, ""))
+                    If(iChooseID = FunctionCode.UserWithDept, " and JDeptID = " & iTempID, If(iTempID >= 0, " and JDeptType = " & iTempID, ""))
             Case 30713, 30714           '银行账户
                 sSql = "select JID,JBankCode,JBankName from TBank where 1 = 1" & If(iChooseID = 30713 Or iTempID <> 0, " and JDeptID = " & iTempID, "") & sRecSeleCon
             Case 30721, 30731           '固定资产 / 待摊费用账户
@@ -126,7 +126,7 @@ Public Class ChooseForm
                 sSql = "select " & sDeptCls & " from TPurchSaleMethod where JInOutType = " & If(iChooseID < 5000, 1, 2)
             Case 30000      'iFuncID 的类别
                 sSql = "select JID,JClassCode,JClassName,JParentID from TBasicSort where JFunctionID = " & iFuncID
-            Case 30780      '收支项目：iTempID 0 支出、1 收入、-1 全部，只列末级
+            Case FunctionCode.tInOutlay      '收支项目：iTempID 0 支出、1 收入、-1 全部，只列末级
                 sSql = "select " & sDeptCls & " from TIncomeExpenses where JID not in (select JParentID from TIncomeExpenses)" & If(iTempID >= 0, " and JIsIncome = " & iTempID, "")
             Case 1101, 1301, 1501, 1507, 1201, 1302, 1502, 1508 '付款 / 收款可选的单据类型
                 Dim sBills As String

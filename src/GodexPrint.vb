@@ -27,7 +27,7 @@ Public Class GodexPrint
         sOut.AppendLine("^L")
         For i As Integer = 0 To oPrnParaRow("JLevelCount") - 1
             PLayout(i, x, yColor, yBarcode, yPrice, yName)
-            If iVerID = 60 Then
+            If iVerID = SystemShare.ED_Ver.Ver_Garment Then
                 sOut.AppendLine("AT," & x & "," & yColor & sFont & sColorText)
                 sOut.AppendLine("AT," & x + PHalfPitch() & "," & yColor & sFont & sSizeText)
             End If

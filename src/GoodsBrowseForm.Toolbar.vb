@@ -24,7 +24,7 @@ Partial Public Class GoodsBrowseForm
                 If objClientData.PChkPower(iFuncID, 35020) Then
                     If Not oGoodsEditForm Is Nothing AndAlso PGetFlgID("JID", Me.flgGoodsBrowse, iMOdifyID) = 1 Then
                         Dim sDeptID As String = ""
-                        If ClientPara.iDeptGoods = 1 AndAlso Not PGetEditDeptID(sDeptID) Then
+                        If ClientPara.iDeptGoods = UDeptGoods.客户新模式 AndAlso Not PGetEditDeptID(sDeptID) Then
                             objMsg.PMsgString("该货品只能由'" & sDeptID & "'编辑 ！")
                         Else
                             PUseModifyForm(Me.oGoodsEditForm, iFunctionID, iMOdifyID, 0)
@@ -85,7 +85,7 @@ Partial Public Class GoodsBrowseForm
                 Dim oChangeClassForm As New ChangeClassForm
                 oChangeClassForm.sAlterCondition = sAlterCondition
                 oChangeClassForm.sTableName = "TGoods"
-                oChangeClassForm.iFunctionID = 30600
+                oChangeClassForm.iFunctionID = FunctionConst.SortFnID
                 oChangeClassForm.ShowDialog()
                 If oChangeClassForm.bFormRet = True Then
                     ' 按同一组货品重新取列表，显示新的分类；仓库的库存列表仍只列该仓库。

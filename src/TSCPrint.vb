@@ -37,7 +37,7 @@ Public Class TSCPrint
                 Dim iRows As Integer = Math.Ceiling(iLabels / oPrnParaRow("JLevelCount"))
                 If iRows <= 0 Then Continue For
                 Dim sColorText As String = "", sSizeText As String = ""
-                If iVerID = 60 Then
+                If iVerID = SystemShare.ED_Ver.Ver_Garment Then
                     sColorText = "颜色:" & oGoods("JAuxAttName1").ToString
                     sSizeText = "尺码:" & oGoods("JAuxAttName2").ToString
                 End If
@@ -60,7 +60,7 @@ Public Class TSCPrint
         x = oPrnParaRow("JX") * 8 + i * Int(oPrnParaRow("JLabelWidth") * 8 / oPrnParaRow("JLevelCount"))
         yColor = iTop
         ' Edition 60 puts the colour and size line first, so the rest moves down one text step.
-        If iVerID = 60 Then iTop += iStep
+        If iVerID = SystemShare.ED_Ver.Ver_Garment Then iTop += iStep
         yBarcode = iTop
         yPrice = iTop + iHeight + iStep
         yName = iTop + iHeight + 2 * iStep + iStep \ 5
@@ -84,7 +84,7 @@ Public Class TSCPrint
         Dim sFont As String = ",""TSS24.BF2"",0," & iMul & "," & iMul & ","""
         For i As Integer = 0 To oPrnParaRow("JLevelCount") - 1
             PLayout(i, x, yColor, yBarcode, yPrice, yName)
-            If iVerID = 60 Then
+            If iVerID = SystemShare.ED_Ver.Ver_Garment Then
                 sOut.AppendLine("TEXT " & x & "," & yColor & sFont & sColorText.Replace("""", "'") & """")
                 sOut.AppendLine("TEXT " & x + PHalfPitch() & "," & yColor & sFont & sSizeText.Replace("""", "'") & """")
             End If

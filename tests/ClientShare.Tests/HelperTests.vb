@@ -271,7 +271,7 @@ Public Class HelperTests
             SystemShare.SystemPara.iVerID = 50
             ClientShare.ClientLogic.PCustomField(p, "花色", "规格")
             Assert.AreEqual("颜色：", l.Text)
-            SystemShare.SystemPara.iVerID = 60
+            SystemShare.SystemPara.iVerID = SystemShare.ED_Ver.Ver_Garment
             ClientShare.ClientLogic.PCustomField(p, "花色", "规格")
             Assert.AreEqual({"花色：", "花色 + 规格", "规格", "规格组"}, {l.Text, cb.Items(0), cb.Items(1), tv.Nodes(0).Nodes(0).Text})
             ClientPara.sColor = "花色"

@@ -65,7 +65,7 @@ Public Class PrintTests
         ' the trade version (6x) offers the bill's format, read from its layout; not for 15xx bills
         cd.PRunSelectCmdNoReturn("delete from TBodyLocation where JFunctionID=1101")
         cd.PRunSelectCmdNoReturn("insert into TBodyLocation (JFunctionID, JFormatID) values (1101, 2)")
-        SystemShare.SystemPara.iVerID = 60
+        SystemShare.SystemPara.iVerID = SystemShare.ED_Ver.Ver_Garment
         Try
             f = New frmPrintSetup With {.iFuncID = 1101}
             f.Show()

@@ -134,7 +134,7 @@ Public Class QueryDialogTests
         Fill(f, "idxJDeptID", "99")
         StringAssert.Contains("查询不到相关资料", m.sText)
         Assert.AreEqual("", C(f, "idxJDeptID").Text)
-        Assert.AreEqual(0, f.iJID(1))
+        Assert.AreEqual(0, f.iJID(JFieldCode.cJDeptID))
         m = New ModalAnswer
         Ok(f)
         StringAssert.Contains("开始日期必须小于或等于截止日期", m.sText)
