@@ -212,6 +212,19 @@ Partial Public Class UISupportForm
             End If
         Else
             If oMyGridDV.Count > 0 Then
+                ' Saved quantities come from sVTableName, keyed by JID, when the grid
+                ' column is JStrucQty. Otherwise they come from sVTableName2, keyed by
+                ' JBillID. Both are summed per goods.
+                If sGridQtyCol = "JStrucQty" Then
+                    sMyAuxGridQty = "select JID,JGoodsID,JGridQty=sum(JStrucQty) from " & sVTableName & " where JID =" & objRow("JID") & " group by JID,JGoodsID "
+                Else
+                    sMyAuxGridQty = "select JBillID,JGoodsID,JGridQty=sum(JGridQty) from " & sVTableName2 & " where JBillID =" & objRow("JID") & " group by JBillID,JGoodsID"
+                End If
+
+                Dim oAuxBillGridQtyDS As DataSet
+                ' This runs once before the loop, and its rows are looked up per goods
+                ' below.
+                oAuxBillGridQtyDS = objClientData.PRunSelectCmd(sMyAuxGridQty, True)
 
                 If Int(SystemPara.iVerID / 10) = 6 Then
                     '====2009.12.25====根据系统参数判断取值
@@ -286,17 +299,13 @@ Partial Public Class UISupportForm
                                             ' The bill's saved quantity for the goods, made
                                             ' positive, is added back first, as in the branch
                                             ' below.
-                                            Dim oSavedQtyDS As DataSet
                                             Dim dMySavedQty As Decimal = 0
-                                            If sGridQtyCol = "JStrucQty" Then
-                                                sMyAuxGridQty = "select JID,JGoodsID,JGridQty=sum(JStrucQty) from " & sVTableName & " where JID =" & objRow("JID") & " and JGoodsID =" & oMyGridDV(iRow)("JGoodsID") & " group by JID,JGoodsID "
-                                            Else
-                                                sMyAuxGridQty = "select JBillID,JGoodsID,JGridQty=sum(JGridQty) from " & sVTableName2 & " where JBillID =" & objRow("JID") & " and JGoodsID =" & oMyGridDV(iRow)("JGoodsID") & " group by JBillID,JGoodsID"
-                                            End If
-                                            oSavedQtyDS = objClientData.PRunSelectCmd(sMyAuxGridQty, True)
-                                            If oSavedQtyDS IsNot Nothing AndAlso oSavedQtyDS.Tables(0).Rows.Count > 0 Then
-                                                dMySavedQty = oSavedQtyDS.Tables(0).Rows(0)("JGridQty")
-                                                If dMySavedQty < 0 Then dMySavedQty = -dMySavedQty
+                                            If oAuxBillGridQtyDS IsNot Nothing Then
+                                                Dim oSavedQtyRows As DataRow() = oAuxBillGridQtyDS.Tables(0).Select("JGoodsID=" & oMyGridDV(iRow)("JGoodsID"))
+                                                If oSavedQtyRows.Length > 0 Then
+                                                    dMySavedQty = oSavedQtyRows(0)("JGridQty")
+                                                    If dMySavedQty < 0 Then dMySavedQty = -dMySavedQty
+                                                End If
                                             End If
                                             dMyStockQty = dMySavedQty + dMyStockQty
 
@@ -332,20 +341,6 @@ Partial Public Class UISupportForm
                         sMyStockQty = "JCanOutQty"
                     End If
 
-
-                    ' Saved quantities come from sVTableName, keyed by JID, when the grid
-                    ' column is JStrucQty. Otherwise they come from sVTableName2, keyed by
-                    ' JBillID. Both are summed per goods.
-                    If sGridQtyCol = "JStrucQty" Then
-                        sMyAuxGridQty = "select JID,JGoodsID,JGridQty=sum(JStrucQty) from " & sVTableName & " where JID =" & objRow("JID") & " group by JID,JGoodsID "
-                    Else
-                        sMyAuxGridQty = "select JBillID,JGoodsID,JGridQty=sum(JGridQty) from " & sVTableName2 & " where JBillID =" & objRow("JID") & " group by JBillID,JGoodsID"
-                    End If
-
-                    Dim oAuxBillGridQtyDS As DataSet
-                    ' This runs once before the loop, and its rows are looked up per goods
-                    ' below.
-                    oAuxBillGridQtyDS = objClientData.PRunSelectCmd(sMyAuxGridQty, True)
 
                     Dim dMyAuxBillGridQty As Decimal
                     Dim oAuxBillGridQtyRows As DataRow()
