@@ -153,10 +153,11 @@ Partial Public Class PrintPreview
         iSumPages = iAllPages * SweepRound
         If iPageBoundMethod = 1 Then
             ' PageIndex*iAllPages+PageRowIndex is the zero-based page number of the job. When it
-            ' is behind the start page, the counters jump forward. Example: start page 5 with 3
-            ' row pages gives PageIndex 1, PageRowIndex 1 and Page 4.
+            ' is behind the start page, the counters and the round's first column jump forward.
+            ' Example: start page 5 with 3 row pages gives PageIndex 1, PageRowIndex 1 and Page 4.
             If PageIndex * iAllPages + PageRowIndex < iBeginPageNum - 1 And iBeginPageNum <= iSumPages Then
                 PageIndex = Int((iBeginPageNum - 1) / iAllPages)
+                iCurrentColIndex = MaxColNumPerRound(PageIndex) + 1
                 PageRowIndex = (iBeginPageNum - 1) Mod iAllPages
                 SingleRowIndex = PageRowIndex * iRowsNumPerPage
                 Page = iBeginPageNum - 1
@@ -209,7 +210,7 @@ Partial Public Class PrintPreview
                         If thisGrid(0, ColIndex) = thisGrid(1, ColIndex) Then
                             oPrint.PDrawSnRCenter(e, sValue, fontFoot, oXs(ColIndex), dataHeight * iSelfButtomRowNum, iLeft, iHeadTitle_End)
                         ElseIf iSelfButtomRowNum = 3 AndAlso RowIndex > 0 AndAlso thisGrid(1, ColIndex) = thisGrid(2, ColIndex) Then
-                            oPrint.PDrawSnRCenter(e, sValue, fontFoot, oXs(ColIndex), dataHeight * iSelfButtomRowNum, iLeft, iHeadTitle_End)
+                            oPrint.PDrawSnRCenter(e, sValue, fontFoot, oXs(ColIndex), dataHeight * 2, iLeft, iHeadTitle_End + dataHeight)
                             '是序列号的横向表头合并
                         ElseIf RowIndex = 0 And ColIndex <= MaxColNumPerRound(PageIndex + 1) - 1 Then
                             iTotalPrintNum = iTotalPrintNum + oXs(ColIndex)
@@ -348,11 +349,11 @@ BeginAddRow:
                                         ' Balance columns on a marker row show the nearest
                                         ' non-empty value from up to three rows above. If all
                                         ' three are empty, Nothing is drawn.
-                                        If thisGrid.Rows(RowIndex - 1).Item(ColIndex).ToString <> "" Then
+                                        If Convert.ToString(thisGrid.Rows(RowIndex - 1).Item(ColIndex)) <> "" Then
                                             ojj = thisGrid.Rows(RowIndex - 1).Item(ColIndex)
-                                        ElseIf thisGrid.Rows(RowIndex - 2).Item(ColIndex).ToString <> "" Then
+                                        ElseIf Convert.ToString(thisGrid.Rows(RowIndex - 2).Item(ColIndex)) <> "" Then
                                             ojj = thisGrid.Rows(RowIndex - 2).Item(ColIndex)
-                                        ElseIf thisGrid.Rows(RowIndex - 3).Item(ColIndex).ToString <> "" Then
+                                        ElseIf Convert.ToString(thisGrid.Rows(RowIndex - 3).Item(ColIndex)) <> "" Then
                                             ojj = thisGrid.Rows(RowIndex - 3).Item(ColIndex)
                                         End If
                                         oPrint.PDrawRnData(e, ojj, fontFoot, oXs(ColIndex), dataHeight, iLeft, iTop, sFormatNumberStyle, thisGrid.Cols(ColIndex).DataType, thisGrid.Cols(ColIndex).Name)
@@ -380,11 +381,11 @@ BeginAddRow:
                                         Dim ojj As Object
                                         ojj = Nothing
 
-                                        If thisGrid.Rows(RowIndex - 1).Item(ColIndex).ToString <> "" Then
+                                        If Convert.ToString(thisGrid.Rows(RowIndex - 1).Item(ColIndex)) <> "" Then
                                             ojj = thisGrid.Rows(RowIndex - 1).Item(ColIndex)
-                                        ElseIf thisGrid.Rows(RowIndex - 2).Item(ColIndex).ToString <> "" Then
+                                        ElseIf Convert.ToString(thisGrid.Rows(RowIndex - 2).Item(ColIndex)) <> "" Then
                                             ojj = thisGrid.Rows(RowIndex - 2).Item(ColIndex)
-                                        ElseIf thisGrid.Rows(RowIndex - 3).Item(ColIndex).ToString <> "" Then
+                                        ElseIf Convert.ToString(thisGrid.Rows(RowIndex - 3).Item(ColIndex)) <> "" Then
                                             ojj = thisGrid.Rows(RowIndex - 3).Item(ColIndex)
                                         End If
                                         oPrint.PDrawRnData(e, ojj, fontFoot, oXs(ColIndex), dataHeight, iLeft, iTop, sFormatNumberStyle, thisGrid.Cols(ColIndex).DataType, thisGrid.Cols(ColIndex).Name)

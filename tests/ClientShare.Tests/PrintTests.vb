@@ -195,6 +195,36 @@ Public Class PrintTests
         StringAssert.Contains("R31C1", s(0))
         StringAssert.DoesNotContain("R31C6", s(0))
         StringAssert.Contains("R31C6", s(1))
+        ' a page range that starts in the second round prints that round's columns only
+        p.iPageBoundMethod = 1 : p.iBeginPageNum = 2 : p.iEndPageNum = 2
+        s = Pdf(p.oReportPrintDocument)
+        Assert.AreEqual(1, s.Length)
+        StringAssert.Contains("R31C6", s(0))
+        StringAssert.DoesNotContain("R31C1", s(0))
+    End Sub
+
+    <Test>
+    Public Sub CarriedForwardReportMarksPageBreaks()
+        Dim p As New PrintPreview With {.sReportTitle = "明细账", .sReportDaten = "2024年5月", .iReportID = 61753}
+        Dim g = p.thisGrid
+        g.Cols.Count = 3
+        g.Rows.Fixed = 2
+        g.Rows.Count = 122
+        g.Cols(1).Name = "JMemo" : g.Cols(2).Name = "JEndAmt"
+        For c As Integer = 1 To 2
+            g.Cols(c).Width = 150
+            g(0, c) = {"摘要", "余额"}(c - 1) : g(1, c) = g(0, c)
+        Next
+        ' the balance cells above each page break are empty
+        For r As Integer = 2 To 121
+            g(r, 1) = "M" & r
+        Next
+        g(2, 2) = "100"
+        p.Document = p.oReportPrintDocument
+        Dim s As String() = Pdf(p.oReportPrintDocument)
+        Assert.Greater(s.Length, 1)
+        StringAssert.Contains("过次页", s(0))
+        StringAssert.Contains("承上页", s(1))
     End Sub
 
     <Test>
