@@ -240,7 +240,7 @@ Public Class MsgExchangeForm
         If cmbJUserID.Items.Count > 1 Then
             ' Index 1 is preferred whenever the list has more than one row.
             cmbJUserID.SelectedIndex = 1
-        Else
+        ElseIf cmbJUserID.Items.Count > 0 Then
             cmbJUserID.SelectedIndex = 0
         End If
         '填写链接

@@ -56,6 +56,14 @@ Public Class MessageTests
         f.sText = "张三: 收到"
         f.PDisplayRecMsg(False)
         StringAssert.EndsWith("张三: 收到", f.rtxDisplay.Text)
+        ' a user with no contacts gets an empty list
+        ClientPara.iUserID = 99
+        Try
+            f.PLoad()
+            Assert.AreEqual(0, f.cmbJUserID.Items.Count)
+        Finally
+            ClientPara.iUserID = 1
+        End Try
     End Sub
 
     <Test>
