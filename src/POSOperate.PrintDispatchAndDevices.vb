@@ -142,7 +142,7 @@ Partial Public Class POSOperate
         Catch ex As Exception
 
         End Try
-
+        sPrintText = sPrnText
         Select Case iPrnID
             Case 1
                 PDevicePrint(sPrnText)
@@ -184,7 +184,7 @@ ByVal sUseName As String, ByVal sUseNum As String, ByVal sTableNo As String, ByV
                 sFronLine = sFronLine & sTypeName & vbNewLine
                 sFronLine = sFronLine & sFourLine
             Case 2
-                sTypeName = "餐台号:" & Chr(29) & Chr(33) & "0" & Chr(3) & iMachineID & Chr(29) & Chr(33) & Chr(0)
+                sTypeName = "机号:" & Chr(29) & Chr(33) & "0" & Chr(3) & iMachineID & Chr(29) & Chr(33) & Chr(0)
                 sFourLine = "人数:" & sUseNum & "  餐台号:" & Chr(29) & Chr(33) & "0" & Chr(3) & sTableNo & Chr(29) & Chr(33) & Chr(0)
                 sMiddleLine = "消费方式:" & "  " & Chr(28) & Chr(33) & Chr(8)
                 Select Case iDineMethod

@@ -203,7 +203,7 @@ Public Class PosTests
         SystemShare.SystemPara.iVerID = 110
         Dim o = NewPos()
         Dim s = o.PSetPrintHeaderTxt110(2, 8, 1501, "10:30", "1", "", "4", "A12", 2)
-        StringAssert.StartsWith("餐台号:" & ChrW(29) & "!0" & ChrW(3) & "8", s)
+        StringAssert.StartsWith("机号:" & ChrW(29) & "!0" & ChrW(3) & "8", s)
         StringAssert.Contains(" 外卖 " & ChrW(28) & "!" & ChrW(0) & vbCrLf & "人数:4  餐台号:", s)
         StringAssert.EndsWith("名称              数量  做法" & vbCrLf & New String("-"c, 30) & vbCrLf, s)
         Dim dt = dtGrid.Copy
@@ -217,6 +217,11 @@ Public Class PosTests
         Dim sLog = IO.File.ReadAllText(IO.Path.Combine(sDir, "CS_DEVICE_LOG"))
         Assert.AreEqual(2, Split(sLog, "OpenPrinterW(""PDF"")").Length - 1)
         StringAssert.Contains(", 3, ""\x1bE\x01"")", sLog)
+        '端口打印机: 打的是传入的单, 不是上一张
+        o.PPOSPrint(7, "旧单")
+        IO.File.Delete(IO.Path.Combine(sDir, "CS_PORT_LPT1"))
+        o.PPOSPrint110(7, "新单", "")
+        Assert.AreEqual("新单", Dev("CS_PORT_LPT1"))
     End Sub
 
 End Class
