@@ -261,12 +261,12 @@ Partial Public Class UISupportForm
                                                     If oGridRows.Length > 0 Then
                                                         dMyStockQty = oGridRows(0)(sMyStockQty)
 
-                                                        ' This adds the row's own quantity back to the
-                                                        ' stored figure, so the test below fails only when
-                                                        ' the stored quantity is negative. Grid 5 with stock
-                                                        ' 3 gives 8 and passes; grid 5 with stock -2 gives 3
-                                                        ' and fails.
-                                                        dMyStockQty = dMyGridQty + dMyStockQty
+                                                        ' The row's saved quantity, made positive, is added
+                                                        ' back: a row read from the saved bill keeps it as
+                                                        ' its original version, and a new row has none.
+                                                        If oProdRows(iAuxRow).HasVersion(DataRowVersion.Original) AndAlso Not IsDBNull(oProdRows(iAuxRow)("JAuxQty", DataRowVersion.Original)) Then
+                                                            dMyStockQty = Math.Abs(CDec(oProdRows(iAuxRow)("JAuxQty", DataRowVersion.Original))) + dMyStockQty
+                                                        End If
 
                                                         If dMyGridQty > dMyStockQty Then
                                                             If oMyGridDV.Table.Columns.Contains("JGoodsCode") Then
